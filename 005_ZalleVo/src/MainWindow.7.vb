@@ -1,0 +1,9 @@
+' MainWindow
+Partial Public Class MainWindow
+    Inherits System.Windows.Forms.Form
+
+#Region " Components and Controls "
+
+#End Region '/ Components and Controls
+
+End Class
