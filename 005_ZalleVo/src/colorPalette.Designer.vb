@@ -144,7 +144,7 @@ Partial Class ColorPalette
         Me.ColorPicker1.Location = New System.Drawing.Point(24, 216)
         Me.ColorPicker1.Name = "ColorPicker1"
         Me.ColorPicker1.PickedColor = System.Drawing.Color.Black
-        Me.ColorPicker1.PickMode = BrataRex.PickModes.HSLModel_AllDef
+        Me.ColorPicker1.PickMode = BrataRex.PickModes.pmManual
         Me.ColorPicker1.ShowCopyButtons = False
         Me.ColorPicker1.ShowInfoCMYK = False
         Me.ColorPicker1.ShowInfoCoords = False
