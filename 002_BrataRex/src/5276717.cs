@@ -312,18 +312,13 @@ namespace BrataRex
 }
 namespace BrataRex
 {
-	internal class UserNativeMethods
+	internal partial class UserNativeMethods
 	{
-		[System.Runtime.InteropServices.DllImport("User32.DLL", ExactSpelling = true, CharSet = System.Runtime.InteropServices.CharSet.Auto, SetLastError = true, CallingConvention = System.Runtime.InteropServices.CallingConvention.StdCall)]
-		public static extern IntPtr GetDC(IntPtr hWnd);
-
-		[System.Runtime.InteropServices.DllImport("User32.dll")]
-		public static extern int ReleaseDC(int hWnd, IntPtr hDC);
 	}
 }
 namespace BrataRex
 {
-	internal class GdiNativeMethods
+	internal partial class GdiNativeMethods
 	{
 		public const int SRCCOPY = 13369376;
 
@@ -333,19 +328,7 @@ namespace BrataRex
 		}
 
 		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
-		public static extern int DeleteDC(IntPtr hDC);
-
-		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
 		public static extern int StretchBlt(IntPtr srchDC, int srcX, int srcY, int srcW, int srcH, IntPtr desthDC, int destX, int destY, int destW, int destH, int op);
-
-		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
-		public static extern IntPtr BitBlt(IntPtr srchDC, int srcX, int srcY, int srcW, int srcH, IntPtr desthDC, int destX, int destY, int op);
-
-		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
-		public static extern IntPtr CreateCompatibleBitmap(IntPtr hDC, int nWidth, int nHeight);
-
-		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
-		public static extern IntPtr CreateCompatibleDC(IntPtr hDC);
 
 		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
 		public static extern bool Rectangle(IntPtr hDC, int left, int top, int right, int bottom);
@@ -362,11 +345,6 @@ namespace BrataRex
 		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
 		public static extern IntPtr CreatePen(int fnPenStyle, int nWidth, int crColor);
 
-		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
-		public static extern IntPtr SelectObject(IntPtr hDC, IntPtr hObj);
-
-		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
-		public static extern bool DeleteObject(IntPtr hObj);
 	}
 }
 namespace BrataRex
