@@ -240,35 +240,6 @@ Public Class DriveInfo
     Private Const FS_VOLUME_IS_COMPRESSED As Integer = &H8000
     Private Const FS_FILE_COMPRESSION As Integer = &H10
 
-    Private Declare Function SetErrorMode Lib "kernel32" (ByVal wMode As Integer) As Integer
-
-    Private Declare Function GetVolumeInformation Lib "kernel32.dll" Alias _
-            "GetVolumeInformationA" (ByVal lpRootPathName As String, _
-            ByVal lpVolumeNameBuffer As String, ByVal nVolumeNameSize As Integer, _
-            ByRef lpVolumeSerialNumber As Integer, _
-            ByRef lpMaximumComponentLength As Integer, _
-            ByRef lpFileSystemFlags As Integer, _
-            ByVal lpFileSystemNameBuffer As String, _
-            ByVal nFileSystemNameSize As Integer) As Integer
-
-    Private Declare Function GetDriveType Lib "kernel32.dll" _
-            Alias "GetDriveTypeA" (ByVal nDrive As String) As DriveTypes
-
-
-    Private Declare Function GetDiskFreeSpaceEx Lib "kernel32.dll" _
-    Alias "GetDiskFreeSpaceExA" (ByVal lpDirectoryName As String, _
-    ByRef lpFreeBytesAvailableToCaller As ULong, _
-    ByRef lpTotalNumberOfBytes As ULong, _
-    ByRef lpTotalNumberOfFreeBytes As ULong) As Integer
-
-    Private Declare Function SetVolumeLabel Lib "kernel32.dll" Alias _
-    "SetVolumeLabelA" (ByVal lpRootPathName As String, _
-    ByVal lpVolumeName As String) As Integer
-
-
-    Private Declare Function GetLogicalDriveStrings Lib "kernel32.dll" Alias _
-    "GetLogicalDriveStringsA" (ByVal nBufferLength As Integer, _
-    ByVal lpBuffer As String) As Integer
 
 #End Region
 

@@ -17,8 +17,6 @@ Public Class FileList
         Public dwBuildNumber As Integer
         Public dwPlatformID As Integer
     End Structure
-    ' Gets the comctl32.dll major version number
-    Private Declare Function ComCtlVersion Lib "ComCtl32" Alias "DllGetVersion" (ByRef VerInfo As DLLVERSIONINFO) As Integer
 
     Private WithEvents il1 As System.Windows.Forms.ImageList
 
@@ -867,11 +865,6 @@ Public ReadOnly Property SelectedItem() As FileListItem
         Dim iOrder As Integer ' Type : Integer
         ' #endif
     End Structure
-
-    Private Declare Function SendMessageHD Lib "user32" _
-        Alias "SendMessageA" (ByVal hwnd As IntPtr, _
-        ByVal wMsg As Integer, ByVal wParam As Integer, _
-        ByRef lParam As HD_ITEM) As Integer
 
     ' Header
     Const LVM_GETHEADER As Integer = 4127

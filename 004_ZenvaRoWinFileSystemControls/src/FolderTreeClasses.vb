@@ -124,12 +124,6 @@ Public Class FolderTreeNodeCollection
         End Get
 
     End Property
-    ReadOnly Property Nodes() As FolderTreeNodeCollection
-        Get
-            Return Me
-        End Get
-
-    End Property
     ''' <summary>
     ''' Only this assembly can add nodes, so callers outside it see a read-only list. Duplicates are
     ''' not checked.
@@ -218,25 +212,7 @@ Friend Class Win32API
 #End Region
 #Region "Shell Functions"
 
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="DestroyIcon")> _
-    Friend Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Integer
-    End Function
-    <System.Runtime.InteropServices.DllImport("comctl32.dll", EntryPoint:="ImageList_GetIcon")> _
-    Friend Shared Function ImageList_GetIcon(ByVal himl As IntPtr, ByVal index As Integer, ByVal flag As Integer) As IntPtr
-    End Function
-    <System.Runtime.InteropServices.DllImport("comctl32.dll", EntryPoint:="ImageList_GetBkColor")> _
-    Friend Shared Function ImageList_GetBkColor(ByVal himl As IntPtr) As Integer
-    End Function
-    <System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="SHGetPathFromIDList", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Friend Shared Function SHGetPathFromIDList(ByVal pidl As IntPtr, ByVal pszPath As System.Text.StringBuilder) As Integer
-    End Function
 
-    <System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="SHGetFileInfo", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Friend Shared Function SHGetFileInfo(ByVal pszPath As IntPtr, ByVal dwFileAttributes As Integer, ByRef spi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As Integer
-    End Function
-    <System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="SHGetFileInfo", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Friend Shared Function SHGetFileInfo(ByVal pszPath As System.Text.StringBuilder, ByVal dwFileAttributes As Integer, ByRef spi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As Integer
-    End Function
     ''' <summary>
     ''' Wraps the string in a StringBuilder and turns the enum into an Integer, so callers can pass
     ''' a plain path and flags.
@@ -245,39 +221,12 @@ Friend Class Win32API
         Dim Path As New System.Text.StringBuilder(pszPath)
         Return SHGetFileInfo(Path, dwFileAttributes, spi, cbFileInfo, CInt(uFlags))
     End Function
-    ''' <summary>
-    ''' Same entry point as above, but the return is kept as a handle, because with SYSICONINDEX the
-    ''' call returns the system image list.
-    ''' </summary>
-    <System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="SHGetFileInfo", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Friend Shared Function SHGetFileInfoHandle(ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef spi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
-    End Function
 
-    <System.Runtime.InteropServices.DllImport("Ole32", EntryPoint:="CoTaskMemFree")> _
-    Friend Shared Sub CoTaskMemFree(ByVal pv As IntPtr)
-    End Sub
-    ''' <summary>
-    ''' The returned pidl is allocated by the shell and must be freed with CoTaskMemFree.
-    ''' </summary>
-    <System.Runtime.InteropServices.DllImport("shell32", EntryPoint:="SHGetSpecialFolderLocation")> _
-    Friend Shared Function SHGetSpecialFolderLocation(ByVal hwndOwner As Integer, ByVal nFolder As Integer, ByRef pidl As IntPtr) As Integer
-    End Function
-    <System.Runtime.InteropServices.DllImport("user32", EntryPoint:="SendMessage")> _
-    Friend Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Int32, ByVal wParam As Int32, ByVal lParam As IntPtr) As IntPtr
-    End Function
 #End Region
 #Region "Shell Constants"
 
 #End Region
 #Region "Kernel"
-    <System.Runtime.InteropServices.DllImport("kernel32", EntryPoint:="GetDateFormat", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Private Shared Function GetDateFormat(ByVal Locale As Integer, ByVal dwFlags As Integer, ByRef lpDate As SYSTEMTIME, ByVal lpFormat As String, ByVal lpDateStr As String, ByVal cchDate As Integer) As Integer
-    End Function
-    <System.Runtime.InteropServices.DllImport("kernel32", EntryPoint:="GetTimeFormat", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Private Shared Function GetTimeFormat(ByVal Locale As Integer, ByVal dwFlags As Integer, ByRef lpTime As SYSTEMTIME, ByVal lpFormat As String, ByVal lpTimeStr As String, ByVal cchTime As Integer) As Integer
-    End Function
-    Private Declare Function FileTimeToLocalFileTime Lib "kernel32" (ByRef lpFileTime As System.Runtime.InteropServices.FILETIME, ByRef lpLocalFileTime As System.Runtime.InteropServices.FILETIME) As Integer
-    Private Declare Function FileTimeToSystemTime Lib "kernel32" (ByRef lpFileTime As System.Runtime.InteropServices.FILETIME, ByRef lpSystemTime As SYSTEMTIME) As Integer
 #End Region
 #Region "Shell Classes"
     Private Structure SYSTEMTIME
@@ -327,18 +276,6 @@ Friend Class Win32API
     End Function
 
 
-    ''' <summary>
-    ''' The search handle must be closed with FindClose. A return of -1 means no search was opened.
-    ''' </summary>
-    <System.Runtime.InteropServices.DllImport("kernel32.dll", EntryPoint:="FindFirstFile", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Friend Shared Function FindFirstFile(ByVal lpFileName As System.Text.StringBuilder, ByRef lpFindFileData As WIN32_FIND_DATA) As Integer
-    End Function
-    <System.Runtime.InteropServices.DllImport("kernel32.dll", EntryPoint:="FindNextFile", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Friend Shared Function FindNextFile(ByVal hFindFile As Integer, ByRef lpFindFileData As WIN32_FIND_DATA) As Integer
-    End Function
-    <System.Runtime.InteropServices.DllImport("kernel32.dll", EntryPoint:="FindClose", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
-    Friend Shared Function FindClose(ByVal hFindFile As Integer) As Integer
-    End Function
 
 
     Friend Shared Function GetFolderIconIndex(Optional ByVal Selected As Boolean = False) As Integer

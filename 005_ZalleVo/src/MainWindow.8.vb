@@ -41,7 +41,7 @@ Partial Public Class MainWindow
                 ' Only direct children of the first root node are read, so categories nested
                 ' deeper are not offered in btnCategory.
                 For Each node In .snippetsTree.Nodes(0).Nodes
-                    If node.Type = FolderTree.NodeTypes.Category Then
+                    If node.Type = FolderTree.NodeTypes.Folder Then
                         snippetsEditor1.btnCategory.Items.Add(node.Text)
                     End If
                 Next
