@@ -35,5 +35,24 @@ namespace XtremePropertyGrid
         /// </summary>
         [DispIdAttribute(103), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         void SetMask([In, MarshalAs(UnmanagedType.BStr)] string Mask, [In, MarshalAs(UnmanagedType.BStr)] string Literal, [In, Optional, MarshalAs(UnmanagedType.Struct)] object Prompt);
+
+        /// <summary>
+        /// Value is DispId 0, the default member; the DispIds of the other properties below are
+        /// not known here, and nothing reaches them by DispId without COM.
+        /// </summary>
+        [DispIdAttribute(0)]
+        object Value { [return: MarshalAs(UnmanagedType.Struct)] get; [param: In, MarshalAs(UnmanagedType.Struct)] set; }
+        [DispIdAttribute(1)]
+        string Caption { [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispIdAttribute(2)]
+        string Description { [return: MarshalAs(UnmanagedType.BStr)] get; [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+        [DispIdAttribute(3)]
+        PropertyItemFlags Flags { get; [param: In] set; }
+        [DispIdAttribute(4)]
+        bool Expanded { get; [param: In] set; }
+        [DispIdAttribute(5)]
+        PropertyGridItems Childs { [return: MarshalAs(UnmanagedType.Interface)] get; }
+        [DispIdAttribute(6)]
+        ItemConstraints Constraints { [return: MarshalAs(UnmanagedType.Interface)] get; }
     }
 }

@@ -23,5 +23,13 @@ namespace XtremePropertyGrid
         [DispIdAttribute(-4), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), TypeLibFuncAttribute((short)0x1)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalTypeRef = typeof(System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler))] 
         IEnumerator GetEnumerator();
+        /// <summary>
+        /// Item is the default member (DispId 0); the COM object counts from 1. Count's DispId is
+        /// not known here.
+        /// </summary>
+        [DispIdAttribute(0)]
+        PropertyGridItem this[[In] int Index] { [return: MarshalAs(UnmanagedType.Interface)] get; }
+        [DispIdAttribute(1)]
+        int Count { get; }
     }
 }

@@ -27,5 +27,14 @@ namespace XtremePropertyGrid
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x65)]
         [return: MarshalAs(UnmanagedType.Interface)]
         public virtual extern PropertyGridItem FindItem([MarshalAs(UnmanagedType.Struct), In] object CaptionOrTag);
+        // Events, joined to the control through _DPropertyGridEvents_EventProvider
+        public virtual extern event _DPropertyGridEvents_InplaceButtonDownEventHandler InplaceButtonDown;
+        public virtual extern event _DPropertyGridEvents_KeyUpEventHandler KeyUp;
+        public virtual extern event _DPropertyGridEvents_KeyDownEventHandler KeyDown;
+        public virtual extern event _DPropertyGridEvents_DblClickEventHandler DblClick;
+        public virtual extern event _DPropertyGridEvents_PropertySortChangedEventHandler PropertySortChanged;
+        public virtual extern event _DPropertyGridEvents_RClickEventHandler RClick;
+        public virtual extern event _DPropertyGridEvents_SelectionChangedEventHandler SelectionChanged;
+        public virtual extern event _DPropertyGridEvents_ValueChangedEventHandler ValueChanged;
     }
 }

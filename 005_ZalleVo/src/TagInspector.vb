@@ -6,15 +6,15 @@ Module TagInspector
     Friend masterEnd As Integer
     Function addItem(ByVal itemName, ByVal itemType, ByVal itemDefault, ByVal itemDelimit, ByVal itemHeading, ByRef category)
         Dim props As XtremePropertyGrid.PropertyGridItem
-        If itemType = "string" Then props = category.AddChildItem(XtremePropertyGrid.PropertyItemType.pgItemTypeString, itemName)
-        If itemType = "boolean" Then props = category.AddChildItem(XtremePropertyGrid.PropertyItemType.pgItemTypeBoolean, itemName)
-        If itemType = "number" Then props = category.AddChildItem(XtremePropertyGrid.PropertyItemType.pgItemTypeNumber, itemName)
+        If itemType = "string" Then props = category.AddChildItem(XtremePropertyGrid.PropertyItemType.PropertyItemString, itemName)
+        If itemType = "boolean" Then props = category.AddChildItem(XtremePropertyGrid.PropertyItemType.PropertyItemBool, itemName)
+        If itemType = "number" Then props = category.AddChildItem(XtremePropertyGrid.PropertyItemType.PropertyItemNumber, itemName)
         ' "string#a#b" gives a string item with the combo choices a and b. Index 0 is the word
         ' "string".
         If Mid(itemType, 1, 7) = "string#" Then
             'code here to create string with a number of delimited options to populate an item constraints collection
-            props = category.AddChildItem(XtremePropertyGrid.PropertyItemType.pgItemTypeString, itemName)
-            props.Flags = XtremePropertyGrid.PropertyItemFlags.pgItemFlagHasEdit Or XtremePropertyGrid.PropertyItemFlags.pgItemFlagHasComboButton
+            props = category.AddChildItem(XtremePropertyGrid.PropertyItemType.PropertyItemString, itemName)
+            props.Flags = XtremePropertyGrid.PropertyItemFlags.ItemHasEdit Or XtremePropertyGrid.PropertyItemFlags.ItemHasComboButton
             Dim tmpArray
             tmpArray = Split(itemType, "#", -1)
             For i = 1 To UBound(tmpArray)
