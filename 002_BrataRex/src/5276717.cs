@@ -344,7 +344,6 @@ namespace BrataRex
 
 		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
 		public static extern IntPtr CreatePen(int fnPenStyle, int nWidth, int crColor);
-
 	}
 }
 namespace BrataRex

@@ -8,7 +8,7 @@ namespace Xheo.Licensing
 	{
 		public override License GetLicense(LicenseContext context, Type type, object instance, bool allowExceptions)
 		{
-			string key = context == null ? null : context.GetSavedLicenseKey(type, null);
+			string key = context.GetSavedLicenseKey(type, null);
 			if (key != null)
 				return new ExtendedLicense(key);
 			if (allowExceptions)
