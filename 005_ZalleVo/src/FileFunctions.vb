@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Array
 Imports System.Char
-Imports System.String
 Imports System.Resources
 Imports NETXP.Controls.Docking
 
@@ -34,14 +33,14 @@ Module FileFunctions
         If symb = "" And MainWindow1.cboSymbols.Items(0) = "" = False Then
             MainWindow1.cboSymbols.Text = MainWindow1.cboSymbols.Items(0)
             symb = MainWindow1.cboSymbols.Text
-        ElseIf IO.File.Exists(Application.StartupPath & "\Symbols\" & symb & ".sym") = True Then
+        ElseIf IO.File.Exists(Application.StartupPath & "\symbols\" & symb & ".sym") = True Then
 
             Dim objSym As FileStream
             Dim objSR As StreamReader
             Dim buffer
             Dim symRow
             Dim x1 As Integer, symItem
-            objSym = New FileStream(Application.StartupPath & "\Symbols\" & symb & ".sym", FileMode.Open)
+            objSym = New FileStream(Application.StartupPath & "\symbols\" & symb & ".sym", FileMode.Open)
             objSR = New StreamReader(objSym)
             MainWindow1.lstSymbols.Items.Clear()
             buffer = objSR.ReadToEnd
@@ -156,7 +155,7 @@ Module FileFunctions
             ' The extension test is case-sensitive, so only lowercase ".def" files count.
             If Mid(fi.Current, Len(CStr(fi.Current)) - 3) = ".def" Then
                 ' "css.def" gives ext "css", then "css Files" and ".css".
-                Dim ext As Object = Replace(Mid(fi.Current, InStrRev(fi.Current, "\") + 1), ".def", "")
+                Dim ext As Object = Replace(Mid(fi.Current, InStrRev(fi.Current, "/") + 1), ".def", "")
                 ' Rows are filled from index 0, while buildFilterListing starts at 1, so row 0
                 ' appears only in supportingFiles.
                 FileTypes(idx, 1) = ext & " Files"
@@ -281,9 +280,9 @@ Module FileFunctions
 
         While f.MoveNext
             hold1 = f.Current
-            hold1 = Mid(hold1, InStrRev(hold1, "\") + 1)
+            hold1 = Mid(hold1, InStrRev(hold1, "/") + 1)
             ' These two folders hold help support data and are not listed as languages.
-            If hold1 = "InfoTips" = False And hold1 = "InfoLists" = False Then
+            If hold1 = "infotips" = False And hold1 = "infolists" = False Then
                 MainWindow1.hlpLanguage.Items.Add(hold1)
             End If
         End While
@@ -306,7 +305,7 @@ Module FileFunctions
             ' Only files ending in uppercase ".HCP" are listed.
             If Mid(fi.Current, Len(CStr(fi.Current)) - 3) = ".HCP" Then
                 Dim prj As Object = Mid(fi.Current, 1, Len(CStr(fi.Current)) - 4)
-                prj = Replace(prj, Application.StartupPath & "\projects\", "")
+                prj = Replace(prj, Application.StartupPath & "\projects\/", "")
                 MainWindow1.projectSelect.Items.Add(prj)
                 projectEditor1.projectList.Items.Add(prj)
             End If

@@ -26,7 +26,7 @@ Partial Public Class MainWindow
         ' The tree's root label is swapped for the Snippets folder under the application
         ' directory, turning the node path into a file path. Start 1, count -1 and compare mode 0
         ' replace every occurrence, case-sensitively.
-        selectedSnippet = Replace(selectedSnippet, "Snippets Library", Application.StartupPath & "\Snippets", 1, -1, 0)
+        selectedSnippet = Replace(selectedSnippet, "Snippets Library", Application.StartupPath & "\snippets", 1, -1, 0)
 
         ' Only nodes ending in ".snp" are snippet files; any other node is a category folder and
         ' opens nothing.
@@ -85,7 +85,7 @@ Partial Public Class MainWindow
 
         Dim selectedSnippet, tmp, tmp2
         selectedSnippet = snippetsTree.SelectedNode.FullPath
-        selectedSnippet = Replace(selectedSnippet, "Snippets Library", Application.StartupPath & "\Snippets", 1, -1, 0)
+        selectedSnippet = Replace(selectedSnippet, "Snippets Library", Application.StartupPath & "\snippets", 1, -1, 0)
 
         tmp = Mid(selectedSnippet, InStrRev(selectedSnippet, "\"))
         ' The last four characters decide between deleting one snippet file and deleting a whole

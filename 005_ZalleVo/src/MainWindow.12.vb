@@ -17,7 +17,7 @@ Partial Public Class MainWindow
         If Not value1 Like "*.snp" Then Exit Sub
         ' The tree's root name maps to the Snippets folder. For example, "Snippets
         ' Library\HTML\table.snp" becomes StartupPath\Snippets\HTML\table.snp.
-        value1 = Replace(value1, "Snippets Library", Application.StartupPath & "\Snippets")
+        value1 = Replace(value1, "Snippets Library", Application.StartupPath & "\snippets")
         Dim File_str As Object
         Dim descriptorA As StreamReader
         Try

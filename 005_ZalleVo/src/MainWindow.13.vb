@@ -380,7 +380,7 @@ Partial Public Class MainWindow
             staticMain.MainWindow1.hlpCommands.Text = "Commands..."
 
             For Each File In Files
-                File = Replace(Mid(File, InStrRev(File, "\") + 1), ".ahlp", "")
+                File = Replace(Mid(File, InStrRev(File, "/") + 1), ".ahlp", "")
                 staticMain.MainWindow1.hlpCommands.Items.Add(File)
             Next
         Catch

@@ -32,9 +32,9 @@ Partial Public Class MainWindow
         tasksEditor1.loadTasks()
         Call getSymbols()
 
-        If FolderExists(Application.StartupPath & "\Snippets") Then
+        If FolderExists(Application.StartupPath & "\snippets") Then
             With MainWindow1
-                .snippetsTree.RootFolder = Application.StartupPath & "\Snippets"
+                .snippetsTree.RootFolder = Application.StartupPath & "\snippets"
                 .snippetsTree.TopNode.Text = "Snippets Library"
 
                 Dim node As FolderTreeNode

@@ -171,7 +171,7 @@ Partial Public Class preferences
 
         ' Overwrites the whole file with one "name=value" line per preference; values are written
         ' unescaped.
-        Dim preferencesTW As New IO.StreamWriter(Application.StartupPath & "\zenvaRo.config", False)
+        Dim preferencesTW As New IO.StreamWriter(Application.StartupPath & "\zenvaro.config", False)
 
         For pref = 0 To preferences1.prefsList.Items.Count - 1
             preferencesTW.WriteLine(prefsList.Items(pref).Text & "=" & prefsList.Items(pref).SubItems(1).Text)
@@ -280,9 +280,9 @@ Partial Public Class preferences
 
         For Each s In spellingDirs
             ' Takes the last four characters, e.g. "en-GB.dic" gives ".dic"; only the file name
-            ' after the last backslash is listed.
+            ' after the last slash is listed.
             If Mid(s, (Len(s) - 3)) = ".dic" Then
-                spellingdictionary.Items.Add(Mid(s, InStrRev(s, "\") + 1))
+                spellingdictionary.Items.Add(Mid(s, InStrRev(s, "/") + 1))
             End If
         Next
 
@@ -294,7 +294,7 @@ Partial Public Class preferences
         For Each s In spellingDirs
             If Mid(s, (Len(s) - 3)) = ".def" Then
                 ' "php.def" is listed as "php", the name used to build the .def path again later.
-                defaultSaveFormat.Items.Add(Replace(Mid(s, InStrRev(s, "\") + 1), ".def", ""))
+                defaultSaveFormat.Items.Add(Replace(Mid(s, InStrRev(s, "/") + 1), ".def", ""))
             End If
         Next
 

@@ -31,7 +31,6 @@ Module staticMain
     Public Const scramble5 As String = "SCRAMBLE5_PLACEHOLDER"
     Public Const scrambleKey As String = "SCRAMBLE_KEY_PLACEHOLDER"
     Public Const productTag As String = "HP"
-    Public Declare Function GetKeyState Lib "user32" (ByVal ByValnVirtKey As Long) As Integer
 
     Public secureMe1 As New security
     ''' <summary>
