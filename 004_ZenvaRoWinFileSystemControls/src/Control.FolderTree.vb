@@ -1716,8 +1716,9 @@ Imports System.Runtime.CompilerServices
       nDestination.Expand()
     Next
 
-    MyBase.SelectedNode = nDestination
+    MyBase.SelectedNode = Nothing
     m_bSuspendAfterSelect = False
+    MyBase.SelectedNode = nDestination
 
     Cursor = Cursors.Default
     EndUpdate()

@@ -279,9 +279,9 @@ Friend Class Win32API
 
 
     Friend Shared Function GetFolderIconIndex(Optional ByVal Selected As Boolean = False) As Integer
-        ' The System folder is used as a sample folder that always exists, so the shell returns
+        ' The temp folder is used as a sample folder that always exists, so the shell returns
         ' its ordinary folder icon.
-        Dim sFolderPath As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
+        Dim sFolderPath As String = IO.Path.GetTempPath()
         Dim fi As SHFILEINFO
         Dim Flags As SHGFI_FLAGS = SHGFI_FLAGS.SYSICONINDEX
         If Selected Then

@@ -7,9 +7,9 @@ Partial Friend Class Win32API
 
 #Region "Image lists"
     ' One managed image list per size stands for the system image list. Its handle is a token:
-    ' 1 = small (16x16), 2 = large (32x32). Indexes: 0 folder, 1 open folder, 2 file, 3 drive,
+    ' 1 = small (16x16), 2 = large (32x32). Indexes: 0 file, 1 folder, 2 open folder, 3 drive,
     ' 4 shell folder (Desktop, My Documents, My Computer, Recycle Bin).
-    Private Const ICON_FOLDER As Integer = 0, ICON_OPENFOLDER As Integer = 1, ICON_FILE As Integer = 2
+    Private Const ICON_FILE As Integer = 0, ICON_FOLDER As Integer = 1, ICON_OPENFOLDER As Integer = 2
     Private Const ICON_DRIVE As Integer = 3, ICON_SHELL As Integer = 4
     Private Shared s_Lists(2) As ImageList
 
@@ -21,7 +21,7 @@ Partial Friend Class Win32API
             Dim il As New ImageList()
             il.ColorDepth = ColorDepth.Depth32Bit
             il.ImageSize = New Size(size, size)
-            For Each c As Color In New Color() {Color.Goldenrod, Color.Gold, Color.White, Color.Silver, Color.SteelBlue}
+            For Each c As Color In New Color() {Color.White, Color.Goldenrod, Color.Gold, Color.Silver, Color.SteelBlue}
                 Dim bmp As New Bitmap(size, size)
                 Using g As Graphics = Graphics.FromImage(bmp)
                     g.FillRectangle(New SolidBrush(c), 1, size \ 4, size - 3, size * 3 \ 4 - 2)
