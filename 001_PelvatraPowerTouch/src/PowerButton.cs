@@ -265,9 +265,6 @@ namespace Pelvatra.PowerTouch
 			return false;
 		}
 
-		[DllImport("user32.dll", EntryPoint="WindowFromPoint")]
-		public static extern int WindowFromPoint(tagPOINT pt);
-
 		/// <summary>
 		/// Builds a WinForms ContextMenu that mirrors the item tree and recurses into each child
 		/// collection. It returns null for a null or empty collection, so callers must check for
@@ -576,6 +573,7 @@ namespace Pelvatra.PowerTouch
 				// returned string never reach the stored value.
 				return new String( *(char**)m_strTooltipText);
 			}
+			set { SetTooltipText(value); }
 		}
 			
 		[Description("Returns/sets a Boolean value that indicates whether a dotted border is drawn inside the PowerButton object upon receiving the focus."),
@@ -657,6 +655,7 @@ namespace Pelvatra.PowerTouch
 			{
 				return m_nClickSound;
 			}
+			set { m_nClickSound = value; }
 		}
 
 		[Category("Behavior"),
@@ -753,6 +752,7 @@ namespace Pelvatra.PowerTouch
 		public PowerButtonEnum.asdXPColorScheme XPColorScheme
 		{
 			get{return m_nXPColorScheme;}
+			set { m_nXPColorScheme = value; DrawTheButton(); }
 		}
 		#endregion Appearance Properties
 
@@ -921,6 +921,7 @@ namespace Pelvatra.PowerTouch
 			{
 				return m_nBorderStyle;
 			}
+			set { m_nBorderStyle = value; DrawTheButton(); }
 		}
         
 		[Category("Text"), Description("Returns/sets the font for the PowerButton object text when the PowerButton object is disabled.")]
@@ -1115,6 +1116,7 @@ namespace Pelvatra.PowerTouch
 			{
 				return m_nMouseInSound;
 			}
+			set { m_nMouseInSound = value; }
 		}
 		
 		[EditorAttribute(typeof(Pelvatra.PowerTouch.WaveFileNameEditor), typeof(System.Drawing.Design.UITypeEditor)),
@@ -2018,6 +2020,7 @@ namespace Pelvatra.PowerTouch
 			{
 				return m_nImageAlign;
 			}
+			set { m_nImageAlign = value; DrawTheButton(); }
 		}
 
 		[Category("Image"),	DefaultValue(ContentAlignment.MiddleCenter), Description("Returns/Sets the alignment for the image displayed in the PowerButton object when the mouse moves over the PowerButton object.")]
@@ -2027,6 +2030,7 @@ namespace Pelvatra.PowerTouch
 			{
 				return m_nMouseInImageAlign;
 			}
+			set { m_nMouseInImageAlign = value; if (m_bMouseIn) DrawTheButton(); }
 		}
 
 		[Category("Image"), DefaultValue(ContentAlignment.MiddleCenter), Description("Returns/Sets the alignment for the image displayed in the PowerButton object when the PowerButton object is pressed down or toggled.")]

@@ -2081,7 +2081,7 @@ Partial Public Class MainWindow
         Me.FunctionRescan.Size = New System.Drawing.Size(166, 24)
         Me.FunctionRescan.TabIndex = 48
         Me.FunctionRescan.Text = "Refresh"
-        Me.FunctionRescan.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPBlue
+        Me.FunctionRescan.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue
         '
         'FunctionsList
         '
@@ -2141,7 +2141,7 @@ Partial Public Class MainWindow
         Me.LabelsRescan.Size = New System.Drawing.Size(174, 24)
         Me.LabelsRescan.TabIndex = 49
         Me.LabelsRescan.Text = "Refresh"
-        Me.LabelsRescan.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPBlue
+        Me.LabelsRescan.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue
         '
         'LabelsList
         '
@@ -2227,7 +2227,7 @@ Partial Public Class MainWindow
         Me.refreshCSS.Size = New System.Drawing.Size(198, 24)
         Me.refreshCSS.TabIndex = 51
         Me.refreshCSS.Text = "Refresh"
-        Me.refreshCSS.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPBlue
+        Me.refreshCSS.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue
         '
         'hostSymbols
         '
@@ -2349,7 +2349,7 @@ Partial Public Class MainWindow
         Me.btnDeleteTask.Size = New System.Drawing.Size(54, 24)
         Me.btnDeleteTask.TabIndex = 2
         Me.btnDeleteTask.Text = "Delete"
-        Me.btnDeleteTask.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPNormal
+        Me.btnDeleteTask.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'btnEditTask
         '
@@ -2363,7 +2363,7 @@ Partial Public Class MainWindow
         Me.btnEditTask.Size = New System.Drawing.Size(40, 24)
         Me.btnEditTask.TabIndex = 1
         Me.btnEditTask.Text = "Edit"
-        Me.btnEditTask.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPNormal
+        Me.btnEditTask.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'btnNewTask
         '
@@ -2376,7 +2376,7 @@ Partial Public Class MainWindow
         Me.btnNewTask.Size = New System.Drawing.Size(40, 24)
         Me.btnNewTask.TabIndex = 0
         Me.btnNewTask.Text = "New"
-        Me.btnNewTask.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPNormal
+        Me.btnNewTask.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'hostSnippets
         '
@@ -2436,7 +2436,7 @@ Partial Public Class MainWindow
         Me.btnDeleteSnippet.Size = New System.Drawing.Size(54, 24)
         Me.btnDeleteSnippet.TabIndex = 5
         Me.btnDeleteSnippet.Text = "Delete"
-        Me.btnDeleteSnippet.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPNormal
+        Me.btnDeleteSnippet.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'btnEditSnippet
         '
@@ -2450,7 +2450,7 @@ Partial Public Class MainWindow
         Me.btnEditSnippet.Size = New System.Drawing.Size(40, 24)
         Me.btnEditSnippet.TabIndex = 4
         Me.btnEditSnippet.Text = "Edit"
-        Me.btnEditSnippet.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPNormal
+        Me.btnEditSnippet.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'btnNewSnippet
         '
@@ -2463,7 +2463,7 @@ Partial Public Class MainWindow
         Me.btnNewSnippet.Size = New System.Drawing.Size(40, 24)
         Me.btnNewSnippet.TabIndex = 3
         Me.btnNewSnippet.Text = "New"
-        Me.btnNewSnippet.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPNormal
+        Me.btnNewSnippet.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'hostSwatches
         '

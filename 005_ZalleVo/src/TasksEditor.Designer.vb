@@ -51,24 +51,24 @@ Partial Class TasksEditor
 		'btnSaveTask
 		'
 		Me.btnSaveTask.BorderColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(60, Byte), CType(116, Byte))
-		Me.btnSaveTask.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNoSound
+		Me.btnSaveTask.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
 		Me.btnSaveTask.Location = New System.Drawing.Point(8, 200)
-		Me.btnSaveTask.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNoSound
+		Me.btnSaveTask.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
 		Me.btnSaveTask.Name = "btnSaveTask"
 		Me.btnSaveTask.TabIndex = 12
 		Me.btnSaveTask.Text = "Save Task"
-		Me.btnSaveTask.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPBlue
+		Me.btnSaveTask.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue
 		'
 		'btnclose
 		'
 		Me.btnclose.BorderColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(60, Byte), CType(116, Byte))
-		Me.btnclose.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNoSound
+		Me.btnclose.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
 		Me.btnclose.Location = New System.Drawing.Point(360, 200)
-		Me.btnclose.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNoSound
+		Me.btnclose.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
 		Me.btnclose.Name = "btnclose"
 		Me.btnclose.TabIndex = 13
 		Me.btnclose.Text = "Cancel"
-		Me.btnclose.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.XPBlue
+		Me.btnclose.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue
 		'
 		'GroupBox1
 		'

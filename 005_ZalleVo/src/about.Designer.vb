@@ -217,16 +217,16 @@ Partial Class about
         'PowerButton1
         '
         Me.PowerButton1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton1.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.NoSound
+        Me.PowerButton1.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton1.Image = CType(resources.GetObject("PowerButton1.Image"), System.Drawing.Image)
         Me.PowerButton1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.PowerButton1.Location = New System.Drawing.Point(344, 304)
-        Me.PowerButton1.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.NoSound
+        Me.PowerButton1.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton1.Name = "PowerButton1"
         Me.PowerButton1.Size = New System.Drawing.Size(88, 32)
         Me.PowerButton1.TabIndex = 5
         Me.PowerButton1.Text = "&Close"
-        Me.PowerButton1.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdColorDefault
+        Me.PowerButton1.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'GroupBox1
         '

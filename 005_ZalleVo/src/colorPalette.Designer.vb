@@ -82,29 +82,29 @@ Partial Class ColorPalette
         'btnCancelAdd
         '
         Me.btnCancelAdd.BorderColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(60, Byte), CType(116, Byte))
-        Me.btnCancelAdd.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.btnCancelAdd.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnCancelAdd.Location = New System.Drawing.Point(144, 248)
-        Me.btnCancelAdd.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.btnCancelAdd.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnCancelAdd.Name = "btnCancelAdd"
         Me.btnCancelAdd.Size = New System.Drawing.Size(24, 24)
         Me.btnCancelAdd.TabIndex = 6
         Me.btnCancelAdd.Text = "X"
         Me.btnCancelAdd.TooltipText = "Cancel"
         Me.btnCancelAdd.Visible = False
-        Me.btnCancelAdd.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdXPColorSchemeWhistler
+        Me.btnCancelAdd.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'btnAddColor
         '
         Me.btnAddColor.BorderColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(60, Byte), CType(116, Byte))
-        Me.btnAddColor.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.btnAddColor.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnAddColor.Location = New System.Drawing.Point(56, 248)
-        Me.btnAddColor.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.btnAddColor.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnAddColor.Name = "btnAddColor"
         Me.btnAddColor.Size = New System.Drawing.Size(80, 24)
         Me.btnAddColor.TabIndex = 5
         Me.btnAddColor.Text = "Add Colour"
         Me.btnAddColor.Visible = False
-        Me.btnAddColor.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdXPColorSchemeWhistler
+        Me.btnAddColor.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'Splitter1
         '
@@ -186,55 +186,55 @@ Partial Class ColorPalette
         '
         Me.PowerButton1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PowerButton1.BorderColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(60, Byte), CType(116, Byte))
-        Me.PowerButton1.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.PowerButton1.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton1.Location = New System.Drawing.Point(88, 0)
-        Me.PowerButton1.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.PowerButton1.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton1.Name = "PowerButton1"
         Me.PowerButton1.Size = New System.Drawing.Size(40, 24)
         Me.PowerButton1.TabIndex = 1
         Me.PowerButton1.Text = "Del"
         Me.PowerButton1.TooltipText = "Delete the currently selected color"
-        Me.PowerButton1.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdXPColorSchemeWhistler
+        Me.PowerButton1.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'PowerButton2
         '
         Me.PowerButton2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PowerButton2.BorderColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(60, Byte), CType(116, Byte))
-        Me.PowerButton2.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.PowerButton2.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton2.Location = New System.Drawing.Point(176, 0)
-        Me.PowerButton2.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.PowerButton2.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton2.Name = "PowerButton2"
         Me.PowerButton2.Size = New System.Drawing.Size(48, 24)
         Me.PowerButton2.TabIndex = 2
         Me.PowerButton2.Text = "Open..."
-        Me.PowerButton2.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdXPColorSchemeWhistler
+        Me.PowerButton2.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'PowerButton3
         '
         Me.PowerButton3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PowerButton3.BorderColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(60, Byte), CType(116, Byte))
-        Me.PowerButton3.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.PowerButton3.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton3.Location = New System.Drawing.Point(128, 0)
-        Me.PowerButton3.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.PowerButton3.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton3.Name = "PowerButton3"
         Me.PowerButton3.Size = New System.Drawing.Size(48, 24)
         Me.PowerButton3.TabIndex = 3
         Me.PowerButton3.Text = "Scan..."
         Me.PowerButton3.TooltipText = "Import HTML colors from the current document"
-        Me.PowerButton3.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdXPColorSchemeWhistler
+        Me.PowerButton3.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'clrNew
         '
         Me.clrNew.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.clrNew.BorderColor = System.Drawing.Color.FromArgb(CType(0, Byte), CType(60, Byte), CType(116, Byte))
-        Me.clrNew.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.clrNew.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.clrNew.Location = New System.Drawing.Point(0, 0)
-        Me.clrNew.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNone
+        Me.clrNew.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.clrNew.Name = "clrNew"
         Me.clrNew.Size = New System.Drawing.Size(88, 24)
         Me.clrNew.TabIndex = 0
         Me.clrNew.Text = "Add"
-        Me.clrNew.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdXPColorSchemeWhistler
+        Me.clrNew.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'OpenFileDialog1
         '

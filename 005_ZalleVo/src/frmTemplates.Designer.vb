@@ -68,39 +68,39 @@ Partial Class frmTemplates
         'btnOpenBlank
         '
         Me.btnOpenBlank.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.btnOpenBlank.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNothing
+        Me.btnOpenBlank.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnOpenBlank.Location = New System.Drawing.Point(264, 216)
-        Me.btnOpenBlank.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNothing
+        Me.btnOpenBlank.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnOpenBlank.Name = "btnOpenBlank"
         Me.btnOpenBlank.Size = New System.Drawing.Size(99, 25)
         Me.btnOpenBlank.TabIndex = 4
         Me.btnOpenBlank.Text = "Open Blank"
-        Me.btnOpenBlank.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdOriginal
+        Me.btnOpenBlank.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'btnOpenTemplate
         '
         Me.btnOpenTemplate.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.btnOpenTemplate.BorderStyle = Pelvatra.PowerTouch.PowerButtonEnum.asdBorderStyle.asdXpBorderStyle
-        Me.btnOpenTemplate.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNothing
+        Me.btnOpenTemplate.BorderStyle = Pelvatra.PowerTouch.PowerButtonEnum.asdBorderStyle.Solid
+        Me.btnOpenTemplate.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnOpenTemplate.Location = New System.Drawing.Point(160, 216)
-        Me.btnOpenTemplate.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNothing
+        Me.btnOpenTemplate.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnOpenTemplate.Name = "btnOpenTemplate"
         Me.btnOpenTemplate.Size = New System.Drawing.Size(99, 25)
         Me.btnOpenTemplate.TabIndex = 5
         Me.btnOpenTemplate.Text = "Open Template"
-        Me.btnOpenTemplate.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdOriginal
+        Me.btnOpenTemplate.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'btnClose
         '
         Me.btnClose.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.btnClose.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNothing
+        Me.btnClose.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnClose.Location = New System.Drawing.Point(368, 216)
-        Me.btnClose.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdNothing
+        Me.btnClose.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(56, 25)
         Me.btnClose.TabIndex = 6
         Me.btnClose.Text = "Close"
-        Me.btnClose.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdOriginal
+        Me.btnClose.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'frmTemplates
         '

@@ -53,44 +53,44 @@ Partial Class openAnyway
         'btnOpenHC
         '
         Me.btnOpenHC.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.btnOpenHC.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.NoSound
+        Me.btnOpenHC.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnOpenHC.DisabledBorderColor = System.Drawing.Color.FromArgb(CType(CType(201, Byte), Integer), CType(CType(199, Byte), Integer), CType(CType(186, Byte), Integer))
         Me.btnOpenHC.Location = New System.Drawing.Point(16, 64)
-        Me.btnOpenHC.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.NoSound
+        Me.btnOpenHC.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnOpenHC.Name = "btnOpenHC"
         Me.btnOpenHC.Size = New System.Drawing.Size(120, 40)
         Me.btnOpenHC.TabIndex = 2
         Me.btnOpenHC.Text = "Open Anyway"
-        Me.btnOpenHC.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue3
+        Me.btnOpenHC.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue
         '
         'btnOpenAssociated
         '
         Me.btnOpenAssociated.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.btnOpenAssociated.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.NoSound
+        Me.btnOpenAssociated.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnOpenAssociated.DisabledBorderColor = System.Drawing.Color.FromArgb(CType(CType(201, Byte), Integer), CType(CType(199, Byte), Integer), CType(CType(186, Byte), Integer))
         Me.btnOpenAssociated.Location = New System.Drawing.Point(144, 64)
-        Me.btnOpenAssociated.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.NoSound
+        Me.btnOpenAssociated.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnOpenAssociated.Name = "btnOpenAssociated"
         Me.btnOpenAssociated.ShowDefaultBorder = False
         Me.btnOpenAssociated.Size = New System.Drawing.Size(120, 40)
         Me.btnOpenAssociated.TabIndex = 3
         Me.btnOpenAssociated.Text = "Open In Associated Application"
         Me.btnOpenAssociated.TextWrap = True
-        Me.btnOpenAssociated.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue3
+        Me.btnOpenAssociated.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue
         '
         'btnCancelOpen
         '
         Me.btnCancelOpen.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.btnCancelOpen.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.NoSound
+        Me.btnCancelOpen.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnCancelOpen.DisabledBorderColor = System.Drawing.Color.FromArgb(CType(CType(201, Byte), Integer), CType(CType(199, Byte), Integer), CType(CType(186, Byte), Integer))
         Me.btnCancelOpen.Location = New System.Drawing.Point(272, 64)
-        Me.btnCancelOpen.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.NoSound
+        Me.btnCancelOpen.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.btnCancelOpen.Name = "btnCancelOpen"
         Me.btnCancelOpen.ShowDefaultBorder = False
         Me.btnCancelOpen.Size = New System.Drawing.Size(120, 40)
         Me.btnCancelOpen.TabIndex = 4
         Me.btnCancelOpen.Text = "Cancel"
-        Me.btnCancelOpen.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue3
+        Me.btnCancelOpen.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.Blue
         '
         'openAnyway
         '

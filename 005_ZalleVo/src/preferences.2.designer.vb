@@ -193,7 +193,7 @@ Partial Public Class preferences
         Me.delOutdent.Size = New System.Drawing.Size(20, 20)
         Me.delOutdent.TabIndex = 5
         Me.delOutdent.Text = "-"
-        Me.delOutdent.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.delOutdent.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'addOutdent
         '
@@ -203,7 +203,7 @@ Partial Public Class preferences
         Me.addOutdent.Size = New System.Drawing.Size(20, 20)
         Me.addOutdent.TabIndex = 4
         Me.addOutdent.Text = "+"
-        Me.addOutdent.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.addOutdent.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'sourceFlow_outdentList
         '
@@ -262,7 +262,7 @@ Partial Public Class preferences
         Me.delIndent.Size = New System.Drawing.Size(20, 20)
         Me.delIndent.TabIndex = 3
         Me.delIndent.Text = "-"
-        Me.delIndent.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.delIndent.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'AddIndent
         '
@@ -272,7 +272,7 @@ Partial Public Class preferences
         Me.AddIndent.Size = New System.Drawing.Size(20, 20)
         Me.AddIndent.TabIndex = 2
         Me.AddIndent.Text = "+"
-        Me.AddIndent.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.AddIndent.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'sourceFlow_indentList
         '
@@ -373,13 +373,13 @@ Partial Public Class preferences
         'PrefsOk
         '
         Me.PrefsOk.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PrefsOk.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PrefsOk.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PrefsOk.Location = New System.Drawing.Point(336, 400)
-        Me.PrefsOk.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PrefsOk.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PrefsOk.Name = "PrefsOk"
         Me.PrefsOk.TabIndex = 6
         Me.PrefsOk.Text = "Done"
-        Me.PrefsOk.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PrefsOk.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'ListBar1
         '
@@ -463,14 +463,14 @@ Partial Public Class preferences
         'PowerButton8
         '
         Me.PowerButton8.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton8.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton8.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton8.Image = CType(resources.GetObject("PowerButton8.Image"), System.Drawing.Image)
         Me.PowerButton8.Location = New System.Drawing.Point(420, 184)
-        Me.PowerButton8.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton8.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton8.Name = "PowerButton8"
         Me.PowerButton8.Size = New System.Drawing.Size(28, 28)
         Me.PowerButton8.TabIndex = 27
-        Me.PowerButton8.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PowerButton8.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'sendToPath
         '
@@ -707,14 +707,14 @@ Partial Public Class preferences
         'PowerButton7
         '
         Me.PowerButton7.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton7.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton7.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton7.Image = CType(resources.GetObject("PowerButton7.Image"), System.Drawing.Image)
         Me.PowerButton7.Location = New System.Drawing.Point(408, 128)
-        Me.PowerButton7.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton7.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton7.Name = "PowerButton7"
         Me.PowerButton7.Size = New System.Drawing.Size(28, 28)
         Me.PowerButton7.TabIndex = 32
-        Me.PowerButton7.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PowerButton7.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'lineNumberBorderColour
         '
@@ -748,14 +748,14 @@ Partial Public Class preferences
         'PowerButton6
         '
         Me.PowerButton6.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton6.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton6.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton6.Image = CType(resources.GetObject("PowerButton6.Image"), System.Drawing.Image)
         Me.PowerButton6.Location = New System.Drawing.Point(408, 232)
-        Me.PowerButton6.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton6.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton6.Name = "PowerButton6"
         Me.PowerButton6.Size = New System.Drawing.Size(28, 28)
         Me.PowerButton6.TabIndex = 28
-        Me.PowerButton6.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PowerButton6.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'debugApp
         '
@@ -778,14 +778,14 @@ Partial Public Class preferences
         'PowerButton4
         '
         Me.PowerButton4.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton4.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton4.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton4.Image = CType(resources.GetObject("PowerButton4.Image"), System.Drawing.Image)
         Me.PowerButton4.Location = New System.Drawing.Point(408, 204)
-        Me.PowerButton4.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton4.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton4.Name = "PowerButton4"
         Me.PowerButton4.Size = New System.Drawing.Size(28, 28)
         Me.PowerButton4.TabIndex = 25
-        Me.PowerButton4.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PowerButton4.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'executeApp
         '
@@ -809,62 +809,62 @@ Partial Public Class preferences
         'PowerButton5
         '
         Me.PowerButton5.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton5.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton5.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton5.Location = New System.Drawing.Point(340, 276)
-        Me.PowerButton5.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton5.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton5.Name = "PowerButton5"
         Me.PowerButton5.Size = New System.Drawing.Size(92, 24)
         Me.PowerButton5.TabIndex = 22
         Me.PowerButton5.Text = "Save"
-        Me.PowerButton5.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PowerButton5.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'docLineHighlight
         '
         Me.docLineHighlight.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.docLineHighlight.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.docLineHighlight.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.docLineHighlight.Image = CType(resources.GetObject("docLineHighlight.Image"), System.Drawing.Image)
         Me.docLineHighlight.Location = New System.Drawing.Point(408, 156)
-        Me.docLineHighlight.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.docLineHighlight.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.docLineHighlight.Name = "docLineHighlight"
         Me.docLineHighlight.Size = New System.Drawing.Size(28, 28)
         Me.docLineHighlight.TabIndex = 21
-        Me.docLineHighlight.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.docLineHighlight.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'PowerButton3
         '
         Me.PowerButton3.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton3.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton3.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton3.Image = CType(resources.GetObject("PowerButton3.Image"), System.Drawing.Image)
         Me.PowerButton3.Location = New System.Drawing.Point(408, 100)
-        Me.PowerButton3.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton3.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton3.Name = "PowerButton3"
         Me.PowerButton3.Size = New System.Drawing.Size(28, 28)
         Me.PowerButton3.TabIndex = 20
-        Me.PowerButton3.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PowerButton3.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'PowerButton2
         '
         Me.PowerButton2.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton2.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton2.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton2.Image = CType(resources.GetObject("PowerButton2.Image"), System.Drawing.Image)
         Me.PowerButton2.Location = New System.Drawing.Point(408, 72)
-        Me.PowerButton2.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton2.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton2.Name = "PowerButton2"
         Me.PowerButton2.Size = New System.Drawing.Size(28, 28)
         Me.PowerButton2.TabIndex = 19
-        Me.PowerButton2.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PowerButton2.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'PowerButton1
         '
         Me.PowerButton1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(116, Byte), Integer))
-        Me.PowerButton1.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton1.ClickSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton1.Image = CType(resources.GetObject("PowerButton1.Image"), System.Drawing.Image)
         Me.PowerButton1.Location = New System.Drawing.Point(408, 44)
-        Me.PowerButton1.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.asdcsNone
+        Me.PowerButton1.MouseInSound = Pelvatra.PowerTouch.PowerButtonEnum.asdClickSound.None
         Me.PowerButton1.Name = "PowerButton1"
         Me.PowerButton1.Size = New System.Drawing.Size(28, 28)
         Me.PowerButton1.TabIndex = 18
-        Me.PowerButton1.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.asdxpNormal
+        Me.PowerButton1.XPColorScheme = Pelvatra.PowerTouch.PowerButtonEnum.asdXPColorScheme.AutoDetect
         '
         'showIndent
         '
