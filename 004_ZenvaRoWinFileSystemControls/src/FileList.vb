@@ -730,7 +730,7 @@ Public ReadOnly Property SelectedItem() As FileListItem
                                 ' format makes an empty file show "0 KB".
                                 Dim sK As Double = Math.Ceiling(((FindData.nFileSizeHigh * 4294967295.0#) + FindData.nFileSizeLow) / 1024), _
                                 ms As String = sK.ToString("###,###,###,##0") & " KB", dt As String = Win32API.GetFileDateTimeStr(FindData.ftLastWriteTime)
-                                Dim fl As New FileListItem(DisplayName, p & sTemp, dt, FileListItem.ItemTypes.File, iIcon, CDbl(FindData.ftLastWriteTime.dwHighDateTime * 4294967295.0# + FindData.ftLastWriteTime.dwLowDateTime), sK)
+                                Dim fl As New FileListItem(DisplayName, p & sTemp, dt, FileListItem.ItemTypes.File, iIcon, CDbl(FindData.ftLastWriteTime.dwHighDateTime * 4294967295.0# + (FindData.ftLastWriteTime.dwLowDateTime And &HFFFFFFFFL)), sK)
                                 fl.SubItems.Add(ms)
                                 fl.SubItems.Add(TypeDesc)
                                 fl.SubItems.Add(dt)
@@ -766,7 +766,7 @@ Public ReadOnly Property SelectedItem() As FileListItem
                         iIcon = shfi.iIcon
                         End If
                         Dim ms As String = "", dt As String = Win32API.GetFileDateTimeStr(FindData.ftLastWriteTime)
-                        Dim fl As New FileListItem(DisplayName, p & sTemp, dt, FileListItem.ItemTypes.Folder, iIcon, CDbl(FindData.ftLastWriteTime.dwHighDateTime * 4294967295.0# + FindData.ftLastWriteTime.dwLowDateTime), 0)
+                        Dim fl As New FileListItem(DisplayName, p & sTemp, dt, FileListItem.ItemTypes.Folder, iIcon, CDbl(FindData.ftLastWriteTime.dwHighDateTime * 4294967295.0# + (FindData.ftLastWriteTime.dwLowDateTime And &HFFFFFFFFL)), 0)
                         fl.SubItems.Add(ms)
                         fl.SubItems.Add(TypeDesc)
                         fl.SubItems.Add(dt)

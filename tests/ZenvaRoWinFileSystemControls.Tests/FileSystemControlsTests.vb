@@ -131,6 +131,11 @@ Public Class FileSystemControlsTests
             Assert.Equal("a.txt,b.sym,c.sym", Column(lv, 0))
             list.ClickColumn(1)
             Assert.Equal("c.sym,b.sym,a.txt", Column(lv, 0))
+            ' a.txt and c.sym a minute apart, on either side of bit 31 of the FILETIME's low half
+            Dim t As Long = (New Date(2026, 1, 15).ToFileTimeUtc() And &H7FFFFFFF00000000L) Or (&H80000000L - 300000000L)
+            File.SetLastWriteTimeUtc(Path.Combine(root, "a.txt"), Date.FromFileTimeUtc(t))
+            File.SetLastWriteTimeUtc(Path.Combine(root, "c.sym"), Date.FromFileTimeUtc(t + 600000000L))
+            list.Refresh()
             list.ClickColumn(3)
             Assert.Equal("a.txt,c.sym,b.sym", Column(lv, 0))
             list.ClickColumn(2)
