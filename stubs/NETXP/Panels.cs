@@ -1,0 +1,85 @@
+// Stand-in for NETXP.Controls.TaskPane (XPTaskPane, XPTaskPaneGroup, XPLink), NETXP.Controls RealPanel and AutoTextBox, and NETXP.Components.Extenders.MenuImageExtender.
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace NETXP.Controls.TaskPane
+{
+    /// <summary>The scrolling background that holds task groups.</summary>
+    public class XPTaskPane : Panel
+    {
+        public XPTaskPane() { BackColor = Color.FromArgb(214, 223, 247); }
+    }
+
+    /// <summary>A task group: a captioned box (caption and image drawn in the top padding) holding links.</summary>
+    public class XPTaskPaneGroup : Panel
+    {
+        Image image;
+        public XPTaskPaneGroup() { BackColor = Color.FromArgb(239, 243, 255); SetStyle(ControlStyles.ResizeRedraw, true); }
+
+        public Image Image { get => image; set { image = value; Invalidate(); } }
+        public bool SpecialTasks { get; set; }
+
+        protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); Invalidate(); }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            var header = new Rectangle(0, 0, Width, Math.Max(Padding.Top - 4, 20));
+            using (var b = new SolidBrush(SpecialTasks ? Color.FromArgb(33, 93, 198) : Color.FromArgb(198, 211, 247)))
+                e.Graphics.FillRectangle(b, header);
+            int x = 4;
+            if (image != null) { e.Graphics.DrawImage(image, x, (header.Height - Math.Min(image.Height, header.Height)) / 2, Math.Min(image.Width, header.Height), Math.Min(image.Height, header.Height)); x += header.Height + 2; }
+            using (var f = new Font(Font, FontStyle.Bold))
+                TextRenderer.DrawText(e.Graphics, Text, f, new Rectangle(x, 0, Width - x, header.Height), SpecialTasks ? Color.White : Color.FromArgb(33, 93, 198), TextFormatFlags.VerticalCenter | TextFormatFlags.Left);
+        }
+    }
+
+    /// <summary>A link: a label that raises Click, underlined in HotForeColor while the mouse is over it.</summary>
+    public class XPLink : Label
+    {
+        Color normal;
+        public XPLink() { Cursor = Cursors.Hand; }
+
+        public Color HotForeColor { get; set; } = SystemColors.HotTrack;
+
+        protected override void OnMouseEnter(EventArgs e)
+        {
+            normal = ForeColor;
+            ForeColor = HotForeColor;
+            Font = new Font(Font, Font.Style | FontStyle.Underline);
+            base.OnMouseEnter(e);
+        }
+
+        protected override void OnMouseLeave(EventArgs e)
+        {
+            ForeColor = normal;
+            Font = new Font(Font, Font.Style & ~FontStyle.Underline);
+            base.OnMouseLeave(e);
+        }
+    }
+}
+
+namespace NETXP.Controls
+{
+    public class RealPanel : Panel { }
+
+    /// <summary>A text box with a drop-down list of earlier entries.</summary>
+    public class AutoTextBox : ComboBox { }
+}
+
+namespace NETXP.Components.Extenders
+{
+    /// <summary>Keeps an image for each menu item.</summary>
+    public class MenuImageExtender : Component
+    {
+        readonly Dictionary<MenuItem, Image> images = new Dictionary<MenuItem, Image>();
+
+        public MenuImageExtender() { }
+        public MenuImageExtender(IContainer container) : this() { container?.Add(this); }
+
+        public void SetImage(MenuItem item, Image image) => images[item] = image;
+    }
+}

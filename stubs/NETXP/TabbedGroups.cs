@@ -1,0 +1,212 @@
+// Stand-in for NETXP.Controls.Docking TabbedGroups, TabGroupNode, TabPage and CloseRequestEventArgs (document tabs).
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace NETXP.Controls.Docking
+{
+    public class CloseRequestEventArgs : CancelEventArgs { }
+
+    public delegate void PageCloseRequestHandler(TabbedGroups tg, CloseRequestEventArgs e);
+
+    /// <summary>A document tab: Title is the tab caption, Control the hosted window.</summary>
+    public class TabPage : System.Windows.Forms.TabPage
+    {
+        Control control;
+
+        public TabPage() { }
+        public TabPage(string title, Control control) : this() { Title = title; Control = control; }
+
+        public string Title { get => Text; set => Text = value; }
+
+        public Control Control
+        {
+            get => control;
+            set
+            {
+                if (control != null && control.Parent == this) Controls.Remove(control);
+                control = value;
+                if (control == null) return;
+                if (control is Form f) { f.TopLevel = false; f.FormBorderStyle = FormBorderStyle.None; }
+                control.Dock = DockStyle.Fill;
+                Controls.Add(control);
+                control.Visible = true;
+            }
+        }
+
+        public bool Selected
+        {
+            get => Parent is System.Windows.Forms.TabControl tc && tc.SelectedTab == this;
+            set { if (value && Parent is System.Windows.Forms.TabControl tc) tc.SelectedTab = this; }
+        }
+
+        /// <summary>Brings the page to the front of its group, i.e. selects it.</summary>
+        public new void BringToFront() => Selected = true;
+    }
+
+    /// <summary>The tab strip of one group; SelectedTab is the group's current page.</summary>
+    public class GroupTabControl : System.Windows.Forms.TabControl
+    {
+        public new TabPage SelectedTab { get => base.SelectedTab as TabPage; set => base.SelectedTab = value; }
+    }
+
+    /// <summary>The pages of one group, found by index or by title.</summary>
+    public class TabPageCollection : IEnumerable<TabPage>
+    {
+        readonly GroupTabControl tc;
+        internal TabPageCollection(GroupTabControl tc) { this.tc = tc; }
+
+        public int Count => tc.TabPages.Count;
+        public TabPage this[int index] => (TabPage)tc.TabPages[index];
+        public TabPage this[string title]
+        {
+            get
+            {
+                foreach (TabPage p in tc.TabPages) if (p.Title == title) return p;
+                return null;
+            }
+        }
+
+        public TabPage Add(TabPage page) { tc.TabPages.Add(page); return page; }
+        public void Remove(TabPage page) => tc.TabPages.Remove(page);
+        public void RemoveAt(int index) => tc.TabPages.RemoveAt(index);
+        public void Clear() => tc.TabPages.Clear();
+        public IEnumerator<TabPage> GetEnumerator() { foreach (TabPage p in tc.TabPages) yield return p; }
+        IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
+    }
+
+    /// <summary>One group of document tabs with a close button for the selected page.</summary>
+    public class TabGroupNode
+    {
+        readonly TabbedGroups owner;
+
+        internal TabGroupNode(TabbedGroups owner)
+        {
+            this.owner = owner;
+            TabControl = new GroupTabControl { AllowDrop = true };
+            TabPages = new TabPageCollection(TabControl);
+            var close = new Button { Text = "\u00d7", FlatStyle = FlatStyle.Flat, Size = new Size(18, 18), Anchor = AnchorStyles.Top | AnchorStyles.Right, TabStop = false };
+            close.FlatAppearance.BorderSize = 0;
+            close.Click += (s, e) => owner.RequestClose(this);
+            Panel = new Panel();
+            Panel.Resize += (s, e) => close.Location = new Point(Panel.Width - close.Width - 2, 1);
+            Panel.Controls.Add(close);
+            Panel.Controls.Add(TabControl);
+            TabControl.Dock = DockStyle.Fill;
+            TabControl.Enter += (s, e) => owner.ActiveNode = this;
+            TabControl.MouseDown += (s, e) => { owner.ActiveNode = this; owner.SelectTabAt(this, e); };
+            TabControl.ContextMenu = owner.ContextMenu;
+            TabControl.Click += (s, e) => owner.RaiseClick();
+            TabControl.DragEnter += (s, e) => owner.RaiseDragEnter(e);
+            TabControl.DragDrop += (s, e) => owner.RaiseDragDrop(e);
+        }
+
+        internal Panel Panel { get; }
+        public GroupTabControl TabControl { get; }
+        public TabPageCollection TabPages { get; }
+    }
+
+    /// <summary>The root row of groups.</summary>
+    public class TabGroupSequence
+    {
+        readonly TabbedGroups owner;
+        internal TabGroupSequence(TabbedGroups owner) { this.owner = owner; }
+        internal List<TabGroupNode> Nodes { get; } = new List<TabGroupNode>();
+
+        public TabGroupNode AddNewNode()
+        {
+            var n = new TabGroupNode(owner);
+            Nodes.Add(n);
+            owner.Controls.Add(n.Panel);
+            if (owner.ActiveNode == null) owner.ActiveNode = n;
+            owner.PerformLayout();
+            return n;
+        }
+
+        internal void Remove(TabGroupNode n)
+        {
+            Nodes.Remove(n);
+            owner.Controls.Remove(n.Panel);
+            if (owner.ActiveNode == n) owner.ActiveNode = Nodes.Count > 0 ? Nodes[0] : null;
+            owner.PerformLayout();
+        }
+    }
+
+    /// <summary>Document area: groups of tabs side by side. Closing a tab asks PageCloseRequest first.</summary>
+    public class TabbedGroups : Panel, ISupportInitialize
+    {
+        public TabbedGroups() { RootSequence = new TabGroupSequence(this); }
+
+        public event PageCloseRequestHandler PageCloseRequest;
+
+        public TabGroupSequence RootSequence { get; }
+        public TabGroupNode ActiveNode { get; set; }
+        public TabGroupNode SelectedNode { get => ActiveNode; set => ActiveNode = value; }
+        public bool AtLeastOneNode { get; set; }
+        public bool PageCloseWhenEmpty { get; set; }
+        public bool Dirty { get; set; }
+        public Shortcut CloseShortcut { get; set; }
+        public Shortcut MoveNextShortcut { get; set; }
+        public Shortcut MovePreviousShortcut { get; set; }
+        public Shortcut ProportionalResizeShortcut { get; set; }
+        public Shortcut SelectedShortcut { get; set; }
+        public Shortcut SplitHorizontalShortcut { get; set; }
+        public Shortcut SplitVerticalShortcut { get; set; }
+
+        public TabGroupNode FirstNode() => RootSequence.Nodes.Count > 0 ? RootSequence.Nodes[0] : null;
+
+        public TabGroupNode NextNode(TabGroupNode node)
+        {
+            int i = RootSequence.Nodes.IndexOf(node);
+            return i >= 0 && i + 1 < RootSequence.Nodes.Count ? RootSequence.Nodes[i + 1] : null;
+        }
+
+        public void BeginInit() { }
+        public void EndInit() { }
+
+        /// <summary>The user closes the selected page of a group: PageCloseRequest may cancel, else the page goes.</summary>
+        internal void RequestClose(TabGroupNode node)
+        {
+            var page = node.TabControl.SelectedTab;
+            if (page == null) return;
+            ActiveNode = node;
+            var e = new CloseRequestEventArgs();
+            PageCloseRequest?.Invoke(this, e);
+            if (e.Cancel) return;
+            node.TabPages.Remove(page);
+            if (node.TabPages.Count == 0 && PageCloseWhenEmpty && !(AtLeastOneNode && RootSequence.Nodes.Count == 1)) RootSequence.Remove(node);
+        }
+
+        /// <summary>A right click on a tab selects it before the context menu (the group's own, taken from this control) shows.</summary>
+        internal void SelectTabAt(TabGroupNode node, MouseEventArgs e)
+        {
+            if (e.Button != MouseButtons.Right) return;
+            for (int i = 0; i < node.TabControl.TabCount; i++)
+                if (node.TabControl.GetTabRect(i).Contains(e.Location)) node.TabControl.SelectedIndex = i;
+        }
+
+        protected override void OnContextMenuChanged(EventArgs e)
+        {
+            base.OnContextMenuChanged(e);
+            foreach (var n in RootSequence.Nodes) n.TabControl.ContextMenu = ContextMenu;
+        }
+
+        internal void RaiseClick() => OnClick(EventArgs.Empty);
+        internal void RaiseDragEnter(DragEventArgs e) => OnDragEnter(e);
+        internal void RaiseDragDrop(DragEventArgs e) => OnDragDrop(e);
+
+        protected override void OnLayout(LayoutEventArgs levent)
+        {
+            var nodes = RootSequence.Nodes;
+            var area = DisplayRectangle;
+            for (int i = 0; i < nodes.Count; i++)
+            {
+                int x = area.Left + area.Width * i / nodes.Count;
+                nodes[i].Panel.Bounds = new Rectangle(x, area.Top, area.Left + area.Width * (i + 1) / nodes.Count - x, area.Height);
+            }
+        }
+    }
+}
