@@ -343,8 +343,8 @@ Module FileFunctions
                     ' User Clicks Cancel..
                     If m = vbCancel Then
                         CloseAllCancel = True
-                        ' Leaves at once, without advancing tabListCounter; CloseAll then resets
-                        ' the flag and stops before clearing this group.
+                        ' Leaves at once, without advancing tabListCounter; CloseAll then stops
+                        ' before clearing this group, and the flag stays set for the caller.
                         Exit Sub
                     End If
 
@@ -361,6 +361,9 @@ Module FileFunctions
     Public Sub CloseDocument(ByVal g As TabbedGroups, ByVal docName As docWindow)
         Dim nd As TabPageCollection = MainWindow1.TabbedGroups1.ActiveNode.TabPages
         Dim x = GetActiveTab()
+        For i = 0 To nd.Count - 1
+            If nd(i).Control Is docName Then x = i
+        Next
         docName.Tag = ""
         docName.Text = ""
         docName.thisFile = ""
@@ -370,8 +373,7 @@ Module FileFunctions
         docName.autoSaveTimer.Enabled = False
         docName = Nothing
 
-        ' Removes the selected tab of the active group by index, so docName must be the document
-        ' shown there.
+        ' Removes docName's tab of the active group by index.
         nd.RemoveAt(x)
 
         MainWindow1.RebuildDocumentsList()
@@ -395,6 +397,7 @@ Module FileFunctions
     Private Sub CloseAll(ByVal g As TabbedGroups)
         Dim n As TabGroupNode
 
+        CloseAllCancel = False
         n = g.FirstNode()
         While Not n Is Nothing
             tabListCounter = 0
@@ -407,7 +410,6 @@ Module FileFunctions
             End Try
 
             If CloseAllCancel = True Then
-                CloseAllCancel = False
                 Exit Sub
 
             End If

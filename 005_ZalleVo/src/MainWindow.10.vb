@@ -107,7 +107,7 @@ Partial Public Class MainWindow
 
         ' A failure in any step here silently skips the steps after it, including the scans.
         Try
-            MainWindow1.stbStatusBar.Panels(2).Text = Me.Tag
+            MainWindow1.stbStatusBar.Panels(2).Text = d.Tag
 
             ' Only the first recent-document entry is compared; a match further down still calls
             ' addRecent.
@@ -208,7 +208,7 @@ Partial Public Class MainWindow
 
 
         Try
-            MainWindow1.stbStatusBar.Panels(2).Text = Me.Tag
+            MainWindow1.stbStatusBar.Panels(2).Text = d.Tag
             d.FunctionsScan()
             d.LabelsScan()
             d.ScanCSS()
@@ -403,10 +403,10 @@ Partial Public Class MainWindow
         projectFTPRemotePath = projectLine
 
 
-        'blank line
-        projectLine = projectReader.ReadLine
         projectLine = projectReader.ReadLine
         ProjectServer = projectLine
+        projectLine = projectReader.ReadLine
+        ProjectUrl = projectLine
         projectLine = projectReader.ReadLine
         projectFTPTransferMode = projectLine
         projectLine = projectReader.ReadLine

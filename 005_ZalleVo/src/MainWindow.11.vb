@@ -193,7 +193,7 @@ Partial Public Class MainWindow
                         doSave = MsgBox(win.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNo, "ZenvaRo Pro")
 
                         If doSave = vbYes Then
-                            win.saveDocument(win, "Save")
+                            win.saveDocument("Save")
                             docs(x) = win
                             names(x) = win.text
                         End If
@@ -267,7 +267,7 @@ Partial Public Class MainWindow
                 Dim doSave = MsgBox(win.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNo, "ZenvaRo Pro")
 
                 If doSave = vbYes Then
-                    win.saveDocument(win, "Save")
+                    win.saveDocument("Save")
                 End If
 
                 If doSave = vbNo Then

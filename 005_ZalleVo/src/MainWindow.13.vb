@@ -59,7 +59,7 @@ Partial Public Class MainWindow
             If Mid(currentParent.Text, Len(currentParent.Text), 1) = "*" Then
                 Dim Msg = MsgBox(currentParent.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNo, "ZenvaRo Pro")
                 If Msg = vbYes Then
-                    currentParent.saveDocument(currentParent, "Save")
+                    currentParent.saveDocument("Save")
                 End If
 
                 If Msg = vbNo Then
@@ -111,13 +111,13 @@ Partial Public Class MainWindow
     ''' </summary>
     Private Sub TabbedGroups1_PageCloseRequest(ByVal tg As NETXP.Controls.Docking.TabbedGroups, ByVal e As NETXP.Controls.Docking.CloseRequestEventArgs) Handles TabbedGroups1.PageCloseRequest
         Dim currentParent As Object = staticMain.getCurrentDocumentWindow
-        If currentParent.tag <> "StartPage-Welcome" Then
+        If TabbedGroups1.ActiveNode.TabControl.SelectedTab.Tag <> "StartPage-Welcome" Then
 
             Try
                 If Mid(currentParent.Text, Len(currentParent.Text), 1) = "*" Then
                     Dim Msg = MsgBox(currentParent.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNoCancel, "ZenvaRo Pro")
                     If Msg = vbYes Then
-                        currentParent.saveDocument(currentParent, "Save")
+                        currentParent.saveDocument("Save")
                     End If
 
                     If Msg = vbNo Then
@@ -302,6 +302,7 @@ Partial Public Class MainWindow
         Else
             Timer1.Enabled = False
             closeAllDocuments()
+            If CloseAllCancel Then e.Cancel = True : Timer1.Enabled = True : Exit Sub
             killTemporaryFiles()
             ColorPalette1.saveColorPalette()
             saveUI()
@@ -339,9 +340,9 @@ Partial Public Class MainWindow
     End Sub
 
     Private Sub exRecentProject1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles exRecentProject1.LinkClicked, exRecentProject2.LinkClicked, exRecentProject3.LinkClicked, exRecentProject4.LinkClicked, exRecentProject5.LinkClicked
-        ' The link text is used as the project name, and the "Projects" dock key must match its
+        ' The link's tag holds the full project name, and the "Projects" dock key must match its
         ' panel.
-        projectSelect.Text = sender.Text
+        projectSelect.Text = sender.Tag
         DockingManagerExtender1.DockingManager.ShowDockObject(DockingManagerExtender1.DockingManager.DockObjects.Item("Projects"))
         DockingManagerExtender1.DockingManager.DockObjects.Item("Projects").BringToFront()
         verifyMenuStrands()

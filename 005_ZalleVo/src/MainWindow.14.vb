@@ -112,7 +112,7 @@ Partial Public Class MainWindow
         Dim arguments As Object = commandLine
         ' Removes the quoted full path of the program, then the bare program name, so only the
         ' file arguments remain.
-        arguments = Replace(arguments, """" & Application.StartupPath & "\ZenvaRo Pro.exe" & """", "")
+        arguments = Replace(arguments, """" & Application.ExecutablePath & """", "")
         arguments = Replace(arguments, "ZenvaRo Pro.exe", "")
 
         If arguments <> "" Then

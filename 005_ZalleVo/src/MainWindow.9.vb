@@ -254,7 +254,7 @@ Partial Public Class MainWindow
         c.fileFormat.ComboText = UCase(format)
 
 
-        MainWindow1.stbStatusBar.Panels(2).Text = Tag
+        MainWindow1.stbStatusBar.Panels(2).Text = c.Tag
         RebuildDocumentsList()
     End Function
 
@@ -387,7 +387,7 @@ Partial Public Class MainWindow
                     ' An exception from the status bar, the recent list or the scans is swallowed,
                     ' so the cursor reset and the list rebuild below still run.
                     Try
-                        MainWindow1.stbStatusBar.Panels(2).Text = Tag
+                        MainWindow1.stbStatusBar.Panels(2).Text = NewWindow.Tag
 
                         If Not mnuRecentDocument1.Text = filename Then
                             preferences1.addRecent(filename, NewWindow.assignedProject)

@@ -279,8 +279,8 @@ Partial Public Class docWindow
         Dim f, inBuffer, fontName, fontSize, lineNumbers, currentLine, whiteSpace, doAutoRefresh
         Dim fr, fg, fb As Integer
 
-        ' Names not listed pass through unchanged and are looked up as their own .def name. For
-        ' example "CSS" finds css.def, because Windows file names ignore case.
+        ' Names not listed pass through lower-cased and are looked up as their own .def name. For
+        ' example "CSS" finds css.def.
         Select Case fileExtension
             Case "ASP.NET(VB)"
                 fileExtension = "aspx"
@@ -298,6 +298,10 @@ Partial Public Class docWindow
                 fileExtension = "cgi"
             Case "VB.NET"
                 fileExtension = "vb"
+            Case "VBScript"
+                fileExtension = "vbs"
+            Case Else
+                fileExtension = LCase(fileExtension)
         End Select
         ' The line order here must match openFile's reader.
         If File.Exists(Application.StartupPath & "\syntax\" & fileExtension & ".def") Then

@@ -248,7 +248,7 @@ Partial Public Class preferences
         'end preferences
 
         setPref("sourceFlow_useSpace", sourceFlow_useSpace.Checked)
-        setPref("sourceFlow_numsSpaces", sourceFlow_numSpaces.Text)
+        setPref("sourceFlow_numSpaces", sourceFlow_numSpaces.Text)
         setPref("autosave", autoSave.Checked)
         setPref("autosavemin", autoSaveMin.Value)
         setPref("spellingDictionary", spellingdictionary.Text)
@@ -368,31 +368,31 @@ Partial Public Class preferences
 
                 selectFormat = "asa"
 
-            Case "PHP(.php)"
+            Case "PHP (.php)"
 
                 selectFormat = "php"
             Case "Cascading Style Sheets (.css)"
 
                 selectFormat = "css"
-            Case "JavaScript(.js)"
+            Case "JavaScript (.js)"
 
                 selectFormat = "js"
-            Case "VBScript(.vbs)"
+            Case "VBScript (.vbs)"
 
                 selectFormat = "vbs"
-            Case "Xml(.xml)"
+            Case "XML (.xml)"
 
                 selectFormat = "xml"
-            Case "SQL(.sql)"
+            Case "SQL (.sql)"
 
                 selectFormat = "sql"
-            Case "Perl(.pl)"
+            Case "Perl (.pl)"
 
                 selectFormat = "pl"
-            Case "CGI(.cgi)"
+            Case "CGI (.cgi)"
 
                 selectFormat = "cgi"
-            Case "ASP.NET VB.NET(.aspx)"
+            Case "ASP.NET VB.NET (.aspx)"
 
                 selectFormat = "aspx"
             Case "BlitzBasic (.bb)"
@@ -407,6 +407,9 @@ Partial Public Class preferences
 
 
                 selectFormat = "vb"
+            Case "3D Game Studio - A6 (.wdl)"
+
+                selectFormat = "wdl"
             ' Unlisted text resets the caption and loads nothing, so prefFormat stays as it was.
             Case Else
                 ComboBox1.Text = "Select Format"

@@ -1,0 +1,5 @@
+#Body
+bgcolor,string,Background colour
+text,string,Text colour
+link,string,Link colour
+background,string,Background image
