@@ -100,7 +100,9 @@ namespace NETXP.Controls.Docking
             busy = true;
             try
             {
-                (o.Page.Parent as System.Windows.Forms.TabControl)?.TabPages.Remove(o.Page);
+                var tabs = (System.Windows.Forms.TabControl)o.Page.Parent;
+                tabs.TabPages.Remove(o.Page);
+                TabStrip.ShowSelected(tabs);
                 o.Control.Visible = false;
                 o.Control.Dock = DockStyle.None;
                 Container?.Controls.Add(o.Control);
@@ -116,11 +118,7 @@ namespace NETXP.Controls.Docking
             z = new Zone();
             z.Panel.Dock = z.Splitter.Dock = edge;
             if (edge == DockStyle.Left || edge == DockStyle.Right) z.Panel.Width = 200; else z.Panel.Height = 150;
-            var close = new Button { Text = "\u00d7", FlatStyle = FlatStyle.Flat, Size = new Size(18, 18), Anchor = AnchorStyles.Top | AnchorStyles.Right, TabStop = false };
-            close.FlatAppearance.BorderSize = 0;
-            close.Click += (s, e) => HideDockObject(extender.Objects.FirstOrDefault(o => o.Visible && o.Page == z.Tabs.SelectedTab));
-            z.Panel.Resize += (s, e) => close.Location = new Point(z.Panel.Width - close.Width - 2, 1);
-            z.Panel.Controls.Add(close);
+            TabStrip.AddCloseButton(z.Panel, () => HideDockObject(extender.Objects.FirstOrDefault(o => o.Visible && o.Page == z.Tabs.SelectedTab)));
             z.Panel.Controls.Add(z.Tabs);
             zones[edge] = z;
             Container.Controls.Add(z.Panel);

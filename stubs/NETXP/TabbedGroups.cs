@@ -10,6 +10,27 @@ namespace NETXP.Controls.Docking
 {
     public class CloseRequestEventArgs : CancelEventArgs { }
 
+    internal static class TabStrip
+    {
+        /// <summary>Puts a small close button at the top right of a tab strip.</summary>
+        public static void AddCloseButton(Panel panel, Action close)
+        {
+            var b = new Button { Text = "x", Size = new Size(20, 20), Padding = Padding.Empty, Font = new Font(FontFamily.GenericSansSerif, 7f, FontStyle.Bold), Anchor = AnchorStyles.Top | AnchorStyles.Right, TabStop = false };
+            b.Click += (s, e) => close();
+            panel.Resize += (s, e) => b.Location = new Point(panel.Width - b.Width - 1, 0);
+            panel.Controls.Add(b);
+        }
+
+        /// <summary>Mono leaves the newly selected page hidden when the selected one is removed.</summary>
+        public static void ShowSelected(System.Windows.Forms.TabControl tc)
+        {
+            int i = tc.SelectedIndex;
+            if (i < 0 || tc.SelectedTab.Visible) return;
+            tc.SelectedIndex = -1;
+            tc.SelectedIndex = i;
+        }
+    }
+
     public delegate void PageCloseRequestHandler(TabbedGroups tg, CloseRequestEventArgs e);
 
     /// <summary>A document tab: Title is the tab caption, Control the hosted window.</summary>
@@ -71,8 +92,8 @@ namespace NETXP.Controls.Docking
         }
 
         public TabPage Add(TabPage page) { tc.TabPages.Add(page); return page; }
-        public void Remove(TabPage page) => tc.TabPages.Remove(page);
-        public void RemoveAt(int index) => tc.TabPages.RemoveAt(index);
+        public void Remove(TabPage page) { tc.TabPages.Remove(page); TabStrip.ShowSelected(tc); }
+        public void RemoveAt(int index) { tc.TabPages.RemoveAt(index); TabStrip.ShowSelected(tc); }
         public void Clear() => tc.TabPages.Clear();
         public IEnumerator<TabPage> GetEnumerator() { foreach (TabPage p in tc.TabPages) yield return p; }
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
@@ -88,12 +109,8 @@ namespace NETXP.Controls.Docking
             this.owner = owner;
             TabControl = new GroupTabControl { AllowDrop = true };
             TabPages = new TabPageCollection(TabControl);
-            var close = new Button { Text = "\u00d7", FlatStyle = FlatStyle.Flat, Size = new Size(18, 18), Anchor = AnchorStyles.Top | AnchorStyles.Right, TabStop = false };
-            close.FlatAppearance.BorderSize = 0;
-            close.Click += (s, e) => owner.RequestClose(this);
             Panel = new Panel();
-            Panel.Resize += (s, e) => close.Location = new Point(Panel.Width - close.Width - 2, 1);
-            Panel.Controls.Add(close);
+            TabStrip.AddCloseButton(Panel, () => owner.RequestClose(this));
             Panel.Controls.Add(TabControl);
             TabControl.Dock = DockStyle.Fill;
             TabControl.Enter += (s, e) => owner.ActiveNode = this;
