@@ -98,7 +98,7 @@ namespace ActiproSoftware.SyntaxEditor
                 box.KeyDown += (s, e) =>
                 {
                     if (e.KeyCode == Keys.Enter) { Choose(); e.Handled = true; }
-                    else if (e.KeyCode == Keys.Escape) { Hide(); e.Handled = true; }
+                    else if (e.KeyCode == Keys.Escape) { Hide(); editor.Focus(); e.Handled = true; }
                 };
                 box.Leave += (s, e) => Hide();
                 editor.Controls.Add(box);
@@ -117,14 +117,13 @@ namespace ActiproSoftware.SyntaxEditor
         {
             var item = box?.SelectedItem as IntelliPromptMemberListItem;
             Hide();
+            editor.Focus();
             if (item != null) editor.SelectedText = item.Text;
         }
 
         public void Hide()
         {
-            if (box == null || !box.Visible) return;
-            box.Visible = false;
-            editor.Focus();
+            if (box != null) box.Visible = false;
         }
     }
 }

@@ -156,29 +156,64 @@ namespace ActiproSoftware.SyntaxEditor
         /// <summary>Sends the document to the printer: recorded in PrintJobs.</summary>
         public void Print(bool showDialog) => PrintJobs.Add(document.Text);
 
-        /// <summary>Shows the document's text, paged, in a print preview window.</summary>
+        /// <summary>Shows the document's text, paged, in a print preview window: the print preview
+        /// dialog where a printer is installed, else the same pages drawn in a plain window.</summary>
         public void PrintPreview()
         {
-            var pd = new PrintDocument { DocumentName = PrintSettings.DocumentTitle };
-            int line = 0;
-            pd.BeginPrint += (s, e) => line = 0;
-            pd.PrintPage += (s, e) =>
+            if (PrinterSettings.InstalledPrinters.Count > 0)
             {
-                var lines = document.Lines;
-                float y = e.MarginBounds.Top, h = Font.GetHeight(e.Graphics);
-                e.Graphics.DrawString(PrintSettings.DocumentTitle, Font, Brushes.Black, e.MarginBounds.Left, y);
-                y += 2 * h;
-                for (; line < lines.Count && y + h <= e.MarginBounds.Bottom; line++, y += h)
+                var pd = new PrintDocument { DocumentName = PrintSettings.DocumentTitle };
+                int line = 0;
+                pd.BeginPrint += (s, e) => line = 0;
+                pd.PrintPage += (s, e) =>
                 {
-                    string text = lines[line].Text.Replace("\t", "    ");
-                    if (PrintSettings.LineNumberMarginVisible) text = (line + 1).ToString().PadLeft(5) + "  " + text;
-                    e.Graphics.DrawString(text, Font, Brushes.Black, e.MarginBounds.Left, y);
+                    line = DrawPage(e.Graphics, e.MarginBounds, line);
+                    e.HasMorePages = line < document.Lines.Count;
+                };
+                var dialog = new PrintPreviewDialog { Document = pd, Text = PrintSettings.DocumentTitle };
+                dialog.FormClosed += (s, e) => { dialog.Dispose(); pd.Dispose(); };
+                dialog.Show(FindForm());
+                return;
+            }
+            // Pages of 850 x 1100 with margins of 100, as on a letter sheet at 100 per inch.
+            var starts = new List<int>();
+            using (var bitmap = new Bitmap(1, 1))
+            using (var g = Graphics.FromImage(bitmap))
+                for (int line = 0; starts.Count == 0 || line < document.Lines.Count; )
+                {
+                    starts.Add(line);
+                    line = DrawPage(g, new Rectangle(100, 100, 650, 900), line);
                 }
-                e.HasMorePages = line < lines.Count;
+            var form = new Form { Text = "Print Preview - " + PrintSettings.DocumentTitle, Size = new Size(920, 700) };
+            var view = new Panel { Dock = DockStyle.Fill, AutoScroll = true, BackColor = Color.Gray, AutoScrollMinSize = new Size(870, starts.Count * 1110 + 10) };
+            view.Paint += (s, e) =>
+            {
+                for (int p = 0; p < starts.Count; p++)
+                {
+                    var page = new Rectangle(10 + view.AutoScrollPosition.X, 10 + p * 1110 + view.AutoScrollPosition.Y, 850, 1100);
+                    if (!page.IntersectsWith(e.ClipRectangle)) continue;
+                    e.Graphics.FillRectangle(Brushes.White, page);
+                    DrawPage(e.Graphics, new Rectangle(page.X + 100, page.Y + 100, 650, 900), starts[p]);
+                }
             };
-            var dialog = new PrintPreviewDialog { Document = pd, Text = PrintSettings.DocumentTitle };
-            dialog.FormClosed += (s, e) => { dialog.Dispose(); pd.Dispose(); };
-            dialog.Show(FindForm());
+            form.Controls.Add(view);
+            form.Show(FindForm());
+        }
+
+        /// <summary>Draws the title and the lines from the given one that fit; returns the next line.</summary>
+        private int DrawPage(Graphics g, Rectangle bounds, int line)
+        {
+            var lines = document.Lines;
+            float h = Font.GetHeight(g), y = bounds.Top;
+            g.DrawString(PrintSettings.DocumentTitle, Font, Brushes.Black, bounds.Left, y);
+            y += 2 * h;
+            for (int first = line; line < lines.Count && (line == first || y + h <= bounds.Bottom); line++, y += h)
+            {
+                string text = lines[line].Text.Replace("\t", "    ");
+                if (PrintSettings.LineNumberMarginVisible) text = (line + 1).ToString().PadLeft(5) + "  " + text;
+                g.DrawString(text, Font, Brushes.Black, bounds.Left, y);
+            }
+            return line;
         }
 
         protected override void OnTextChanged(EventArgs e)
@@ -237,6 +272,13 @@ namespace ActiproSoftware.SyntaxEditor
         protected override void OnKeyPress(KeyPressEventArgs e)
         {
             base.OnKeyPress(e);
+            // Enter starts a new line with CR LF, as the program's files use.
+            if (!e.Handled && !ReadOnly && e.KeyChar == '\r')
+            {
+                SelectedText = "\r\n";
+                ScrollToCaret();
+                e.Handled = true;
+            }
             // Typing a character that ends a word (punctuation or a space) is a trigger.
             if (!e.Handled && !ReadOnly && e.KeyChar >= ' ' && !Document.IsWordChar(e.KeyChar)) pendingTrigger = true;
         }
