@@ -145,7 +145,11 @@ namespace NETXP.Controls.Bars
     public class CommandBarComboItem : CommandBarItem
     {
         readonly ToolStripComboBox combo = new ToolStripComboBox();
-        public CommandBarComboItem() { combo.ComboBox.SelectionChangeCommitted += (s, e) => OnClick(EventArgs.Empty); }
+        public CommandBarComboItem()
+        {
+            GC.SuppressFinalize(combo); // Mono's host finalizer disposes the hosted control off the UI thread
+            combo.ComboBox.SelectionChangeCommitted += (s, e) => OnClick(EventArgs.Empty);
+        }
 
         public ComboBox.ObjectCollection Items => combo.Items;
         public string ComboText { get => combo.Text; set => combo.Text = value; }
@@ -168,7 +172,13 @@ namespace NETXP.Controls.Bars
         public int Width { get => width; set { width = value; OnChanged("Width"); } }
 
         internal override bool ViewFits(ToolStripItem v) => v is ToolStripControlHost h ? h.Control == control : control == null;
-        protected override ToolStripItem CreateView(bool inMenu) => control == null ? new ToolStripLabel() : (ToolStripItem)new ToolStripControlHost(control);
+        protected override ToolStripItem CreateView(bool inMenu)
+        {
+            if (control == null) return new ToolStripLabel();
+            var host = new ToolStripControlHost(control);
+            GC.SuppressFinalize(host); // as for the combo item
+            return host;
+        }
         protected override void UpdateView(ToolStripItem v)
         {
             v.Available = Visible;

@@ -1,5 +1,6 @@
 // Stand-in for NETXP.Controls.Bars CommandBar, CommandBarDock, CommandBarManager and StatusBar (menu bar and toolbars on ToolStrip).
 using System;
+using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
 using System.Linq;
@@ -17,12 +18,13 @@ namespace NETXP.Controls.Bars
     /// <summary>A toolbar, or the menu bar when Style is Menu; its items are drawn once initialisation ends.</summary>
     public class CommandBar : ToolStrip, ISupportInitialize, IItemOwner
     {
-        bool initializing, fullRow, showGripper = true;
+        bool initializing, showGripper = true;
         CommandBarStyle style;
 
         public CommandBar()
         {
             SetStyle(ControlStyles.SupportsTransparentBackColor, true);
+            AutoSize = false;
             Items = new CommandBarItemCollection(this);
         }
 
@@ -30,7 +32,7 @@ namespace NETXP.Controls.Bars
         public CommandBarMargins Margins { get; } = new CommandBarMargins();
         public CommandBarStyle Style { get => style; set { style = value; GripStyle = value == CommandBarStyle.Menu || !showGripper ? ToolStripGripStyle.Hidden : ToolStripGripStyle.Visible; Rebuild(); } }
         public bool ShowGripper { get => showGripper; set { showGripper = value; Style = style; } }
-        public bool FullRow { get => fullRow; set { fullRow = value; AutoSize = !value; } }
+        public bool FullRow { get; set; }
         public int ID { get; set; }
         public int RowNumber { get; set; }
         public int Position { get; set; }
@@ -65,6 +67,7 @@ namespace NETXP.Controls.Bars
     /// <summary>The strip along one edge of the form holding command bars in rows (RowNumber, then left to right).</summary>
     public class CommandBarDock : Panel
     {
+        readonly Dictionary<Control, int> order = new Dictionary<Control, int>(); // left to right as the Designer placed them
         public CommandBarDock() { Dock = DockStyle.Top; }
 
         public CommandBarManager Manager { get; set; }
@@ -73,24 +76,27 @@ namespace NETXP.Controls.Bars
 
         protected override void OnLayout(LayoutEventArgs levent)
         {
-            bool horizontal = Dock != DockStyle.Left && Dock != DockStyle.Right;
-            int y = 0;
+            bool side = Dock == DockStyle.Left || Dock == DockStyle.Right;
+            int room = side ? int.MaxValue : Width, y = 0, widest = 0;
+            foreach (Control c in Controls) if (!order.ContainsKey(c)) order[c] = c.Left;
             foreach (var row in Controls.Cast<Control>().Where(c => c is CommandBar b ? b.Shown : c.Visible)
                          .GroupBy(c => (c as CommandBar)?.RowNumber ?? 0).OrderBy(g => g.Key))
             {
                 int x = 0, h = 0;
-                foreach (var c in row.OrderBy(c => horizontal ? c.Left : c.Top))
+                foreach (var c in row.OrderBy(c => order[c]))
                 {
-                    var size = c is CommandBar b && b.FullRow ? new Size(horizontal ? Width : c.Width, c.PreferredSize.Height) : c.PreferredSize;
-                    if (!horizontal) size = new Size(size.Height, size.Width);
-                    if (x > 0 && x + size.Width > (horizontal ? Width : Height)) { y += h; x = 0; h = 0; }
-                    c.Bounds = horizontal ? new Rectangle(x, y, size.Width, size.Height) : new Rectangle(y, x, size.Height, size.Width);
+                    var size = c.PreferredSize;
+                    if (c is CommandBar b && b.FullRow && !side) size.Width = Width;
+                    if (x > 0 && x + size.Width > room) { y += h; x = 0; h = 0; }
+                    size.Width = Math.Max(Math.Min(size.Width, room - x), 24);
+                    c.Bounds = new Rectangle(new Point(x, y), size);
                     x += size.Width;
                     h = Math.Max(h, size.Height);
+                    widest = Math.Max(widest, x);
                 }
                 y += h;
             }
-            if (horizontal) Height = y; else Width = y;
+            if (side) Width = widest; else Height = y;
         }
     }
 

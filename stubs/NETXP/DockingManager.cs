@@ -100,9 +100,7 @@ namespace NETXP.Controls.Docking
             busy = true;
             try
             {
-                var tabs = (System.Windows.Forms.TabControl)o.Page.Parent;
-                tabs.TabPages.Remove(o.Page);
-                TabStrip.ShowSelected(tabs);
+                TabStrip.Remove((System.Windows.Forms.TabControl)o.Page.Parent, o.Page);
                 o.Control.Visible = false;
                 o.Control.Dock = DockStyle.None;
                 Container?.Controls.Add(o.Control);

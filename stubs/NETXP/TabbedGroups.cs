@@ -21,9 +21,11 @@ namespace NETXP.Controls.Docking
             panel.Controls.Add(b);
         }
 
-        /// <summary>Mono leaves the newly selected page hidden when the selected one is removed.</summary>
-        public static void ShowSelected(System.Windows.Forms.TabControl tc)
+        /// <summary>Removes a page. Focus leaves it first and the next page is shown, which Mono needs.</summary>
+        public static void Remove(System.Windows.Forms.TabControl tc, System.Windows.Forms.TabPage page)
         {
+            if (page.ContainsFocus) tc.Focus();
+            tc.TabPages.Remove(page);
             int i = tc.SelectedIndex;
             if (i < 0 || tc.SelectedTab.Visible) return;
             tc.SelectedIndex = -1;
@@ -92,9 +94,9 @@ namespace NETXP.Controls.Docking
         }
 
         public TabPage Add(TabPage page) { tc.TabPages.Add(page); return page; }
-        public void Remove(TabPage page) { tc.TabPages.Remove(page); TabStrip.ShowSelected(tc); }
-        public void RemoveAt(int index) { tc.TabPages.RemoveAt(index); TabStrip.ShowSelected(tc); }
-        public void Clear() => tc.TabPages.Clear();
+        public void Remove(TabPage page) => TabStrip.Remove(tc, page);
+        public void RemoveAt(int index) => TabStrip.Remove(tc, tc.TabPages[index]);
+        public void Clear() { if (tc.ContainsFocus) tc.Focus(); tc.TabPages.Clear(); }
         public IEnumerator<TabPage> GetEnumerator() { foreach (TabPage p in tc.TabPages) yield return p; }
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
     }
