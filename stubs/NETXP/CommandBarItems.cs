@@ -9,12 +9,7 @@ namespace NETXP.Controls.Bars
 {
     public enum ButtonItemStyle { Normal, MenuPopup }
 
-    public class CommandBarItemChangedEventArgs : EventArgs
-    {
-        public CommandBarItemChangedEventArgs(CommandBarItem item, string property) { Item = item; Property = property; }
-        public CommandBarItem Item { get; }
-        public string Property { get; }
-    }
+    public class CommandBarItemChangedEventArgs : EventArgs { }
 
     internal interface IItemOwner { void Rebuild(); }
 
@@ -46,19 +41,19 @@ namespace NETXP.Controls.Bars
         public event EventHandler Click;
         public event EventHandler<CommandBarItemChangedEventArgs> Changed;
 
-        public string Text { get => text; set { text = value; OnChanged("Text"); } }
-        public Image Image { get => image; set { image = value; OnChanged("Image"); } }
-        public bool Visible { get => visible; set { visible = value; OnChanged("Visible"); } }
-        public bool Enabled { get => enabled; set { enabled = value; OnChanged("Enabled"); } }
+        public string Text { get => text; set { text = value; OnChanged(); } }
+        public Image Image { get => image; set { image = value; OnChanged(); } }
+        public bool Visible { get => visible; set { visible = value; OnChanged(); } }
+        public bool Enabled { get => enabled; set { enabled = value; OnChanged(); } }
         public object Tag { get; set; }
 
         public void PerformClick() => OnClick(EventArgs.Empty);
         protected virtual void OnClick(EventArgs e) => Click?.Invoke(this, e);
 
-        protected void OnChanged(string property)
+        protected void OnChanged()
         {
             if (view != null) UpdateView(view);
-            Changed?.Invoke(this, new CommandBarItemChangedEventArgs(this, property));
+            Changed?.Invoke(this, new CommandBarItemChangedEventArgs());
         }
 
         internal ToolStripItem GetView(bool inMenu)
@@ -93,9 +88,9 @@ namespace NETXP.Controls.Bars
         public CommandBarButtonItem() { Items = new CommandBarItemCollection(this); }
 
         public CommandBarItemCollection Items { get; }
-        public bool Checked { get => isChecked; set { isChecked = value; OnChanged("Checked"); } }
-        public bool ShowText { get => showText; set { showText = value; OnChanged("ShowText"); } }
-        public Shortcut Shortcut { get => shortcut; set { shortcut = value; OnChanged("Shortcut"); } }
+        public bool Checked { get => isChecked; set { isChecked = value; OnChanged(); } }
+        public bool ShowText { get => showText; set { showText = value; OnChanged(); } }
+        public Shortcut Shortcut { get => shortcut; set { shortcut = value; OnChanged(); } }
         public ButtonItemStyle Style { get; set; }
         public bool Infrequent { get; set; }
 
@@ -168,8 +163,8 @@ namespace NETXP.Controls.Bars
     public class CommandBarControlItem : CommandBarItem
     {
         Control control; int width = 100;
-        public Control Control { get => control; set { control = value; OnChanged("Control"); if (View?.Owner is IItemOwner o) o.Rebuild(); } }
-        public int Width { get => width; set { width = value; OnChanged("Width"); } }
+        public Control Control { get => control; set { control = value; OnChanged(); if (View?.Owner is IItemOwner o) o.Rebuild(); } }
+        public int Width { get => width; set { width = value; OnChanged(); } }
 
         internal override bool ViewFits(ToolStripItem v) => v is ToolStripControlHost h ? h.Control == control : control == null;
         protected override ToolStripItem CreateView(bool inMenu)

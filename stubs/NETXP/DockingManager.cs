@@ -16,13 +16,13 @@ namespace NETXP.Controls.Docking
         readonly DockingManager manager;
         internal DockObject(DockingManager manager, Control control) { this.manager = manager; Control = control; }
 
-        public Control Control { get; }
-        public string Title { get; set; }
-        public string FullTitle { get; set; }
-        public Image Icon { get; set; }
-        public bool AllowDocking { get; set; }
+        public string Title { get; internal set; }
         public bool Visible { get; internal set; }
-        public DockStyle Edge { get; set; } = DockStyle.Left;
+        internal Control Control { get; }
+        internal string FullTitle { get; set; }
+        internal Image Icon { get; set; }
+        internal bool AllowDocking { get; set; }
+        internal DockStyle Edge { get; set; } = DockStyle.Left;
         internal System.Windows.Forms.TabPage Page { get; set; }
 
         /// <summary>Makes the pane the front tab of its zone.</summary>
@@ -34,7 +34,6 @@ namespace NETXP.Controls.Docking
         readonly Func<IEnumerable<DockObject>> source;
         internal DockObjectCollection(Func<IEnumerable<DockObject>> source) { this.source = source; }
 
-        public int Count => source().Count();
         public DockObject this[string title] => source().FirstOrDefault(o => o.Title == title);
         public IEnumerator<DockObject> GetEnumerator() => source().GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();

@@ -94,7 +94,7 @@ namespace NETXP.Controls.Docking
         }
 
         public TabPage Add(TabPage page) { tc.TabPages.Add(page); return page; }
-        public void Remove(TabPage page) => TabStrip.Remove(tc, page);
+        internal void Remove(TabPage page) => TabStrip.Remove(tc, page);
         public void RemoveAt(int index) => TabStrip.Remove(tc, tc.TabPages[index]);
         public void Clear() { if (tc.ContainsFocus) tc.Focus(); tc.TabPages.Clear(); }
         public IEnumerator<TabPage> GetEnumerator() { foreach (TabPage p in tc.TabPages) yield return p; }
