@@ -63,7 +63,7 @@ namespace NETXP.Controls.Bars
                 if (view != null && view.Owner != null) view.Owner.Items.Remove(view);
                 view = CreateView(inMenu);
                 viewInMenu = inMenu;
-                view.Click += (s, e) => OnClick(EventArgs.Empty);
+                if (!(view is ToolStripControlHost)) view.Click += (s, e) => OnClick(EventArgs.Empty); // a combo clicks on a pick
             }
             UpdateView(view);
             return view;
