@@ -140,8 +140,8 @@ namespace Pelvatra.PowerTouch
 		#region Click, mouse and menu
 		protected override void OnClick(EventArgs e)
 		{
-			// An inactive button raises no click, whatever the input.
-			if (!m_bActive || m_bDisposed)
+			// An inactive or disabled button raises no click, whatever the input.
+			if (!m_bActive || !Enabled || m_bDisposed)
 			{
 				return;
 			}
