@@ -421,8 +421,8 @@ namespace Pelvatra.PowerTouch
 		}
 
 		/// <summary>
-		/// The background comes from FillTheBackground, which paints every pixel of the face in OnPaint.
-		/// A parent memory DC is kept only for translucent buttons, whose face lets the parent show.
+		/// Nothing to copy: FillTheBackground paints every pixel in OnPaint, the parent's colour included
+		/// outside the rounded XP edge, and TranslucentStyle (which would let the parent show) has no setter.
 		/// </summary>
 		private void DrawParentmemoryDC()
 		{

@@ -303,7 +303,7 @@ namespace support
 					cb.Positions = new float[] { 0f, 0.5f, 1f };
 					br.InterpolationColors = cb;
 				}
-				// A gradient brush wraps at its own edge; extend it by a pixel so the last row/column keeps colour 2.
+				// Flipped tiling keeps GDI+ from wrapping colour 1 into the last row or column.
 				br.WrapMode = WrapMode.TileFlipXY;
 				g.FillRectangle(br, r);
 			}
