@@ -48,6 +48,8 @@ namespace Pelvatra.PowerTouch
 			m_nBevel = 1;
 			m_nTranslucentLevel = 120;
 			m_nMenuButtonWidth = 17;
+			m_uiGracePeriod = 500;
+			m_uiRepeatRate = 100;
 			m_nImageIndex = -1;
 
 			m_nFlatStyle = PowerButtonEnum.asdFlatStyle.XPStyle;
@@ -113,6 +115,10 @@ namespace Pelvatra.PowerTouch
 						m_cmDropMenu.Dispose();
 					}
 				}
+			}
+			if (disposing && IsHandleCreated)
+			{
+				Module.KillTimer(Handle.ToInt32(), 1);
 			}
 			base.Dispose(disposing);
 			_String*[] strings = { m_strTooltipText, m_strClickSoundFile, m_strMouseInSoundFile, m_strHyperlinkAddress,
@@ -208,6 +214,8 @@ namespace Pelvatra.PowerTouch
 			m_bMouseIn = true;
 			Capture = true;
 			DrawTheButton(true);
+			m_uiTimeElapsed = 0;
+			Module.SetTimer(Handle.ToInt32(), 1, m_uiRepeatRate);
 		}
 
 		protected override void OnMouseMove(MouseEventArgs e)
@@ -260,6 +268,7 @@ namespace Pelvatra.PowerTouch
 			m_bMouseButtonDown = false;
 			m_bMousePressed = false;
 			Capture = false;
+			Module.KillTimer(Handle.ToInt32(), 1);
 
 			if (bClick && m_bToggleButton)
 			{
@@ -288,11 +297,13 @@ namespace Pelvatra.PowerTouch
 		}
 
 		/// <summary>
-		/// Raises WhileMouseDown on each timer tick while the left button holds the button pressed.
+		/// The timer set on mouse down ticks every RepeatRate ms: once the grace period has passed,
+		/// each tick raises WhileMouseDown while the left button holds the button pressed.
 		/// </summary>
 		private void OnTimer(ref Message msg)
 		{
-			if (m_bMouseButtonDown && m_bMousePressed)
+			m_uiTimeElapsed += m_uiRepeatRate;
+			if (m_uiTimeElapsed >= m_uiGracePeriod && m_bMouseButtonDown && m_bMousePressed)
 			{
 				raise_WhileMouseDown(this);
 			}

@@ -256,6 +256,30 @@ namespace support
 			return m.Result.ToInt32();
 		}
 
+		static readonly Dictionary<long, Timer> timers = new Dictionary<long, Timer>();
+
+		/// <summary>Sends WM_TIMER (wParam nIDEvent) to the window every uElapse ms until KillTimer.</summary>
+		public static uint SetTimer(int hWnd, uint nIDEvent, uint uElapse)
+		{
+			KillTimer(hWnd, nIDEvent);
+			Timer t = new Timer();
+			t.Interval = Math.Max(1, (int)uElapse);
+			t.Tick += delegate { SendMessageW(hWnd, 0x0113, (int)nIDEvent, 0); };
+			timers[((long)hWnd << 32) | nIDEvent] = t;
+			t.Start();
+			return nIDEvent;
+		}
+
+		public static int KillTimer(int hWnd, uint nIDEvent)
+		{
+			Timer t;
+			long key = ((long)hWnd << 32) | nIDEvent;
+			if (!timers.TryGetValue(key, out t)) return 0;
+			t.Dispose();
+			timers.Remove(key);
+			return 1;
+		}
+
 		/// <summary>Sound device stand-in: keeps what it was given and plays nothing.</summary>
 		public static int PlaySoundW(ushort* pszSound, int hmod, uint fdwSound)
 		{

@@ -204,6 +204,26 @@ namespace Pelvatra.PowerTouch.Tests
 		}
 
 		[Fact]
+		public void HeldButtonRaisesWhileMouseDownAfterGracePeriodUntilReleased()
+		{
+			PowerButton btn = Add("Hold");
+			int ticks = 0;
+			btn.WhileMouseDown += s => ticks++;
+			Show();
+			Send(btn, WM_LBUTTONDOWN, 1, 10, 10);
+			DateTime start = DateTime.Now;
+			while (DateTime.Now - start < TimeSpan.FromMilliseconds(300)) Application.DoEvents();
+			Assert.Equal(0, ticks);
+			while (DateTime.Now - start < TimeSpan.FromMilliseconds(1000)) Application.DoEvents();
+			Assert.True(ticks >= 2, ticks.ToString());
+			Send(btn, WM_LBUTTONUP, 0, 10, 10);
+			int held = ticks;
+			start = DateTime.Now;
+			while (DateTime.Now - start < TimeSpan.FromMilliseconds(300)) Application.DoEvents();
+			Assert.Equal(held, ticks);
+		}
+
+		[Fact]
 		public void MenuPartDropsMenuOfItemsAndChoosingRaisesItsClick()
 		{
 			PowerButton btn = Add("Menu");
