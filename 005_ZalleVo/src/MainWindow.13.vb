@@ -205,7 +205,7 @@ Partial Public Class MainWindow
 
         ' Text already on the system clipboard is mirrored into hcProClipboard, and only written
         ' when it differs.
-        dragDropDoc = Clipboard.GetDataObject
+        dragDropDoc = If(Clipboard.GetDataObject, New DataObject)
         With dragDropDoc
             If .GetDataPresent(DataFormats.Text) = True Then
                 If staticMain.MainWindow1.hcProClipboard.Text <> .GetData(DataFormats.Text) Then

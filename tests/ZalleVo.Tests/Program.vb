@@ -1,0 +1,151 @@
+Imports System.ComponentModel
+Imports System.Threading
+Imports ZalleVo
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: TestCollectionOrderer("ZalleVo.Tests.ByName", "ZalleVo.Tests")>
+
+''' <summary>
+''' A LicenseContext that holds a saved key for every type: the tests' own call installs it, so the
+''' tests begin behind the licence checks of the licensed controls.
+''' </summary>
+Public Class KeyContext
+    Inherits LicenseContext
+    Public Overrides Function GetSavedLicenseKey(ByVal type As Type, ByVal resourceAssembly As Reflection.Assembly) As String
+        Return "test key for " & type.FullName
+    End Function
+End Class
+
+''' <summary>Runs the test collections in the order of their names, so "Z Exit" runs last.</summary>
+Public Class ByName
+    Implements ITestCollectionOrderer
+    Public Function OrderTestCollections(ByVal testCollections As IEnumerable(Of Abstractions.ITestCollection)) As IEnumerable(Of Abstractions.ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return testCollections.OrderBy(Function(c) c.DisplayName)
+    End Function
+End Class
+
+''' <summary>
+''' Starts ZalleVo once for the whole test run, the way its users do: staticMain.Main on a thread
+''' of its own, with the program's data laid beside it (Application.StartupPath, which under the
+''' test host is the host's folder; what is laid there is removed when the run ends).
+''' </summary>
+Public Module Program
+    Private ReadOnly dataNames As String() = {"syntax", "help", "symbols", "templates", "colors", "tools", "EditorStrands", "tagdefinitions", "resources", "temp", "projects", "tasks", "snippets", "dictionaries", "defaultUI.xml", "zenvaro.config", "UI.xml", "application.ver"}
+    Private started As Boolean
+    Public Window As MainWindow
+    Private mainError As String
+
+    Public ReadOnly Property StartupPath As String
+        Get
+            Return Application.StartupPath
+        End Get
+    End Property
+
+    Public Sub Start()
+        If started Then Return
+        started = True
+        LicenseManager.CurrentContext = New KeyContext()
+        LayOutData()
+        Dim ready As New ManualResetEvent(False)
+        Dim t As New Thread(Sub()
+                                Window = staticMain.MainWindow1
+                                ready.Set()
+                                Try
+                                    staticMain.Main()
+                                Catch ex As Exception
+                                    mainError = ex.ToString()
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        ready.WaitOne()
+        WaitFor(Function() Window.IsHandleCreated AndAlso UI(Function() Window.loading Is Nothing OrElse Not CBool(Window.loading)))
+    End Sub
+
+    ''' <summary>Runs f on the program's thread and gives its result.</summary>
+    Public Function UI(Of T)(ByVal f As Func(Of T)) As T
+        Return CType(Window.Invoke(f), T)
+    End Function
+
+    Public Sub UI(ByVal a As Action)
+        Window.Invoke(a)
+    End Sub
+
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 60)
+        Dim deadline = Date.Now.AddSeconds(seconds)
+        Do Until condition()
+            If Date.Now > deadline Then
+                Dim names = ""
+                Try
+                    names = UI(Function() String.Join(" | ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Text & " modal=" & f.Modal.ToString & " " & f.GetType().Name & " visible=" & f.Visible.ToString)))
+                Catch ex As Exception
+                    names = ex.ToString()
+                End Try
+                Throw New TimeoutException("condition not met; forms: " & names & "; " & mainError)
+            End If
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>Answers the next modal dialog the program shows (every one, with always) by clicking its button with this text.</summary>
+    Public Sub Answer(ByVal buttonText As String, Optional ByVal always As Boolean = False)
+        UI(Sub()
+               Dim t As New Windows.Forms.Timer With {.Interval = 100}
+               AddHandler t.Tick, Sub()
+                                      For Each f As Form In Application.OpenForms
+                                          If f.Modal Then
+                                              Dim b = FindButton(f, buttonText)
+                                              If b IsNot Nothing Then t.Enabled = always : b.PerformClick() : Return
+                                          End If
+                                      Next
+                                  End Sub
+               t.Start()
+           End Sub)
+    End Sub
+
+    Private Function FindButton(ByVal c As Control, ByVal text As String) As Button
+        For Each child As Control In c.Controls
+            If TypeOf child Is Button AndAlso child.Text.Replace("&", "") = text Then Return CType(child, Button)
+            Dim b = FindButton(child, text)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub LayOutData()
+        Dim source = AppDomain.CurrentDomain.BaseDirectory
+        Dim laid As New List(Of String)
+        For Each name In dataNames
+            Dim target = Path.Combine(StartupPath, name)
+            If Directory.Exists(target) OrElse File.Exists(target) Then Continue For
+            laid.Add(target)
+            If Directory.Exists(Path.Combine(source, name)) Then
+                CopyFolder(Path.Combine(source, name), target)
+            ElseIf File.Exists(Path.Combine(source, name)) Then
+                File.Copy(Path.Combine(source, name), target)
+            ElseIf Not name.Contains(".") Then
+                Directory.CreateDirectory(target)
+            End If
+        Next
+        Directory.CreateDirectory(Path.Combine(StartupPath, "projects", "buffer"))
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                            For Each p In laid
+                                                                Try
+                                                                    If Directory.Exists(p) Then Directory.Delete(p, True) Else File.Delete(p)
+                                                                Catch
+                                                                End Try
+                                                            Next
+                                                        End Sub
+    End Sub
+
+    Private Sub CopyFolder(ByVal source As String, ByVal target As String)
+        Directory.CreateDirectory(target)
+        For Each f In Directory.GetFiles(source)
+            File.Copy(f, Path.Combine(target, Path.GetFileName(f)))
+        Next
+        For Each d In Directory.GetDirectories(source)
+            CopyFolder(d, Path.Combine(target, Path.GetFileName(d)))
+        Next
+    End Sub
+End Module
