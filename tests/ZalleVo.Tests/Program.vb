@@ -115,10 +115,23 @@ Public Module Program
 
     Private Sub LayOutData()
         Dim source = AppDomain.CurrentDomain.BaseDirectory
+        ' One test run at a time lays its data there: a lock file made with CreateNew, left by a run
+        ' that died only when it is older than twenty minutes.
+        Dim lockPath = Path.Combine(StartupPath, "zallevo-tests.lock")
+        Do
+            Try
+                File.Open(lockPath, FileMode.CreateNew).Close()
+                Exit Do
+            Catch ex As IOException
+                If File.GetLastWriteTime(lockPath) < Date.Now.AddMinutes(-20) Then File.Delete(lockPath)
+                Thread.Sleep(500)
+            End Try
+        Loop
         Dim laid As New List(Of String)
         For Each name In dataNames
             Dim target = Path.Combine(StartupPath, name)
-            If Directory.Exists(target) OrElse File.Exists(target) Then Continue For
+            If Directory.Exists(target) Then Directory.Delete(target, True)
+            If File.Exists(target) Then File.Delete(target)
             laid.Add(target)
             If Directory.Exists(Path.Combine(source, name)) Then
                 CopyFolder(Path.Combine(source, name), target)
@@ -136,6 +149,7 @@ Public Module Program
                                                                 Catch
                                                                 End Try
                                                             Next
+                                                            File.Delete(lockPath)
                                                         End Sub
     End Sub
 
