@@ -64,7 +64,7 @@ namespace ActiproSoftware.SyntaxEditor
         public void LoadLanguageFromXml(string path, int encryptionKey)
         {
             var xml = new XmlDocument();
-            xml.Load(path);
+            using (var stream = File.OpenRead(path)) xml.Load(stream);
             string key = xml.DocumentElement.GetAttribute("Key");
             if (key == "") throw new XmlException("The language definition " + path + " has no Key attribute.");
             Language = new SyntaxLanguage(key);
