@@ -101,7 +101,7 @@ Partial Public Class docWindow
             thisToken = Me.codeWindow2.Document.Tokens(i)
             ' Stop at the end-of-document token so it is never checked as a word.
             If thisToken.key = "EndOfDocumentToken" Then Exit For
-            Dim thisTokenStream As ActiproSoftware.SyntaxEditor.TokenStream = Me.codeWindow2.Document.GetTokenStream(Me.codeWindow2.Document.Tokens.IndexOf(i))
+            Dim thisTokenStream As ActiproSoftware.SyntaxEditor.TokenStream = Me.codeWindow2.Document.GetTokenStream(i)
             Dim thislocalToken As ActiproSoftware.SyntaxEditor.Token
             thislocalToken = thisTokenStream.Read
             thisToken = Me.codeWindow2.Document.GetTokenText(thislocalToken)
