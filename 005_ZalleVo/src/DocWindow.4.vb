@@ -56,7 +56,7 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
                 Dim savedFileName As String = SaveFileDialog.FileName
                 Me.Tag = savedFileName            ' the new filename is considered the document tag and we give it this tag
                 ' With no backslash, InStrRev gives 0, so the whole string is kept.
-                Dim thisFileName = Mid(savedFileName, InStrRev(savedFileName, "\") + 1)
+                Dim thisFileName = Mid(savedFileName, InStrRev(Replace(savedFileName, "/", "\"), "\") + 1)
                 ' The tab is looked up by its current title, so this must run before Me.Text is
                 ' changed on the next line.
                 MainWindow1.TabbedGroups1.ActiveNode.TabPages.Item(Me.Text).Title = thisFileName
@@ -161,7 +161,7 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
             Else
                 Dim savedFileName As String = SaveFileDialog.FileName
                 Me.Tag = savedFileName            ' the new filename is considered the document tag and we give it this tag
-                Dim thisFileName = Mid(savedFileName, InStrRev(savedFileName, "\") + 1)
+                Dim thisFileName = Mid(savedFileName, InStrRev(Replace(savedFileName, "/", "\"), "\") + 1)
                 MainWindow1.TabbedGroups1.ActiveNode.TabPages.Item(Me.Text).Title = thisFileName
                 Me.Text = thisFileName       ' change the window title
                 If savedFileName <> "" Then
@@ -291,7 +291,7 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
             newReader = Nothing
 
             ' alter the caption
-            Me.Text = Mid(filename, InStrRev(filename, "\") + 1)
+            Me.Text = Mid(filename, InStrRev(Replace(filename, "/", "\"), "\") + 1)
             Me.Tag = filename
             MainWindow1.stbStatusBar.Panels(2).Text = Me.Tag
 

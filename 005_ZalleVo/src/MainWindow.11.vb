@@ -261,20 +261,14 @@ Partial Public Class MainWindow
 
         Try
             Dim win = getCurrentDocumentWindow()
-            ' A trailing "*" means unsaved changes. Answering Yes only saves, and the tab stays
-            ' open. Answering No closes without saving.
+            ' A trailing "*" means unsaved changes. Answering Yes saves, then closes. Answering No
+            ' closes without saving.
             If Mid(win.Text, Len(win.Text), 1) = "*" Then
                 Dim doSave = MsgBox(win.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNo, "ZenvaRo Pro")
 
                 If doSave = vbYes Then
                     win.saveDocument("Save")
                 End If
-
-                If doSave = vbNo Then
-                    CloseDocument(TabbedGroups1, win)
-                End If
-
-                Exit Sub
             End If
 
             CloseDocument(TabbedGroups1, win)

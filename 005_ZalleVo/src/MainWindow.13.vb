@@ -50,8 +50,8 @@ Partial Public Class MainWindow
     End Sub
 
     ''' <summary>
-    ''' Only a YesNo prompt is shown here. Yes saves the document but does not call CloseDocument;
-    ''' only No, or an unmodified document, closes it.
+    ''' Only a YesNo prompt is shown here. Yes saves the document, then closes it; No closes it
+    ''' unsaved.
     ''' </summary>
     Private Sub ctsCloseDocument_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctsCloseDocument.Click
         Try
@@ -61,13 +61,8 @@ Partial Public Class MainWindow
                 If Msg = vbYes Then
                     currentParent.saveDocument("Save")
                 End If
-
-                If Msg = vbNo Then
-                    CloseDocument(Me.TabbedGroups1, currentParent)
-                End If
-            Else
-                CloseDocument(Me.TabbedGroups1, currentParent)
             End If
+            CloseDocument(Me.TabbedGroups1, currentParent)
 
         Catch
         End Try

@@ -190,7 +190,7 @@ Partial Public Class docWindow
                 ' The temp copy is always named ~TMPFile.htm, so saveTempFile turns ASP and PHP
                 ' delimiters into HTML comments for the preview.
                 If Not Mid(baseUrl.Text, 1, 4) = "http" Then
-                    tmpFilename = ("" & Mid(thisFile, 1, InStrRev(thisFile, "\")) & "~TMPFile.htm")
+                    tmpFilename = ("" & Mid(thisFile, 1, InStrRev(Replace(thisFile, "/", "\"), "\")) & "~TMPFile.htm")
                     Try
                         ' Kill fails when no earlier temp copy exists; the error is swallowed so
                         ' the save still happens.
@@ -205,7 +205,7 @@ Partial Public Class docWindow
                 Else
                     tmpFilename = "~tmpFile"
                     Dim tmpdat, tmpdir
-                    tmpdir = Mid(thisFile, 1, InStrRev(thisFile, "\"))
+                    tmpdir = Mid(thisFile, 1, InStrRev(Replace(thisFile, "/", "\"), "\"))
                     tmpdat = Mid(thisFile, InStrRev(thisFile, "."))
                     tmpFilename = tmpFilename & tmpdat
                     tmpFilename = tmpdir & tmpFilename

@@ -21,10 +21,11 @@ namespace NETXP.Controls.Docking
             panel.Controls.Add(b);
         }
 
-        /// <summary>Removes a page. Focus leaves it first and the next page is shown, which Mono needs.</summary>
+        /// <summary>Removes a page. Focus (and the form's active control) leaves it first and the next page is shown, which Mono needs.</summary>
         public static void Remove(System.Windows.Forms.TabControl tc, System.Windows.Forms.TabPage page)
         {
             if (page.ContainsFocus) tc.Focus();
+            if (tc.GetContainerControl() is ContainerControl cc && cc.ActiveControl != null && page.Contains(cc.ActiveControl)) cc.ActiveControl = tc;
             tc.TabPages.Remove(page);
             int i = tc.SelectedIndex;
             if (i < 0 || tc.SelectedTab.Visible) return;
