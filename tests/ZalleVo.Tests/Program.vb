@@ -115,15 +115,21 @@ Public Module Program
 
     Private Sub LayOutData()
         Dim source = AppDomain.CurrentDomain.BaseDirectory
-        ' One test run at a time lays its data there: a lock file made with CreateNew, left by a run
-        ' that died only when it is older than twenty minutes.
+        ' One test run at a time lays its data there: a lock file made with CreateNew holds the
+        ' run's process id, and one whose process has gone is taken over.
         Dim lockPath = Path.Combine(StartupPath, "zallevo-tests.lock")
         Do
             Try
-                File.Open(lockPath, FileMode.CreateNew).Close()
+                Using w As New StreamWriter(New FileStream(lockPath, FileMode.CreateNew))
+                    w.Write(Process.GetCurrentProcess().Id)
+                End Using
                 Exit Do
             Catch ex As IOException
-                If File.GetLastWriteTime(lockPath) < Date.Now.AddMinutes(-20) Then File.Delete(lockPath)
+                Try
+                    Process.GetProcessById(CInt(File.ReadAllText(lockPath)))
+                Catch gone As Exception
+                    File.Delete(lockPath)
+                End Try
                 Thread.Sleep(500)
             End Try
         Loop
