@@ -235,7 +235,7 @@ Partial Public Class MainWindow
     ''' </summary>
     Private Sub ProcessCommandLine(ByVal commandLine As String)
         commandLine = Trim(commandLine)
-        commandLine = Replace(commandLine, """" + Application.StartupPath + "\ZenvaRo Pro.exe" + """", "")
+        commandLine = Replace(commandLine, """" + Application.ExecutablePath + """", "")
 
         If commandLine <> "" Then
             Dim Arguments As Object = Split(Trim(commandLine), """ """)

@@ -188,6 +188,8 @@ Partial Public Class MainWindow
                 End If
             End If
 
+            ' Each menu entry keeps its document's project, which addRecent and OpenRecentFiles read.
+            mnuOpenRecentDocument.Items(a - 1).Tag = Mid(recentFullName, InStr(recentFullName, "|") + 1)
             a = a + 1
         Loop
         If noRecent = True Then
@@ -344,7 +346,7 @@ Partial Public Class MainWindow
 
                     Next j
                 Else
-                    fullTitle = Mid(filename, InStrRev(filename, "\") + 1)
+                    fullTitle = Mid(filename, InStrRev(Replace(filename, "/", "\"), "\") + 1)
                 End If
                 ' The title is chosen before this check, but a missing file adds no tab and
                 ' changes nothing.
