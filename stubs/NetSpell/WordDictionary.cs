@@ -18,13 +18,13 @@ namespace NetSpell.SpellChecker.Dictionary
         public WordDictionary() { }
         public WordDictionary(IContainer container) { container?.Add(this); }
 
-        // A relative folder is taken from the program's folder; the files are taken from the folder unless rooted.
+        // A relative folder is taken from the program's folder (Application.StartupPath); the files are taken from the folder unless rooted.
         public string DictionaryFolder { get => folder; set { folder = value; words = null; } }
         public string DictionaryFile { get => file; set { file = value; words = null; } }
         public string UserFile { get => userFile; set { userFile = value; words = null; } }
         public bool EnableUserFile { get => enableUserFile; set { enableUserFile = value; words = null; } }
 
-        string PathOf(string name) => Path.Combine(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, folder ?? ""), name);
+        string PathOf(string name) => Path.Combine(Path.Combine(System.Windows.Forms.Application.StartupPath, folder ?? ""), name);
 
         internal WordList Words
         {
