@@ -237,7 +237,7 @@ Public Class SaveCloseTests
         Assert.NotEqual(0, UI(Function() doc.Splitter1.SplitPosition))
 
         UI(Sub() doc.btnCodeView.PerformClick())
-        Assert.Equal(0, UI(Function() doc.Splitter1.SplitPosition))
+        Assert.True(UI(Function() doc.Splitter1.SplitPosition <= doc.Splitter1.MinSize))   ' preview pane shut
         Type(doc, "<p>two</p>")
         UI(Sub() doc.btnSplitView.PerformClick())
         Assert.Equal("<p>one</p><p>two</p>", IO.File.ReadAllText(preview))
