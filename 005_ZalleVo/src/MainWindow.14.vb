@@ -110,9 +110,9 @@ Partial Public Class MainWindow
     Private Sub CommandBarManager1_LoadedLayout(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommandBarManager1.LoadedLayout
         Dim commandLine As Object = Trim(System.Environment.CommandLine)
         Dim arguments As Object = commandLine
-        ' Removes the quoted full path of the program, then the bare program name, so only the
+        ' Removes the full path of the program, quoted or not, then the bare program name, so only the
         ' file arguments remain.
-        arguments = Replace(arguments, """" & Application.ExecutablePath & """", "")
+        arguments = Replace(Replace(arguments, """" & Application.ExecutablePath & """", ""), Application.ExecutablePath, "")
         arguments = Replace(arguments, "ZenvaRo Pro.exe", "")
 
         If arguments <> "" Then
