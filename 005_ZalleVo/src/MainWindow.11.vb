@@ -38,7 +38,7 @@ Partial Public Class MainWindow
         ' "...\Snippets\HTML\Table.snp" gives "Table.snp" and then "Table".
         tmp = Mid(selectedSnippet, InStrRev(selectedSnippet, "\") + 1)
         tmp = Mid(tmp, 1, Len(tmp) - 4)
-        snippetsEditor1.btnSnippetName.Text = tmp
+        snippetsEditor1.btnSnippetName.ComboText = tmp
 
         ' The category is the parent folder's name. Removing "Table.snp" leaves
         ' "...\Snippets\HTML\", the trailing backslash is dropped, and the text after the last
@@ -46,7 +46,7 @@ Partial Public Class MainWindow
         tmp2 = Replace(selectedSnippet, tmp & ".snp", "")
         tmp2 = Mid(tmp2, 1, Len(tmp2) - 1)
         tmp2 = Mid(tmp2, InStrRev(tmp2, "\") + 1)
-        snippetsEditor1.btnCategory.Text = tmp2
+        snippetsEditor1.btnCategory.ComboText = tmp2
 
         Dim readStream As StreamReader
         Try
@@ -74,8 +74,8 @@ Partial Public Class MainWindow
 
     Private Sub btnNewSnippet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewSnippet.Click
 
-        snippetsEditor1.btnSnippetName.Text = "New Snippet"
-        snippetsEditor1.btnCategory.Text = "New Category"
+        snippetsEditor1.btnSnippetName.ComboText = "New Snippet"
+        snippetsEditor1.btnCategory.ComboText = "New Category"
         snippetsEditor1.snippetCode.Document.Text = ""
         snippetsEditor1.Show()
 

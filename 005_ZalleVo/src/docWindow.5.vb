@@ -125,8 +125,8 @@ Partial Public Class docWindow
             If Trim(tmp) Like ".*" Or Trim(tmp) Like "*[! ]:" Then
                 Try
                     Dim labelAdd = MainWindow1.LabelsList.Items.Add(tmp, 0)
-                    ' Text and Tag here belong to this window, not to the scanned line.
-                    labelAdd.SubItems.Add(Text)
+                    ' The second column holds the line number that a double-click jumps to.
+                    labelAdd.SubItems.Add(a)
                     labelAdd.SubItems.Add(Tag)
                 Catch
                 End Try

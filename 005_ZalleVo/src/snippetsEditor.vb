@@ -50,7 +50,7 @@ Public Class snippetsEditor
             sr.Write(snippetCode.Document.Text)
             sr.Close()
             sr = Nothing
-            MainWindow1.snippetsTree.Refresh()
+            MainWindow1.snippetsTree.UpdateFolderTree()
             ' Rebuilds the category list from the folder nodes under the tree's first node, so a
             ' newly created category shows up.
             btnCategory.Items.Clear()
