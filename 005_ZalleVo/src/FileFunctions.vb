@@ -253,6 +253,7 @@ Module FileFunctions
                 End If
                 preferences1.sourceFlow_indentList.Items.Add(thisLine)
             Loop
+            rdr1.Close()
         End If
 
         ' Setup Outdent Listing
@@ -266,6 +267,7 @@ Module FileFunctions
                 End If
                 preferences1.sourceFlow_outdentList.Items.Add(thisLine)
             Loop
+            rdr1.Close()
         End If
 
         ' Locate Help Languages...

@@ -21,7 +21,7 @@ Partial Public Class preferences
 
         ' The null-to-empty guard applies only to new items; the update path above stores pid as
         ' given.
-        If pid = Nothing Then pid = ""
+        If pid Is Nothing Then pid = ""
         preference.SubItems.Add(pid)
 
     End Function
