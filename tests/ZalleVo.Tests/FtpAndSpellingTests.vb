@@ -96,7 +96,8 @@ Public Class FtpTests
         Dim browser As ftpBrowser = Nothing
         WaitFor(Function() UI(Function()
                                   browser = Application.OpenForms.OfType(Of ftpBrowser)().FirstOrDefault()
-                                  Return browser IsNot Nothing AndAlso browser.Modal AndAlso browser.transfered.Text <> "Connecting"
+                                  ' Load has ended once the folders are listed, or an error message is shown.
+                                  Return browser IsNot Nothing AndAlso (browser.filelist.Items.Count > 0 OrElse browser.transfered.Text <> "/" AndAlso browser.transfered.Text <> "Connecting")
                               End Function))
         Return browser
     End Function
