@@ -192,16 +192,15 @@ Public Class SaveCloseTests
         Assert.True(IsOpen(a) AndAlso IsOpen(b))
 
         UI(Sub() Window.TabbedGroups1.ActiveNode.TabControl.SelectedIndex = 0)
-        Dim answers As New List(Of String)
+        ' Each document is brought to the front as it is asked about: Yes for a, No for the others.
+        Dim t As Windows.Forms.Timer = Nothing
         UI(Sub()
-               Dim t As New Windows.Forms.Timer With {.Interval = 100}
+               t = New Windows.Forms.Timer With {.Interval = 100}
                AddHandler t.Tick, Sub()
                                       For Each f As Form In Application.OpenForms
                                           If f.Modal AndAlso f.Controls.OfType(Of Button).Any(Function(x) x.Text.Replace("&", "") = "No") Then
-                                              answers.Add(f.Controls.OfType(Of Label).Select(Function(l) l.Text).FirstOrDefault())
-                                              Dim yes = answers.Count = 1
+                                              Dim yes = Window.TabbedGroups1.ActiveNode.TabControl.SelectedTab.Control Is a
                                               f.Controls.OfType(Of Button).First(Function(x) x.Text.Replace("&", "") = If(yes, "Yes", "No")).PerformClick()
-                                              If Not yes Then t.Stop()
                                               Return
                                           End If
                                       Next
@@ -209,6 +208,7 @@ Public Class SaveCloseTests
                t.Start()
            End Sub)
         UI(Sub() Window.ctsCloseAllDocs.PerformClick())
+        UI(Sub() t.Stop())
         Assert.Equal(0, UI(Function() Window.TabbedGroups1.ActiveNode.TabPages.Count))
         Assert.Equal("a1", IO.File.ReadAllText(Path.Combine(folder, "a.htm")))
         Assert.Equal("b", IO.File.ReadAllText(Path.Combine(folder, "b.htm")))
