@@ -113,16 +113,20 @@ Public Class FtpTests
     <Fact>
     Public Sub Ftp_browser_lists_folders_enters_one_and_writes_the_chosen_path_into_the_project_editor()
         Dim browser = OpenBrowser("secret", ftp.Port)
-        Assert.Equal({"logs", "www"}, Folders(browser))
-        UI(Sub()
-               browser.filelist.Items(1).Selected = True
-               browser.filelist.GetType().GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(browser.filelist, {EventArgs.Empty})
-           End Sub)
-        Assert.Equal({"../", "img"}, Folders(browser))
-        UI(Sub() browser.filelist.Items(1).Selected = True)
-        Assert.Equal("/www/img", UI(Function() browser.transfered.Text))
-        UI(Sub() Click(browser.PowerButton1))
-        Assert.Equal("/www/img", UI(Function() projectEditor1.ftpRemotePath.Text))
+        Try
+            Assert.Equal({"logs", "www"}, Folders(browser))
+            UI(Sub()
+                   browser.filelist.Items(1).Selected = True
+                   browser.filelist.GetType().GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(browser.filelist, {EventArgs.Empty})
+               End Sub)
+            Assert.Equal({"../", "img"}, Folders(browser))
+            UI(Sub() browser.filelist.Items(1).Selected = True)
+            Assert.Equal("/www/img", UI(Function() browser.transfered.Text))
+            UI(Sub() Click(browser.PowerButton1))
+            Assert.Equal("/www/img", UI(Function() projectEditor1.ftpRemotePath.Text))
+        Finally
+            UI(Sub() If Not browser.IsDisposed Then browser.Close())
+        End Try
     End Sub
 
     <Fact>
