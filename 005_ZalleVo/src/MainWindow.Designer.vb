@@ -839,6 +839,7 @@ Partial Public Class MainWindow
         'btnFormPassword
         '
         Me.btnFormPassword.Image = CType(resources.GetObject("btnFormPassword.Image"), System.Drawing.Image)
+        Me.btnFormPassword.Tag = "passwordTag"
         Me.btnFormPassword.Text = "Password"
         '
         'btnFormTextArea

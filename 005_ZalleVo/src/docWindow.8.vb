@@ -98,22 +98,20 @@ Partial Public Class docWindow
 
     Private Sub ctxCut_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles ctxCut.Click
-        ' SendKeys goes to the focused control, so the editor must take focus first or the
-        ' keystroke lands elsewhere.
         Me.codeWindow2.Focus()
-        SendKeys.Send("^x")
+        Me.codeWindow2.Cut()
     End Sub
 
     Private Sub ctxPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles ctxPaste.Click
         Me.codeWindow2.Focus()
-        SendKeys.Send("^v")
+        Me.codeWindow2.Paste()
     End Sub
 
     Private Sub ctxCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles ctxCopy.Click
         Me.codeWindow2.Focus()
-        SendKeys.Send("^c")
+        Me.codeWindow2.Copy()
     End Sub
 
     Private Sub removeFromDictionary_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
