@@ -91,7 +91,7 @@ namespace DevPower.Net
         // A remote path that ends in "/" (or is empty) names the folder: the file keeps its local name.
         public void PutFile(string localFile, string remoteFile)
         {
-            if (remoteFile == "" || remoteFile.EndsWith("/"))
+            if (string.IsNullOrEmpty(remoteFile) || remoteFile.EndsWith("/"))
                 remoteFile += localFile.Substring(localFile.LastIndexOfAny(new[] { '/', '\\' }) + 1);
             string folder = remoteFile.Substring(0, remoteFile.LastIndexOf('/') + 1);
             if (AlwaysIncludeFolders && folder.Length > 1 && !Client.DirectoryExists(folder))
