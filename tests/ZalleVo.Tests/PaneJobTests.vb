@@ -236,15 +236,38 @@ Public Class PaneJobTests
                AddHandler t.Tick, Sub()
                                       For Each f As Form In Application.OpenForms
                                           If f.Modal Then
+                                              dump = String.Join(";", Controls(f).Select(Function(c) c.GetType().Name & ":" & c.Text & ":" & If(TypeOf c Is ComboBox, CType(c, ComboBox).DropDownStyle.ToString(), "")))
                                               Dim box = Controls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                               Dim b = Controls(f).OfType(Of Button).FirstOrDefault(Function(c) c.Text.Replace("&", "") = button)
-                                              If box IsNot Nothing AndAlso b IsNot Nothing Then t.Enabled = False : box.Text = file : b.PerformClick() : Return
+                                              If box IsNot Nothing AndAlso b IsNot Nothing Then t.Enabled = False : box.Text = Path.GetFileName(file) : b.PerformClick() : Return
                                           End If
                                       Next
                                   End Sub
                t.Start()
            End Sub)
     End Sub
+
+    Private Shared dump As String
+
+    ''' <summary>Runs a step that shows a modal dialog without waiting on it, then waits until the dialog is answered.</summary>
+    Private Shared Sub Modal(ByVal a As Action, ByVal done As Func(Of Boolean))
+        dump = ""
+        UI(Sub() Window.BeginInvoke(a))
+        Try
+            WaitFor(Function() dump <> "", 20)
+            WaitFor(done, 20)
+        Catch ex As TimeoutException
+            Throw New TimeoutException(dump & UI(Function() String.Join("|", Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).SelectMany(Function(f) Controls(f)).Select(Function(c) c.Text))), ex)
+        End Try
+    End Sub
+
+    Private Shared Function Lines(ByVal file As String) As Integer
+        Try
+            Return IO.File.ReadAllLines(file).Length
+        Catch
+            Return 0
+        End Try
+    End Function
 
     Private Shared Function Controls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Controls(x)))
@@ -259,7 +282,7 @@ Public Class PaneJobTests
         Return String.Format("#{0:X2}{1:X2}{2:X2}", c.R, c.G, c.B)
     End Function
 
-    <Fact(Skip:="file dialog answer hangs under Mono")>
+    <Fact>
     Public Sub Swatches_load_edit_collect_save_open_and_insert_colours()
         Dim doc = OpenDoc("colours.htm", "<p style='color:#ABCDEF'>#00ff00</p>")
         Dim shipped = File.ReadAllLines(Path.Combine(StartupPath, "colors", "default.clr"))
@@ -289,18 +312,22 @@ Public Class PaneJobTests
             UI(Sub() palette.PowerButton3.PerformClick())
             Assert.Equal({shipped(2), "#ABCDEF", "#00FF00"}, {Html(10), Html(11), Html(12)})
             ' Save As, New, Open.
+            UI(Sub() palette.SaveFileDialog1.InitialDirectory = folder)
             AnswerFile(saved, "Save")
-            UI(Sub() Window.mnuSaveColorPalettes.PerformClick())
+            Modal(Sub() Window.mnuSaveColorPalettes.PerformClick(), Function() Lines(saved) = 257)
             Assert.Equal("#123456", File.ReadAllLines(saved)(5))
             AnswerFile(fresh, "Save")
-            UI(Sub() Window.mnuCreateNewPalette.PerformClick())
+            Modal(Sub() Window.mnuCreateNewPalette.PerformClick(), Function() Lines(fresh) = 257 AndAlso Html(5) = "#FFFFFF")
             Assert.Equal(257, File.ReadAllLines(fresh).Count(Function(l) l = "#FFFFFF"))
             Assert.Equal("#FFFFFF", Html(5))
-            AnswerFile(saved, "Open")
-            UI(Sub() palette.PowerButton2.PerformClick())
+            Dim inColors = Path.Combine(StartupPath, "colors", "panejobs.clr")
+            File.Copy(saved, inColors, True)
+            AnswerFile(inColors, "Open")
+            Modal(Sub() palette.PowerButton2.PerformClick(), Function() Html(5) = "#123456")
             Assert.Equal("#123456", Html(5))
+            File.Delete(inColors)
             UI(Sub() palette.saveColorPalette())
-            Assert.Equal("#ABCDEF", File.ReadAllLines(fresh)(10))
+            Assert.Equal("#ABCDEF", File.ReadAllLines(fresh)(11))
             UI(Sub()
                    palette.CurrentPaletteFile = ""
                    palette.loadColorPalette("")
