@@ -329,7 +329,7 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
                     ' path; only the folder is kept, not the file name. With ProjectPath
                     ' "C:\site", remote path "/www" and "C:\site\css\a.css", this gives
                     ' "/www\css\", which becomes "/www/css/" once backslashes are replaced.
-                    Dim remotefile As String = Replace(Mid(filename, 1, InStrRev(filename, "\")), ProjectPath, projectFTPRemotePath)
+                    Dim remotefile As String = Replace(Mid(filename, 1, InStrRev(Replace(filename, "/", "\"), "\")), ProjectPath, projectFTPRemotePath)
                     Dim locFN As String
                     ' Long paths are shortened for the label. Mid from Len - 40 keeps the last 41
                     ' characters, so a 50-character path shows "..." plus characters 10 to 50.

@@ -342,7 +342,7 @@ Partial Public Class docWindow
             ' This is only the folder part of the path, with the local project root swapped for
             ' the remote root. E.g. "C:\site\css\a.css", root "C:\site\" and remote "/www/" give
             ' "/www/css\", which becomes "/www/css/" below.
-            Dim uploadRemoteFilename = Replace(Mid(thisFile, 1, InStrRev(thisFile, "\")), ProjectPath, projectFTPRemotePath)
+            Dim uploadRemoteFilename = Replace(Mid(thisFile, 1, InStrRev(Replace(thisFile, "/", "\"), "\")), ProjectPath, projectFTPRemotePath)
             Dim thisFTPTransfer As New ftpTransfer
             Dim tmpLocalFilename
             ' Long paths show "..." and the last 41 characters.
