@@ -61,6 +61,7 @@ Public Module Program
         t.Start()
         ready.WaitOne()
         WaitFor(Function() Window.IsHandleCreated AndAlso UI(Function() Window.loading Is Nothing OrElse Not CBool(Window.loading)))
+        UI(AddressOf WatchDialogs)
     End Sub
 
     ''' <summary>Runs f on the program's thread and gives its result.</summary>
@@ -102,6 +103,23 @@ Public Module Program
                                   End Sub
                t.Start()
            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Closes a modal dialog that no test has answered within thirty seconds, so a test that left one
+    ''' open fails instead of holding up the run.
+    ''' </summary>
+    Private Sub WatchDialogs()
+        Dim seen As New Dictionary(Of Form, Date)
+        Dim t As New Windows.Forms.Timer With {.Interval = 1000}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If Not f.Modal Then Continue For
+                                   If Not seen.ContainsKey(f) Then seen(f) = Date.Now
+                                   If Date.Now - seen(f) > TimeSpan.FromSeconds(30) Then seen.Remove(f) : f.Close()
+                               Next
+                           End Sub
+        t.Start()
     End Sub
 
     Private Function FindButton(ByVal c As Control, ByVal text As String) As Button
