@@ -26,11 +26,16 @@ Public Class PaneJobTests
         UI(Sub() c.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {If(e Is Nothing, GetType(EventArgs), e.GetType())}, Nothing).Invoke(c, {If(e, EventArgs.Empty)}))
     End Sub
 
-    Private Shared Function Pane(ByVal title As String) As IDisposable
+    Private Shared Function Pane(ByVal title As String, ByVal probe As Control) As IDisposable
         Dim dm = Window.DockingManagerExtender1.DockingManager
         Dim shown = UI(Function() dm.DockObjects(title).Visible)
         UI(Sub() dm.ShowDockObject(dm.DockObjects(title)))
+        Assert.True(UI(Function() probe.Visible), UI(Function() Chain(probe)))
         Return New Restore(Sub() If Not shown Then UI(Sub() dm.HideDockObject(dm.DockObjects(title))))
+    End Function
+
+    Private Shared Function Chain(ByVal c As Control) As String
+        Return If(c Is Nothing, "", c.GetType().Name & ":" & c.Name & ":" & c.Text & ":" & c.Visible & " < " & Chain(c.Parent))
     End Function
 
     Private Shared Sub Front(ByVal title As String)
@@ -66,7 +71,7 @@ Public Class PaneJobTests
     Public Sub Snippets_are_grabbed_saved_listed_edited_inserted_and_deleted()
         Dim doc = OpenDoc("snip.htm", "<p>grab me</p>" & vbCrLf)
         Dim category = Path.Combine(StartupPath, "snippets", "TestCat")
-        Using Pane("Snippets")
+        Using Pane("Snippets", Window.btnNewSnippet)
             ' New grabs the selection into the editor; Save writes snippets\TestCat\Para.snp.
             UI(Sub()
                    doc.codeWindow2.SelectedView.Selection.SelectRange(0, 14)
@@ -112,7 +117,7 @@ Public Class PaneJobTests
     Public Sub Tasks_are_added_updated_shown_saved_reloaded_and_deleted()
         Start()
         Dim taskFile = Path.Combine(StartupPath, "tasks", Environment.UserName & ".tsk")
-        Using Pane("Tasks")
+        Using Pane("Tasks", Window.btnNewTask)
             UI(Sub()
                    Window.btnNewTask.PerformClick()
                    tasksEditor1.TaskName.Text = "Write tests"
@@ -159,7 +164,7 @@ Public Class PaneJobTests
     <Fact>
     Public Sub Symbols_list_their_sets_and_a_double_click_inserts_one()
         Dim doc = OpenDoc("symbols.htm", "a b")
-        Using Pane("Symbols")
+        Using Pane("Symbols", Window.lstSymbols)
             Assert.Contains("math", UI(Function() Window.cboSymbols.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray()))
             UI(Sub() Window.cboSymbols.SelectedItem = "math")
             Assert.Equal("plus-minus", UI(Function() Window.lstSymbols.Items(0).Text))
@@ -176,7 +181,7 @@ Public Class PaneJobTests
     <Fact>
     Public Sub Rescan_fills_functions_labels_and_styles_and_they_jump_and_preview()
         Dim doc = OpenDoc("scan.htm", String.Join(vbLf, "<html><head>", "<style>", ".box { color: red; }", "</style>", "<script>", "function go()", "{ }", "done:", "</script>", "</head></html>"))
-        Using p1 = Pane("Functions"), p2 = Pane("Labels"), p3 = Pane("Styles")
+        Using p1 = Pane("Functions", Window.FunctionRescan), p2 = Pane("Labels", Window.LabelsRescan), p3 = Pane("Styles", Window.refreshCSS)
             UI(Sub()
                    Window.FunctionsList.Items.Clear()
                    Window.LabelsList.Items.Clear()
@@ -208,7 +213,7 @@ Public Class PaneJobTests
     Public Sub ActiveHelp_lists_languages_and_commands_and_shows_help_for_a_clicked_keyword()
         Start()
         Dim command = "table"
-        Using Pane("ActiveHelp")
+        Using Pane("ActiveHelp", Window.hlpLanguage)
             Assert.Contains("HTML", UI(Function() Window.hlpLanguage.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray()))
             UI(Sub() Window.hlpLanguage.SelectedItem = "HTML")
             Assert.Contains(command, UI(Function() Window.hlpCommands.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray()))
@@ -288,7 +293,7 @@ Public Class PaneJobTests
         Dim shipped = File.ReadAllLines(Path.Combine(StartupPath, "colors", "default.clr"))
         Dim saved = Path.Combine(folder, "saved.clr"), fresh = Path.Combine(folder, "fresh.clr")
         File.Delete(saved) : File.Delete(fresh)
-        Using Pane("Swatches")
+        Using Pane("Swatches", Window.ColorPalette1.clrNew)
             Dim palette = Window.ColorPalette1
             Assert.Equal(shipped(2), Html(2))
             ' Clicking a swatch and double-clicking it inserts its colour at the caret.
