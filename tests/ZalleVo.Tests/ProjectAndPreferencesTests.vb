@@ -80,6 +80,7 @@ Public Class ProjectAndPreferencesTests
         Raise(staticMain.startPage1.welTask1, "OnClick", EventArgs.Empty)
         Assert.True(Shown("Tasks"))
     End Sub
+
     ''' <summary>Fills the project editor's fields as a user types them and presses Add or Apply (which reports in a message box).</summary>
     Private Shared Sub AddInEditor(ByVal fields As Action(Of projectEditor))
         Dim ed = staticMain.projectEditor1
