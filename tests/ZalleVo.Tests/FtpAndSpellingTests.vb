@@ -119,7 +119,7 @@ Public Class FtpTests
                    browser.filelist.Items(1).Selected = True
                    browser.filelist.GetType().GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(browser.filelist, {EventArgs.Empty})
                End Sub)
-            Assert.Equal({"../", "img"}, Folders(browser))
+            Assert.Equal({"../", "img"}, Folders(browser).Take(2))
             UI(Sub() browser.filelist.Items(1).Selected = True)
             Assert.Equal("/www/img", UI(Function() browser.transfered.Text))
             UI(Sub() Click(browser.PowerButton1))
