@@ -274,7 +274,7 @@ Public Class PaneJobTests
         End Try
     End Function
 
-    Private Shared Function Controls(ByVal c As Control) As IEnumerable(Of Control)
+    Friend Shared Function Controls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Controls(x)))
     End Function
 

@@ -46,6 +46,9 @@ Public Module Program
         started = True
         LicenseManager.CurrentContext = New KeyContext()
         LayOutData()
+        ' Mono's file dialogs keep earlier runs' file names and folder in a settings file, which then take
+        ' the place of a name typed in: each run starts them afresh.
+        File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono", "mwf_config"))
         Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
                                 Window = staticMain.MainWindow1

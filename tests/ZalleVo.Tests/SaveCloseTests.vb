@@ -76,11 +76,12 @@ Public Class SaveCloseTests
         UI(Sub()
                Dim t As New Windows.Forms.Timer With {.Interval = 200}
                AddHandler t.Tick, Sub()
-                                      Dim dialogForm = CType(GetType(FileDialog).GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc.SaveFileDialog), Form)
-                                      If dialogForm Is Nothing OrElse Not dialogForm.Visible Then Return
-                                      t.Stop()
-                                      CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc.SaveFileDialog), ComboBox).Text = target
-                                      CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(doc.SaveFileDialog), Button).PerformClick()
+                                      For Each f As Form In Application.OpenForms
+                                          If Not f.Modal Then Continue For
+                                          Dim box = PaneJobTests.Controls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                          Dim b = PaneJobTests.Controls(f).OfType(Of Button).FirstOrDefault(Function(c) c.Text.Replace("&", "") = "Save")
+                                          If box IsNot Nothing AndAlso b IsNot Nothing Then t.Stop() : box.Text = target : b.PerformClick() : Return
+                                      Next
                                   End Sub
                t.Start()
            End Sub)
