@@ -789,7 +789,7 @@ Partial Public Class MainWindow
         'btnTable
         '
         Me.btnTable.Image = CType(resources.GetObject("btnTable.Image"), System.Drawing.Image)
-        Me.btnTable.Tag = "tableTag"
+        Me.btnTable.Tag = "TableTag"
         Me.btnTable.Text = "Table"
         '
         'btmImage
