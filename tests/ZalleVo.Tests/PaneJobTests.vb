@@ -234,8 +234,8 @@ Public Class PaneJobTests
         End Using
     End Sub
 
-    ''' <summary>Answers the next file dialog with this file name.</summary>
-    Private Shared Sub AnswerFile(ByVal file As String, ByVal button As String)
+    ''' <summary>Answers the next file dialog with this file's full name.</summary>
+    Friend Shared Sub AnswerFile(ByVal file As String, ByVal button As String)
         UI(Sub()
                Dim t As New Windows.Forms.Timer With {.Interval = 100}
                AddHandler t.Tick, Sub()
@@ -244,7 +244,7 @@ Public Class PaneJobTests
                                               dump = String.Join(";", Controls(f).Select(Function(c) c.GetType().Name & ":" & c.Text & ":" & If(TypeOf c Is ComboBox, CType(c, ComboBox).DropDownStyle.ToString(), "")))
                                               Dim box = Controls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                               Dim b = Controls(f).OfType(Of Button).FirstOrDefault(Function(c) c.Text.Replace("&", "") = button)
-                                              If box IsNot Nothing AndAlso b IsNot Nothing Then t.Enabled = False : box.Text = Path.GetFileName(file) : b.PerformClick() : Return
+                                              If box IsNot Nothing AndAlso b IsNot Nothing Then t.Enabled = False : box.Text = file : b.PerformClick() : Return
                                           End If
                                       Next
                                   End Sub

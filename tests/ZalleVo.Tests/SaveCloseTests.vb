@@ -73,18 +73,7 @@ Public Class SaveCloseTests
         Dim doc = Open("first.htm", "<b>")
         Type(doc, "bold")
         Dim target = Path.Combine(folder, "second.htm")
-        UI(Sub()
-               Dim t As New Windows.Forms.Timer With {.Interval = 200}
-               AddHandler t.Tick, Sub()
-                                      For Each f As Form In Application.OpenForms
-                                          If Not f.Modal Then Continue For
-                                          Dim box = PaneJobTests.Controls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                          Dim b = PaneJobTests.Controls(f).OfType(Of Button).FirstOrDefault(Function(c) c.Text.Replace("&", "") = "Save")
-                                          If box IsNot Nothing AndAlso b IsNot Nothing Then t.Stop() : box.Text = target : b.PerformClick() : Return
-                                      Next
-                                  End Sub
-               t.Start()
-           End Sub)
+        PaneJobTests.AnswerFile(target, "Save")
         UI(Sub() Window.mnuSaveDocumentAs.PerformClick())
         Assert.Equal("<b>bold", IO.File.ReadAllText(target))
         Assert.Equal("<b>", IO.File.ReadAllText(Path.Combine(folder, "first.htm")))
