@@ -2441,6 +2441,17 @@ namespace Pelvatra.PowerTouch
 		#endregion
 	 
 		#region Process shortcut keys
+		protected override bool ProcessDialogKey(System.Windows.Forms.Keys keyData)
+		{
+			// Enter clicks the focused button, which Windows makes the form's default button.
+			if (keyData == System.Windows.Forms.Keys.Enter)
+			{
+				PerformClick();
+				return true;
+			}
+			return base.ProcessDialogKey(keyData);
+		}
+
 		[return: MarshalAs( UnmanagedType.U1)]
 		protected override bool ProcessMnemonic( [MarshalAs(UnmanagedType.U2)]char charCode)
 		{
@@ -2521,6 +2532,7 @@ namespace Pelvatra.PowerTouch
 			// happens here.
 			m_bIsleftAfterEnter = true;
 			Invalidate();
+			base.OnMouseEnter(e);
 		}
 
 		protected override void OnKeyPress(System.Windows.Forms.KeyPressEventArgs e)

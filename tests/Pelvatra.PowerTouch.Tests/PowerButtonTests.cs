@@ -122,6 +122,10 @@ namespace Pelvatra.PowerTouch.Tests
 			Assert.Equal(4, clicks);
 			btn.PerformClick();
 			Assert.Equal(5, clicks);
+			form.AcceptButton = null;
+			btn.Focus();
+			Assert.True(PreProcess(btn, WM_KEYDOWN, (int)Keys.Enter));
+			Assert.Equal(6, clicks);
 		}
 
 		[Fact]
@@ -286,6 +290,16 @@ namespace Pelvatra.PowerTouch.Tests
 			ToolTip tip = (ToolTip)typeof(PowerButton).GetField("m_tooltip", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(btn);
 			Assert.Equal("Delete the currently selected color", tip.GetToolTip(btn));
 			Assert.Equal("Delete the currently selected color", btn.TooltipText);
+			bool entered = false;
+			btn.MouseEnter += delegate { entered = true; };
+			// Xvfb has no window manager to make the form active, which Mono's tips wait for otherwise.
+			tip.ShowAlways = true;
+			Show();
+			Cursor.Position = btn.PointToScreen(new Point(10, 10));
+			PropertyInfo shown = typeof(ToolTip).GetProperty("Visible", BindingFlags.Instance | BindingFlags.NonPublic);
+			for (int i = 0; i < 50 && !(bool)shown.GetValue(tip); i++) { Application.DoEvents(); Thread.Sleep(100); }
+			Assert.True(entered);
+			Assert.True((bool)shown.GetValue(tip));
 		}
 
 		[Fact]
