@@ -201,7 +201,7 @@ Partial Public Class docWindow
     End Sub
 
     Private Sub codeWindow2_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles codeWindow2.KeyUp
-        Dim i As System.Windows.Forms.IDataObject = System.Windows.Forms.Clipboard.GetDataObject()
+        Dim i As System.Windows.Forms.IDataObject = If(System.Windows.Forms.Clipboard.GetDataObject(), New DataObject)
         With i
             If .GetDataPresent(DataFormats.Text) Then
                 ' Copies clipboard text into the shared clipboard box only when it differs.

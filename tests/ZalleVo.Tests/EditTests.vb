@@ -29,7 +29,7 @@ Public Class EditTests
     End Function
 
     ''' <summary>A key pressed in the document's editor. Under Xvfb no window manager makes the window active, so
-    ''' SendKeys reaches no control: the key goes where the editor takes it (its command keys, then its KeyDown).</summary>
+    ''' SendKeys reaches no control: the key goes where the editor takes it (its command keys, then its KeyDown), then is released.</summary>
     Private Sub Press(ByVal doc As docWindow, ByVal key As Keys)
         UI(Sub()
                Dim msg = Message.Create(doc.codeWindow2.Handle, &H100, CType(key And Keys.KeyCode, IntPtr), IntPtr.Zero)
@@ -37,6 +37,7 @@ Public Class EditTests
                If Not CBool(GetType(SyntaxEditor).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(doc.codeWindow2, args)) Then
                    GetType(SyntaxEditor).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(doc.codeWindow2, New Object() {New KeyEventArgs(key)})
                End If
+               GetType(SyntaxEditor).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(doc.codeWindow2, New Object() {New KeyEventArgs(key)})
            End Sub)
     End Sub
 
@@ -142,6 +143,7 @@ Public Class EditTests
     Public Sub Ctrl_B_I_U_and_Shift_Enter_insert_their_tags()
         Dim doc = OpenDoc("keys.html", "Hi")
         Try
+            UI(Sub() Clipboard.Clear())     ' nothing copied: the clipboard gives no data object
             Press(doc, Keys.Control Or Keys.B)
             Assert.Equal("<strong>Hi</strong>", Text(doc))
             UI(Sub() doc.codeWindow2.SelectedView.Selection.SelectRange(0, 19))
