@@ -238,6 +238,7 @@ Partial Public Class MainWindow
         c.Text = fullTitle
         c.Tag = ""
         c.changeFormat(format)
+        c.thisFileLoading = False
 
         Try
             ' Any exception while adding to the active group falls back to a new group in the root
