@@ -25,7 +25,7 @@ Public Class frmTemplates
         ' the dialog stays open.
         Try
             'open it as a template
-            MainWindow1.openDocumentTemplate(templatesView.SelectedItem.FullName, "Temp", "Untitled")
+            MainWindow1.openDocumentTemplate(templatesView.SelectedItem.FullName, "Temp", If(MainWindow1.projectSelect.Text = "Select Project...", "", MainWindow1.projectSelect.Text))
             Me.Hide()
         Catch
         End Try
