@@ -283,7 +283,7 @@ Public Class ProjectAndPreferencesTests
     Public Sub About_shows_version_and_licensee_and_Activate_runs_the_licence_check_again()
         UI(Sub() Window.mnuAbout.PerformClick())
         Dim box = UI(Function() Application.OpenForms.OfType(Of about).Single())
-        Assert.Equal({"1.1." & CStr(staticMain.VersionBuild), "", "", "ZenvaRo Pro"}, UI(Function() {box.version.Text, box.licencedTo.Text, box.company.Text, box.AboutTitle.Text}))
+        Assert.Equal({"1.1.1", "", "", "ZenvaRo Pro"}, UI(Function() {box.version.Text, box.licencedTo.Text, box.company.Text, box.AboutTitle.Text}))
         UI(Sub() box.PowerButton1.PerformClick())
         Assert.Empty(UI(Function() Application.OpenForms.OfType(Of about).ToList()))
 

@@ -10,7 +10,7 @@ Public Class StartTests
             Assert.NotNull(UI(Function() Window.DockingManagerExtender1.DockingManager.DockObjects(title)))
         Next
         Assert.Equal("Welcome", UI(Function() Window.TabbedGroups1.ActiveNode.TabPages(0).Title))
-        Assert.StartsWith("ZenvaRo Pro 1.1.", UI(Function() CStr(Window.stbStatusBar.Panels(7).Text)))
+        Assert.Equal("ZenvaRo Pro 1.1.1", UI(Function() CStr(Window.stbStatusBar.Panels(7).Text)))
     End Sub
 
     <Fact>
