@@ -150,14 +150,12 @@ Module FileFunctions
         dr = Directory.GetFiles(Application.StartupPath & "\syntax\")
         Dim fi As IEnumerator = dr.GetEnumerator
 
-        Dim idx As Object = 0
+        Dim idx As Object = 1
         While fi.MoveNext
             ' The extension test is case-sensitive, so only lowercase ".def" files count.
             If Mid(fi.Current, Len(CStr(fi.Current)) - 3) = ".def" Then
                 ' "css.def" gives ext "css", then "css Files" and ".css".
                 Dim ext As Object = Replace(Mid(fi.Current, InStrRev(fi.Current, "/") + 1), ".def", "")
-                ' Rows are filled from index 0, while buildFilterListing starts at 1, so row 0
-                ' appears only in supportingFiles.
                 FileTypes(idx, 1) = ext & " Files"
                 FileTypes(idx, 2) = "." & ext
                 idx = idx + 1
