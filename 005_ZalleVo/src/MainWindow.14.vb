@@ -108,21 +108,13 @@ Partial Public Class MainWindow
     ''' Files given on the command line are opened only after the command bar layout has loaded.
     ''' </summary>
     Private Sub CommandBarManager1_LoadedLayout(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommandBarManager1.LoadedLayout
-        Dim commandLine As Object = Trim(System.Environment.CommandLine)
-        Dim arguments As Object = commandLine
-        ' Removes the full path of the program, quoted or not, then the bare program name, so only the
-        ' file arguments remain.
-        arguments = Replace(Replace(arguments, """" & Application.ExecutablePath & """", ""), Application.ExecutablePath, "")
-        arguments = Replace(arguments, "ZenvaRo Pro.exe", "")
+        Dim fileNames As Object = System.Environment.GetCommandLineArgs()
 
-        If arguments <> "" Then
-            ' Arguments are split on quote-space-quote, so the first and last pieces keep one
-            ' stray quote each, e.g. "a b.htm" "c.htm" gives "a b.htm and c.htm" before the checks
-            ' below trim them to a b.htm and c.htm.
-            Dim fileNames As Object = Split(Trim(arguments), """ """)
+        If UBound(fileNames) > 0 Then
+            ' The first argument is the program's own path; each one after it names a file.
             Dim i As Integer
 
-            For i = 0 To UBound(fileNames)
+            For i = 1 To UBound(fileNames)
                 If fileNames(i) <> "" Then
                     If Mid(fileNames(i), 1, 1) = """" Then
                         fileNames(i) = Mid(fileNames(i), 2)
