@@ -142,7 +142,7 @@ Partial Public Class MainWindow
             Try
                 ' Starts the chosen program with the current document's path as its argument; any
                 ' failure to start is ignored.
-                Process.Start(staticMain.preferences1.getPrefVal("sendTo", ""), staticMain.getCurrentDocumentWindow.thisFile)
+                Process.Start(staticMain.preferences1.getPrefVal("sendTo", ""), """" & staticMain.getCurrentDocumentWindow.thisFile & """")
             Catch
             End Try
         End If
@@ -158,7 +158,7 @@ Partial Public Class MainWindow
         Else
 
             Try
-                Process.Start(staticMain.preferences1.getPrefVal("sendTo", ""), staticMain.getCurrentDocumentWindow.thisFile)
+                Process.Start(staticMain.preferences1.getPrefVal("sendTo", ""), """" & staticMain.getCurrentDocumentWindow.thisFile & """")
             Catch
             End Try
         End If

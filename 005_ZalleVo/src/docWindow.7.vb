@@ -434,7 +434,7 @@ Partial Public Class docWindow
     Public Function executeFile()
         If fullExecute <> "" Then
             ' The document path is passed as the only argument to the configured program.
-            Process.Start(fullExecute, thisFile)
+            Process.Start(fullExecute, """" & thisFile & """")
         End If
     End Function
 End Class

@@ -11,7 +11,7 @@ Partial Public Class docWindow
         ' is launched. Otherwise the current file path is passed as the debugger's only argument.
         If debugExecute = "" Then
         Else
-            Diagnostics.Process.Start(debugExecute, thisFile)
+            Diagnostics.Process.Start(debugExecute, """" & thisFile & """")
         End If
     End Function
 
