@@ -19,7 +19,7 @@ Partial Public Class docWindow
         fullFileName = filename
         MainWindow1.stbStatusBar.Panels(2).Text = filename
         ' The path keeps its trailing backslash, e.g. "C:\site\index.html" gives "C:\site\".
-        filePath = Mid(filename, 1, InStrRev(filename, "\"))
+        filePath = Mid(filename, 1, InStrRev(Replace(filename, "/", "\"), "\"))
 
         ' The extension is lower-cased and has no dot, e.g. "C:\site\Index.HTML" gives "html". A
         ' name with no dot yields the whole lowered path, which matches no case and no .def file.

@@ -37,7 +37,7 @@ Partial Public Class docWindow
     Sub FunctionsScan()
         MainWindow1.buffer.Text = codeWindow2.Document.Text
         Dim tmp As String
-        Dim array() As String = Split(MainWindow1.buffer.Text, vbLf)
+        Dim array() As String = Split(Replace(MainWindow1.buffer.Text, vbCr, ""), vbLf)
         MainWindow1.FunctionsList.Items.Clear()
         ' Index 0 is never scanned, so a declaration on the first line is not listed.
         For a As Integer = 1 To UBound(array)
@@ -72,7 +72,7 @@ Partial Public Class docWindow
         MainWindow1.CSSTree.Nodes.Clear()
         Dim CSSFiles As New TreeNode
         CSSFiles = MainWindow1.CSSTree.Nodes.Add("StyleSheets")
-        Dim array() As String = Split(MainWindow1.buffer.Text, vbLf)
+        Dim array() As String = Split(Replace(MainWindow1.buffer.Text, vbCr, ""), vbLf)
         For a As Integer = 1 To UBound(array)
             Dim tmp As String : tmp = Replace(Trim(array(a)), vbTab, "")
             If Trim(LCase(tmp)) Like "<link*href=*.css*>" Then
@@ -116,7 +116,7 @@ Partial Public Class docWindow
     Sub LabelsScan()
         MainWindow1.buffer.Text = codeWindow2.Document.Text
         Dim tmp As String
-        Dim array() As String = Split(MainWindow1.buffer.Text, vbLf)
+        Dim array() As String = Split(Replace(MainWindow1.buffer.Text, vbCr, ""), vbLf)
         MainWindow1.LabelsList.Items.Clear()
         For a As Integer = 1 To UBound(array)
             tmp = Replace(Trim(array(a)), vbTab, "")

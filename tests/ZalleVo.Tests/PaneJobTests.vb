@@ -180,7 +180,8 @@ Public Class PaneJobTests
 
     <Fact>
     Public Sub Rescan_fills_functions_labels_and_styles_and_they_jump_and_preview()
-        Dim doc = OpenDoc("scan.htm", String.Join(vbLf, "<html><head>", "<style>", ".box { color: red; }", "</style>", "<script>", "function go()", "{ }", "done:", "</script>", "</head></html>"))
+        Dim doc = OpenDoc("scan.htm", String.Join(vbCrLf, "<html><head>", "<style>", ".box { color: red; }", "</style>", "<script>", "function go()", "{ }", "done:", "</script>", "<link rel=""stylesheet"" href=""site.css"">", "</head></html>"))
+        File.WriteAllText(Path.Combine(folder, "site.css"), "h1 { color: blue; }" & vbCrLf)
         Using p1 = Pane("Functions", Window.FunctionRescan), p2 = Pane("Labels", Window.LabelsRescan), p3 = Pane("Styles", Window.refreshCSS)
             UI(Sub()
                    Window.FunctionsList.Items.Clear()
@@ -205,6 +206,9 @@ Public Class PaneJobTests
             Assert.Contains(".box { color: red; }", File.ReadAllText(buffer))
             Assert.Contains("<span id='box' class='box'>box</span>", File.ReadAllText(buffer))
             Assert.Equal(Application.StartupPath & "\temp\cssbuffer.htm", UI(Function() Window.CSSBrowser.Text))
+            ' A linked stylesheet is read from the document's folder.
+            UI(Sub() Window.CSSTree.SelectedNode = FindNode(Window.CSSTree.Nodes, "site.css"))
+            Assert.Contains("h1 { color: blue; }", File.ReadAllText(buffer))
         End Using
         CloseDoc(doc)
     End Sub
