@@ -165,6 +165,7 @@ Public Class ColorPalette
         End If
 
         If System.IO.File.Exists(filename) Then
+            CurrentPaletteFile = filename
             Dim fs As New FileStream(filename, FileMode.Open)
             Dim sr As New StreamReader(fs)
             Dim colorIndex

@@ -334,9 +334,13 @@ Public Class PaneJobTests
             AnswerFile(inColors, "Open")
             Modal(Sub() palette.PowerButton2.PerformClick(), Function() Html(5) = "#123456")
             Assert.Equal("#123456", Html(5))
-            File.Delete(inColors)
+            ' The save at exit writes the palette that was opened.
+            Raise(Swatch(5), "OnClick")
+            UI(Sub() palette.PowerButton1.PerformClick())
             UI(Sub() palette.saveColorPalette())
-            Assert.Equal("#ABCDEF", File.ReadAllLines(fresh)(11))
+            Assert.Equal("#FFFFFF", File.ReadAllLines(inColors)(5))
+            Assert.Equal(257, File.ReadAllLines(fresh).Count(Function(l) l = "#FFFFFF"))
+            File.Delete(inColors)
             UI(Sub()
                    palette.CurrentPaletteFile = ""
                    palette.loadColorPalette("")
