@@ -312,7 +312,7 @@ Partial Public Class MainWindow
     Private Sub wndPropertyGrid_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles wndPropertyGrid.Validating
     End Sub
 
-    Private Sub exTask1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles exTask1.LinkClicked
+    Private Sub exTask1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles exTask1.LinkClicked, exTask2.LinkClicked, exTask3.LinkClicked, exTask4.LinkClicked, exTask5.LinkClicked
         DockingManagerExtender1.DockingManager.ShowDockObject(DockingManagerExtender1.DockingManager.DockObjects.Item("Tasks"))
         DockingManagerExtender1.DockingManager.DockObjects.Item("Tasks").BringToFront()
     End Sub

@@ -73,9 +73,11 @@ Public Class ProjectAndPreferencesTests
             UI(Sub() button.PerformClick())
             Assert.True(Shown(title), title)
         Next
-        HidePane("Tasks")
-        ClickLink(Window.exTask1)
-        Assert.True(Shown("Tasks"))
+        For Each link In {Window.exTask1, Window.exTask2, Window.exTask3, Window.exTask4, Window.exTask5}
+            HidePane("Tasks")
+            ClickLink(link)
+            Assert.True(Shown("Tasks"), link.Name)
+        Next
         HidePane("Tasks")
         Raise(staticMain.startPage1.welTask1, "OnClick", EventArgs.Empty)
         Assert.True(Shown("Tasks"))
