@@ -99,6 +99,6 @@ Partial Public Class ftpBrowser
     Private Sub PowerButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton1.Click
         ' Whatever the label shows at this moment becomes the project's remote path.
         projectEditor1.ftpRemotePath.Text = transfered.Text
-        Me.Dispose()
+        Me.Close()
     End Sub
 End Class

@@ -91,7 +91,10 @@ Public Class FtpTests
     ''' <summary>Fills the project editor from the project and clicks its FTP browse button; gives the browser once its work is done.</summary>
     Private Function OpenBrowser(ByVal password As String, ByVal port As Integer) As ftpBrowser
         IO.File.WriteAllLines(Path.Combine(StartupPath, "projects", "Browse.HCP"), {site, "Web Site / Web Application", "127.0.0.1", "tester", password, CStr(port), "True", "/", "False", "", "Binary", "False"})
-        UI(Sub() projectEditor1.showProjectEdit("Browse"))
+        UI(Sub()
+               projectEditor1.Show()
+               projectEditor1.showProjectEdit("Browse")
+           End Sub)
         Window.BeginInvoke(New Action(Sub() Click(projectEditor1.ftpBrowse)))
         Dim browser As ftpBrowser = Nothing
         WaitFor(Function() UI(Function()
@@ -124,6 +127,8 @@ Public Class FtpTests
             Assert.Equal("/www/img", UI(Function() browser.transfered.Text))
             UI(Sub() Click(browser.PowerButton1))
             Assert.Equal("/www/img", UI(Function() projectEditor1.ftpRemotePath.Text))
+            ' Select ends the dialog, and the project editor and the main window take input again.
+            WaitFor(Function() UI(Function() projectEditor1.Enabled AndAlso Window.Enabled), 10)
         Finally
             UI(Sub() If Not browser.IsDisposed Then browser.Close())
         End Try
