@@ -36,7 +36,7 @@ Public Class ExitTests
         File.Delete(Path.Combine(StartupPath, "UI.xml"))
         Answer("No", always:=True)
         UI(Sub() Window.mnuExit.PerformClick())
-        WaitFor(Function() Window.IsDisposed OrElse Not UI(Function() Window.Visible))
+        WaitFor(Function() Window.IsDisposed OrElse Not Window.Visible)   ' no Invoke: the program's thread may have ended its loop
         Assert.True(File.Exists(Path.Combine(StartupPath, "UI.xml")))
     End Sub
 End Class
