@@ -72,7 +72,7 @@ namespace NETXP.Controls
 
 namespace NETXP.Components.Extenders
 {
-    /// <summary>Keeps an image for each menu item.</summary>
+    /// <summary>Measures and draws the owner-drawn menu items it keeps an image for: the image in a margin, then the text ("-" is a separator).</summary>
     public class MenuImageExtender : Component
     {
         readonly Dictionary<MenuItem, Image> images = new Dictionary<MenuItem, Image>();
@@ -80,6 +80,28 @@ namespace NETXP.Components.Extenders
         public MenuImageExtender() { }
         public MenuImageExtender(IContainer container) : this() { container?.Add(this); }
 
-        public void SetImage(MenuItem item, Image image) => images[item] = image;
+        public void SetImage(MenuItem item, Image image)
+        {
+            if (!images.ContainsKey(item)) { item.MeasureItem += MeasureItem; item.DrawItem += DrawItem; }
+            images[item] = image;
+        }
+
+        void MeasureItem(object sender, MeasureItemEventArgs e)
+        {
+            var item = (MenuItem)sender;
+            e.ItemHeight = item.Text == "-" ? 7 : Math.Max(22, SystemInformation.MenuFont.Height + 6);
+            e.ItemWidth = 24 + TextRenderer.MeasureText(item.Text, SystemInformation.MenuFont).Width + 16;
+        }
+
+        void DrawItem(object sender, DrawItemEventArgs e)
+        {
+            var item = (MenuItem)sender;
+            var r = e.Bounds;
+            bool hot = (e.State & DrawItemState.Selected) != 0 && item.Enabled;
+            e.Graphics.FillRectangle(hot ? SystemBrushes.Highlight : SystemBrushes.Menu, r);
+            if (item.Text == "-") { e.Graphics.DrawLine(SystemPens.ControlDark, r.Left + 24, r.Top + r.Height / 2, r.Right - 2, r.Top + r.Height / 2); return; }
+            if (images[item] != null) e.Graphics.DrawImage(images[item], r.Left + 3, r.Top + (r.Height - 16) / 2, 16, 16);
+            TextRenderer.DrawText(e.Graphics, item.Text, SystemInformation.MenuFont, new Rectangle(r.Left + 24, r.Top, r.Width - 24, r.Height), hot ? SystemColors.HighlightText : item.Enabled ? SystemColors.MenuText : SystemColors.GrayText, TextFormatFlags.VerticalCenter | TextFormatFlags.Left);
+        }
     }
 }
