@@ -71,10 +71,18 @@ namespace NETXP.Controls.Docking
         public new void BringToFront() => Selected = true;
     }
 
-    /// <summary>The tab strip of one group; SelectedTab is the group's current page.</summary>
+    /// <summary>The tab strip of one group; SelectedTab is the group's current page, whose control is activated when it is selected.</summary>
     public class GroupTabControl : System.Windows.Forms.TabControl
     {
         public new TabPage SelectedTab { get => base.SelectedTab as TabPage; set => base.SelectedTab = value; }
+
+        internal bool Clearing;
+
+        protected override void OnSelectedIndexChanged(EventArgs e)
+        {
+            base.OnSelectedIndexChanged(e);
+            if (!Clearing) SelectedTab?.Control?.Select();
+        }
     }
 
     /// <summary>The pages of one group, found by index or by title.</summary>
@@ -97,7 +105,14 @@ namespace NETXP.Controls.Docking
         public TabPage Add(TabPage page) { tc.TabPages.Add(page); return page; }
         internal void Remove(TabPage page) => TabStrip.Remove(tc, page);
         public void RemoveAt(int index) => TabStrip.Remove(tc, tc.TabPages[index]);
-        public void Clear() { if (tc.ContainsFocus) tc.Focus(); tc.TabPages.Clear(); }
+        public void Clear()
+        {
+            if (tc.ContainsFocus) tc.Focus();
+            if (tc.GetContainerControl() is ContainerControl cc && cc.ActiveControl != null && tc.Contains(cc.ActiveControl)) cc.ActiveControl = tc;
+            tc.Clearing = true;
+            tc.TabPages.Clear();
+            tc.Clearing = false;
+        }
         public IEnumerator<TabPage> GetEnumerator() { foreach (TabPage p in tc.TabPages) yield return p; }
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
     }

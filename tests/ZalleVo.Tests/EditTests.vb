@@ -222,6 +222,17 @@ Public Class EditTests
             Assert.Equal("HTML", UI(Function() CStr(Window.stbStatusBar.Panels(1).Text)))
             Assert.StartsWith(file & " (", UI(Function() CStr(Window.stbStatusBar.Panels(2).Text)))
             Assert.Equal("Line : 1 (2,1)", UI(Function() CStr(Window.stbStatusBar.Panels(0).Text)))
+
+            ' A click on the tab of the document before, with another opened since, shows that document's file.
+            Dim other = OpenDoc("other.css", "p{}")
+            Assert.StartsWith(Path.Combine(folder, "other.css"), UI(Function() CStr(Window.stbStatusBar.Panels(2).Text)))
+            UI(Sub()
+                   Dim tabs = Window.TabbedGroups1.ActiveNode.TabControl
+                   Dim tab = tabs.GetTabRect(tabs.TabPages.IndexOf(tabs.TabPages.Cast(Of NETXP.Controls.Docking.TabPage).First(Function(p) p.Control Is doc)))
+                   GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tabs, New Object() {New MouseEventArgs(MouseButtons.Left, 1, tab.X + tab.Width \ 2, tab.Y + tab.Height \ 2, 0)})
+               End Sub)
+            Assert.StartsWith(file & " (", UI(Function() CStr(Window.stbStatusBar.Panels(2).Text)))
+            UI(Sub() FileFunctions.CloseDocument(Window.TabbedGroups1, other))
         Finally
             CloseDoc(doc)
         End Try
