@@ -39,7 +39,8 @@ namespace Compona.Windows.Forms.ExplorerBar
         public Bitmap TopRightMask { get; set; }
     }
 
-    // A link with its Image drawn at its left, before the text.
+    // A link with its Image drawn at its left, before the text. The item draws its text itself: Mono's LinkLabel
+    // cuts the first characters off a text that Padding moves right.
     public class ExplorerBarBoxItem : LinkLabel
     {
         private Image image;
@@ -58,8 +59,10 @@ namespace Compona.Windows.Forms.ExplorerBar
 
         protected override void OnPaint(PaintEventArgs e)
         {
-            base.OnPaint(e);
+            OnPaintBackground(e);
             if (image != null) e.Graphics.DrawImage(image, 0, (Height - image.Height) / 2);
+            using (var underlined = new Font(Font, FontStyle.Underline))
+                TextRenderer.DrawText(e.Graphics, Text, underlined, new Rectangle(Padding.Left, 0, Width - Padding.Left, Height), LinkColor, TextFormatFlags.VerticalCenter | TextFormatFlags.Left);
         }
     }
 }

@@ -17,7 +17,21 @@ namespace NETXP.Controls.TaskPane
     public class XPTaskPaneGroup : Panel
     {
         Image image;
+        bool stacking;
         public XPTaskPaneGroup() { BackColor = Color.FromArgb(239, 243, 255); SetStyle(ControlStyles.ResizeRedraw, true); }
+
+        /// <summary>Mono stacks a child's window where it was when the window was shown: at each layout the group stacks
+        /// its children again in their order, the first on top as in WinForms.</summary>
+        protected override void OnLayout(LayoutEventArgs levent)
+        {
+            base.OnLayout(levent);
+            if (stacking) return;
+            stacking = true;
+            var children = new Control[Controls.Count];
+            Controls.CopyTo(children, 0);
+            foreach (var c in children) c.SendToBack();
+            stacking = false;
+        }
 
         public Image Image { get => image; set { image = value; Invalidate(); } }
         public bool SpecialTasks { get; set; }
@@ -37,13 +51,22 @@ namespace NETXP.Controls.TaskPane
         }
     }
 
-    /// <summary>A link: a label that raises Click, underlined in HotForeColor while the mouse is over it.</summary>
+    /// <summary>A link: a label that raises Click, underlined in HotForeColor while the mouse is over it; its Image is drawn at its left, before the text.</summary>
     public class XPLink : Label
     {
         Color normal;
-        public XPLink() { Cursor = Cursors.Hand; }
+        Image image;
+        public XPLink() { Cursor = Cursors.Hand; Padding = new Padding(20, 0, 0, 0); }
 
         public Color HotForeColor { get; set; } = SystemColors.HotTrack;
+
+        public new Image Image { get => image; set { image = value; Invalidate(); } }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            if (image != null) e.Graphics.DrawImage(image, 0, (Height - image.Height) / 2);
+        }
 
         protected override void OnMouseEnter(EventArgs e)
         {
