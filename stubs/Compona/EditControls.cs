@@ -75,10 +75,26 @@ namespace Compona.Windows.Forms
             set => MaxDropDownItems = value;
         }
 
+        // As on Windows, the height of the rows is the font's unless they are owner-drawn: Mono draws rows lower than
+        // the font blank.
+        public new int ItemHeight
+        {
+            get => base.ItemHeight;
+            set { if (DrawMode != DrawMode.Normal) base.ItemHeight = value; }
+        }
+
         protected override void OnKeyPress(KeyPressEventArgs e)
         {
             if (ReadOnly || DropDownStyle == DropDownStyle.DropDownList) e.Handled = true;
             base.OnKeyPress(e);
+        }
+
+        // An item chosen from the list puts its text in before the change is raised, as on Windows; Mono leaves the
+        // text alone when the item chosen is the one already selected.
+        protected override void OnSelectionChangeCommitted(EventArgs e)
+        {
+            if (SelectedIndex >= 0) Text = GetItemText(SelectedItem);
+            base.OnSelectionChangeCommitted(e);
         }
 
         // Designer only.

@@ -116,11 +116,14 @@ Public Class ProjectAndPreferencesTests
                         e.projectType.Text = "Application Development"
                     End Sub)
         Assert.Equal({site, "Application Development", "ftp.", "21", "/", "False"}, File.ReadAllLines(hcp("ppLocal")).Where(Function(l, i) {0, 1, 2, 5, 7, 8}.Contains(i)))
+        ' New blanks the project type; Web Site chosen from its list (a click on the first row) shows it and opens the FTP settings.
         UI(Sub() ed.btnNewProject.PerformClick())
+        UI(Sub() ed.projectType.DroppedDown = True)
+        Raise(UI(Function() GetType(ComboBox).GetField("listbox_ctrl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ed.projectType)), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Assert.Equal({"Web Site / Web Application", "True"}, UI(Function() {ed.projectType.Text, CStr(ed.ftpPanel.Enabled)}))
         AddInEditor(Sub(e)
                         e.ProjectName.Text = "ppSite"
                         e.ProjectPath.Text = site
-                        e.projectType.Text = "Web Site / Web Application"
                         e.ftpServer.Text = "127.0.0.1"
                         e.ftpUsername.Text = "tester"
                         e.ftpPassword.Text = "secret"
