@@ -23,7 +23,7 @@ namespace ActiproSoftware.SyntaxEditor
         {
             Tokens = new TokenCollection(this);
             Lines = new DocumentLineCollection(this);
-            Indicators = new IndicatorCollection();
+            Indicators = new IndicatorCollection(this);
             UndoRedo = new UndoRedoState(this);
         }
 

@@ -4,6 +4,7 @@ using System.Collections.Generic;
 using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Drawing.Printing;
+using System.Reflection;
 using System.Windows.Forms;
 
 namespace ActiproSoftware.SyntaxEditor
@@ -305,6 +306,36 @@ namespace ActiproSoftware.SyntaxEditor
         {
             base.WndProc(ref m);
             if (m.Msg == 0x115) ViewVerticalScroll?.Invoke(this, new EditorViewEventArgs()); // WM_VSCROLL
+            if (m.Msg == 0xF && document.Indicators.Count > 0) using (var g = CreateGraphics()) DrawIndicators(g); // WM_PAINT
+        }
+
+        /// <summary>Underlines each squiggle indicator's range with a wavy line of its colour, a piece on each text row.</summary>
+        private void DrawIndicators(Graphics g)
+        {
+            string text = document.Text;
+            // Mono's GetPositionFromCharIndex adds the view's scroll offset (its document's viewport_x and viewport_y)
+            // where its drawing takes it away.
+            object view = typeof(TextBoxBase).GetField("document", BindingFlags.NonPublic | BindingFlags.Instance)?.GetValue(this);
+            var scroll = view == null ? Size.Empty : new Size(2 * (int)view.GetType().GetField("viewport_x", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(view),
+                2 * (int)view.GetType().GetField("viewport_y", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(view));
+            Func<int, Point> at = c => GetPositionFromCharIndex(c) - scroll;
+            for (int i = 0; i < document.Indicators.Count; i++)
+            {
+                if (!(document.Indicators[i] is SquiggleLineIndicator s)) continue;
+                int end = Math.Min(s.EndOffset, text.Length);
+                using (var pen = new Pen(s.Color))
+                    for (int c = s.StartOffset; c < end; )
+                    {
+                        Point start = at(c);
+                        while (++c < end && at(c).Y == start.Y) { }
+                        Point next = c < text.Length ? at(c) : Point.Empty;
+                        int right = c < text.Length && next.Y == start.Y ? next.X
+                            : at(c - 1).X + TextRenderer.MeasureText(g, text[c - 1].ToString(), Font, Size.Empty, TextFormatFlags.NoPadding).Width;
+                        var wave = new List<Point>();
+                        for (int x = start.X; x <= right; x += 2) wave.Add(new Point(x, start.Y + Font.Height - ((x - start.X) % 4 == 0 ? 3 : 1)));
+                        if (wave.Count > 1) g.DrawLines(pen, wave.ToArray());
+                    }
+            }
         }
 
         protected override void OnDragDrop(DragEventArgs e)

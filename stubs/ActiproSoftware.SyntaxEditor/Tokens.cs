@@ -108,9 +108,12 @@ namespace ActiproSoftware.SyntaxEditor
         public Color Color { get; }
     }
 
+    /// <summary>The document's indicators; a change repaints the editor that shows them.</summary>
     public class IndicatorCollection
     {
         private readonly List<SpanIndicator> list = new List<SpanIndicator>();
+        private readonly Document document;
+        internal IndicatorCollection(Document document) { this.document = document; }
 
         public int Count => list.Count;
         public SpanIndicator this[int index] => list[index];
@@ -120,11 +123,12 @@ namespace ActiproSoftware.SyntaxEditor
             indicator.StartOffset = startOffset;
             indicator.Length = length;
             list.Add(indicator);
+            document.Editor?.Invalidate();
         }
 
-        public void Remove(SpanIndicator indicator) => list.Remove(indicator);
+        public void Remove(SpanIndicator indicator) { list.Remove(indicator); document.Editor?.Invalidate(); }
 
-        public void Clear() => list.Clear();
+        public void Clear() { list.Clear(); document.Editor?.Invalidate(); }
 
         /// <summary>The indicators whose span holds the offset.</summary>
         public SpanIndicator[] GetSpanIndicatorsForOffset(int offset) =>

@@ -161,6 +161,21 @@ Public Class SpellingTests
         Dim doc = UI(Function() CType(staticMain.getCurrentDocumentWindow(), docWindow))
         Dim marked = Function() UI(Function() Enumerable.Range(0, doc.codeWindow2.Document.Indicators.Count).Select(Function(i) doc.codeWindow2.Document.Indicators(i)).Where(Function(s) CStr(s.Tag) = "Spelling Error").Select(Function(s) doc.codeWindow2.Document.Text.Substring(s.StartOffset, s.Length)).ToArray())
         Assert.Equal({"wrold", "zallevoword"}, marked())
+        ' The marks show on screen: red under each marked word.
+        Dim redUnder = Function(word As String) UI(Function()
+                                                       Dim ed = doc.codeWindow2
+                                                       ed.Update()
+                                                       Dim i = ed.Document.Text.IndexOf(word)
+                                                       Dim a = ed.PointToScreen(ed.GetPositionFromCharIndex(i)), b = ed.PointToScreen(ed.GetPositionFromCharIndex(i + word.Length))
+                                                       Using shot As New Bitmap(b.X - a.X, ed.Font.Height + 2)
+                                                           Using g = Graphics.FromImage(shot)
+                                                               g.CopyFromScreen(a, Point.Empty, shot.Size)
+                                                           End Using
+                                                           Return Enumerable.Range(0, shot.Width).Any(Function(x) Enumerable.Range(0, shot.Height).Select(Function(y) shot.GetPixel(x, y)).Any(Function(c) c.R > 200 AndAlso c.G < 80 AndAlso c.B < 80))
+                                                       End Using
+                                                   End Function)
+        WaitFor(Function() redUnder("wrold") AndAlso redUnder("zallevoword"), 10)
+        Assert.False(redUnder("Hello"))
 
         ' The context menu on "wrold" offers "world"; choosing it replaces the word.
         Dim popup = Sub(word As String)
@@ -179,6 +194,7 @@ Public Class SpellingTests
         popup("zallevoword")
         UI(Sub() doc.addToDictionary.PerformClick())
         Assert.Empty(marked())
+        WaitFor(Function() Not redUnder("zallevoword"), 10)
         Assert.Contains("zallevoword", IO.File.ReadAllLines(Path.Combine(StartupPath, "dictionaries", "user.dic")))
     End Sub
 End Class
