@@ -20,7 +20,7 @@ namespace NetSpell.SpellChecker
         // True when the word is misspelt, as the callers read it.
         public bool SpellCheck(string word)
         {
-            if (IgnoreWordsWithDigits && word.Any(char.IsDigit)) return false;
+            if (!word.Any(char.IsLetter) || IgnoreWordsWithDigits && word.Any(char.IsDigit)) return false;
             return !Dictionary.Words.Check(word);
         }
 

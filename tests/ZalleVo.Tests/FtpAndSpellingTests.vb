@@ -177,6 +177,16 @@ Public Class SpellingTests
         WaitFor(Function() redUnder("wrold") AndAlso redUnder("zallevoword"), 10)
         Assert.False(redUnder("Hello"))
 
+        ' A space typed after a word (its key released) marks nothing.
+        Dim afterSpace = UI(Function()
+                                Clipboard.SetText("clip")
+                                doc.codeWindow2.Caret.Offset = doc.codeWindow2.Document.Text.IndexOf("</p>")
+                                doc.codeWindow2.SelectedView.SelectedText = " "
+                                GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(doc.codeWindow2, {New KeyEventArgs(Keys.Space)})
+                                Return marked()
+                            End Function)
+        Assert.Equal({"wrold", "zallevoword"}, afterSpace)
+
         ' The context menu on "wrold" offers "world"; choosing it replaces the word.
         Dim popup = Sub(word As String)
                         UI(Sub()
