@@ -233,6 +233,15 @@ Public Class EditTests
                End Sub)
             Assert.StartsWith(file & " (", UI(Function() CStr(Window.stbStatusBar.Panels(2).Text)))
             UI(Sub() FileFunctions.CloseDocument(Window.TabbedGroups1, other))
+            ' Caps Lock, Num Lock and Insert pressed on the display's keyboard, over the editor, show and go at each press.
+            Dim over = UI(Function() doc.codeWindow2.PointToScreen(New Point(20, 10)))
+            UI(Sub() doc.codeWindow2.Focus())
+            For Each key In {(Name:="Caps_Lock", Panel:=4, Shown:="CAPS"), (Name:="Num_Lock", Panel:=5, Shown:="NUM"), (Name:="Insert", Panel:=6, Shown:="INS")}
+                For Each shown In {key.Shown, ""}
+                    Process.Start(New ProcessStartInfo("xdotool", "mousemove " & over.X & " " & over.Y & " key " & key.Name) With {.UseShellExecute = False}).WaitForExit()
+                    WaitFor(Function() UI(Function() CStr(Window.stbStatusBar.Panels(key.Panel).Text)) = shown, 10)
+                Next
+            Next
         Finally
             CloseDoc(doc)
         End Try
