@@ -179,7 +179,6 @@ Public Class SpellingTests
 
         ' A space typed after a word (its key released) marks nothing.
         Dim afterSpace = UI(Function()
-                                Clipboard.SetText("clip")
                                 doc.codeWindow2.Caret.Offset = doc.codeWindow2.Document.Text.IndexOf("</p>")
                                 doc.codeWindow2.SelectedView.SelectedText = " "
                                 GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(doc.codeWindow2, {New KeyEventArgs(Keys.Space)})
