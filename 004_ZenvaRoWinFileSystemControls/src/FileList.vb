@@ -60,6 +60,8 @@ Public Class FileList
     Private m_bAutoRename As Boolean = False
     Private _ShowParentFolderShortcut As Boolean = True
     Private _OwnerPopulated As Boolean = False
+    Private WithEvents editDelay As New Timer
+    Private editItem As ListViewItem
 
     Private _CCTL60 As Boolean
 
@@ -975,6 +977,7 @@ Public ReadOnly Property SelectedItem() As FileListItem
     End Sub
 
     Protected Overrides Sub OnItemActivate(ByVal e As System.EventArgs)
+        If editDelay.Enabled Then editDelay.Stop() : LabelEdit = True
         Dim fli As FileListItem = SelectedItem
         If fli Is Nothing Then Return
 
@@ -1013,6 +1016,21 @@ Public ReadOnly Property SelectedItem() As FileListItem
         End If
     End Sub
 
+    ''' <summary>
+    ''' As on Windows, a click on the selected item begins its label edit only when no second click follows within
+    ''' the double-click time; Mono begins it at the click, and the second click of a double-click goes to the edit box.
+    ''' </summary>
+    Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
+        Dim item As ListViewItem = GetItemAt(e.X, e.Y)
+        If LabelEdit AndAlso e.Button = MouseButtons.Left AndAlso e.Clicks = 1 AndAlso item IsNot Nothing AndAlso item.Selected Then
+            LabelEdit = False
+            editItem = item
+            editDelay.Interval = SystemInformation.DoubleClickTime
+            editDelay.Start()
+        End If
+        MyBase.OnMouseDown(e)
+    End Sub
+
     Protected Overrides Sub OnBeforeLabelEdit(ByVal e As System.Windows.Forms.LabelEditEventArgs)
         If m_bAutoRename Then
             Dim fli As FileListItem = CType(MyBase.Items(e.Item), FileListItem)
@@ -1023,6 +1041,12 @@ Public ReadOnly Property SelectedItem() As FileListItem
             End If
         End If
         RaiseEvent BeforeLabelEdit(Me, e)
+    End Sub
+
+    Private Sub editDelay_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles editDelay.Tick
+        editDelay.Stop()
+        LabelEdit = True
+        editItem.BeginEdit()
     End Sub
 
     Protected Overrides Sub OnAfterLabelEdit(ByVal e As System.Windows.Forms.LabelEditEventArgs)

@@ -16,17 +16,17 @@ Public Class openAnyway
 
     Private Sub btnOpenHC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenHC.Click
         optionSelected = "Open"
-        ' Hiding rather than closing keeps the form, so the caller can still read optionSelected.
-        Me.Hide()
+        ' Closing a form shown with ShowDialog hides it and keeps it, so the caller can still read optionSelected.
+        Me.Close()
     End Sub
 
     Private Sub btnOpenAssociated_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenAssociated.Click
         optionSelected = "OpenIn"
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnCancelOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelOpen.Click
         optionSelected = "Cancel"
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class
