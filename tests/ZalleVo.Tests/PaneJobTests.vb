@@ -240,20 +240,16 @@ Public Class PaneJobTests
 
     ''' <summary>Answers the next file dialog with this file's full name.</summary>
     Friend Shared Sub AnswerFile(ByVal file As String, ByVal button As String)
-        UI(Sub()
-               Dim t As New Windows.Forms.Timer With {.Interval = 100}
-               AddHandler t.Tick, Sub()
-                                      For Each f As Form In Application.OpenForms
-                                          If f.Modal Then
-                                              dump = String.Join(";", Controls(f).Select(Function(c) c.GetType().Name & ":" & c.Text & ":" & If(TypeOf c Is ComboBox, CType(c, ComboBox).DropDownStyle.ToString(), "")))
-                                              Dim box = Controls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                                              Dim b = Controls(f).OfType(Of Button).FirstOrDefault(Function(c) c.Text.Replace("&", "") = button)
-                                              If box IsNot Nothing AndAlso b IsNot Nothing Then t.Enabled = False : box.Text = file : b.PerformClick() : Return
-                                          End If
-                                      Next
-                                  End Sub
-               t.Start()
-           End Sub)
+        OnModal(Function(f)
+                    dump = String.Join(";", Controls(f).Select(Function(c) c.GetType().Name & ":" & c.Text & ":" & If(TypeOf c Is ComboBox, CType(c, ComboBox).DropDownStyle.ToString(), "")))
+                    Dim box = Controls(f).OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                    Dim b = Controls(f).OfType(Of Button).FirstOrDefault(Function(c) c.Text.Replace("&", "") = button)
+                    If box Is Nothing OrElse b Is Nothing Then Return Nothing
+                    Return Sub()
+                               box.Text = file
+                               b.PerformClick()
+                           End Sub
+                End Function)
     End Sub
 
     Private Shared dump As String

@@ -94,14 +94,23 @@ Public Module Program
 
     ''' <summary>Answers the next modal dialog the program shows (every one, with always) by clicking its button with this text.</summary>
     Public Sub Answer(ByVal buttonText As String, Optional ByVal always As Boolean = False)
+        OnModal(Function(f)
+                    Dim b = FindButton(f, buttonText)
+                    Return If(b Is Nothing, Nothing, New Action(AddressOf b.PerformClick))
+                End Function, always)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next modal dialog the program shows (every one, with always) by the action that answer gives for
+    ''' it, Nothing for a dialog it leaves; the timer stops before the action, which may show a dialog of its own.
+    ''' </summary>
+    Public Sub OnModal(ByVal answer As Func(Of Form, Action), Optional ByVal always As Boolean = False)
         UI(Sub()
                Dim t As New Windows.Forms.Timer With {.Interval = 100}
                AddHandler t.Tick, Sub()
                                       For Each f As Form In Application.OpenForms
-                                          If f.Modal Then
-                                              Dim b = FindButton(f, buttonText)
-                                              If b IsNot Nothing Then t.Enabled = always : b.PerformClick() : Return
-                                          End If
+                                          Dim act = If(f.Modal, answer(f), Nothing)
+                                          If act IsNot Nothing Then t.Enabled = always : act() : Return
                                       Next
                                   End Sub
                t.Start()
