@@ -103,7 +103,7 @@ Partial Public Class MainWindow
     Private Sub searchForTabTag(ByVal n As NETXP.Controls.Docking.TabGroupNode, ByVal lookingFor As String, ByVal activate As Boolean)
         Dim tp As NETXP.Controls.Docking.TabPage
         For Each tp In n.TabPages
-            If tp.Title = lookingFor Then
+            If tp.Title = lookingFor Or tp.Title = lookingFor & "*" Then
                 'select and bring to front
                 If activate = True Then tp.BringToFront()
                 If activate = True Then tp.Selected = True

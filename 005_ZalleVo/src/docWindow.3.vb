@@ -14,7 +14,6 @@ Partial Public Class docWindow
         Dim fileExtension, inBuffer, f, fontName, fontSize, lineNumbers, currentLine, whiteSpace, doAutoRefresh
         Dim fr, fg, fb As Integer
 
-        fileExtension = LCase(Mid(filename, InStrRev(filename, ".")))
         thisDateStamp = File.GetLastWriteTime(filename)
         fullFileName = filename
         MainWindow1.stbStatusBar.Panels(2).Text = filename
