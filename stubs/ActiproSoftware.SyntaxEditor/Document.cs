@@ -94,6 +94,7 @@ namespace ActiproSoftware.SyntaxEditor
             tokens = null;
             lineStarts = null;
             UndoRedo.Record(new TextEdit(p, old.Substring(p, old.Length - p - s), now.Substring(p, now.Length - p - s)));
+            Indicators.TextReplaced(p, old.Length - p - s, now.Length - p - s);
         }
 
         internal static bool IsWordChar(char c) => char.IsLetterOrDigit(c) || c == '_';

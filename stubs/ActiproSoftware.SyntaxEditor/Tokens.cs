@@ -130,6 +130,14 @@ namespace ActiproSoftware.SyntaxEditor
 
         public void Clear() { list.Clear(); document.Editor?.Invalidate(); }
 
+        /// <summary>Follows an edit of the text: indicators after it move by the change in length,
+        /// and one whose span the edit changes is dropped.</summary>
+        internal void TextReplaced(int offset, int removed, int inserted)
+        {
+            list.RemoveAll(i => i.EndOffset > offset && i.StartOffset < offset + removed);
+            foreach (var i in list) if (i.StartOffset >= offset) i.StartOffset += inserted - removed;
+        }
+
         /// <summary>The indicators whose span holds the offset.</summary>
         public SpanIndicator[] GetSpanIndicatorsForOffset(int offset) =>
             list.FindAll(i => i.StartOffset <= offset && offset < i.EndOffset).ToArray();

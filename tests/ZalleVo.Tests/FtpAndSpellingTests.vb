@@ -198,6 +198,13 @@ Public Class SpellingTests
         Assert.Contains("world", offered)
         UI(Sub() doc.contextMenuPlus.MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = "world").PerformClick())
         Assert.Contains("Hello world zallevoword", UI(Function() doc.codeWindow2.Document.Text))
+        Assert.Equal({"zallevoword"}, marked())
+        ' Text typed before a mark moves the mark with its word.
+        UI(Sub()
+               doc.codeWindow2.Caret.Offset = doc.codeWindow2.Document.Text.IndexOf("Hello")
+               doc.codeWindow2.SelectedView.SelectedText = "Oh "
+           End Sub)
+        Assert.Equal({"zallevoword"}, marked())
 
         ' "Add to Dictionary" keeps the word in the user file and clears its mark.
         popup("zallevoword")
