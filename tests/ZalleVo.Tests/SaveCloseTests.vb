@@ -37,7 +37,7 @@ Public Class SaveCloseTests
            End Sub)
     End Sub
 
-    Private Function Title(ByVal doc As docWindow) As String
+    Friend Shared Function Title(ByVal doc As docWindow) As String
         Return UI(Function() If(TypeOf doc.Parent Is DockPage AndAlso doc.Parent.Parent IsNot Nothing, CType(doc.Parent, DockPage).Title, Nothing))
     End Function
 
