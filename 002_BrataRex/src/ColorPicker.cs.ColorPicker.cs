@@ -240,7 +240,9 @@ namespace BrataRex
 			UserNativeMethods.ReleaseDC(0, desk);
 			GdiNativeMethods.DeleteDC(dest);
 			bool success = GdiNativeMethods.DeleteObject(hBitmap);
-			return bmp.GetPixel(0,0);
+			Color pixel = bmp.GetPixel(0,0);
+			bmp.Dispose();
+			return pixel;
 		}
 
 		/// <summary>
