@@ -21,12 +21,11 @@ namespace BrataRex
 		private PointEditor edCoords;
 		private HexColorPicker edHTML;
 		private HexColorEditor edHex;
-		private RgbColorBox btnRGB;
+		private RgbColorBox edRGB;
 		private HsvColorPicker edHSV;
 		private CmykPicker edCMYK;
 		private Color m_Color;
 		private Border3DStyle m_Border;
-		private const int m_StrangeConsts = 13369376;
 		PickModes m_PickMode;
 		private bool m_GlobalPick;
 		public ColorPicker()
@@ -39,20 +38,20 @@ namespace BrataRex
 			edCoords = new PointEditor();
 			edHTML = new HexColorPicker();
 			edHex = new HexColorEditor();
-			btnRGB = new RgbColorBox();
+			edRGB = new RgbColorBox();
 			edHSV = new HsvColorPicker();
 			edCMYK = new CmykPicker();
 			m_Color = Color.Black;
 			m_Border = Border3DStyle.Flat;
 			m_PickMode = PickModes.pmDragging;
 			InitializeComponent();
-			this.Controls.Add((Control)lblColor);
-			this.Controls.Add((Control)edCoords);
-			this.Controls.Add((Control)edHTML);
-			this.Controls.Add((Control)edHex);
-			this.Controls.Add((Control)btnRGB);
-			this.Controls.Add((Control)edHSV);
-			this.Controls.Add((Control)edCMYK);
+			this.Controls.Add(lblColor);
+			this.Controls.Add(edCoords);
+			this.Controls.Add(edHTML);
+			this.Controls.Add(edHex);
+			this.Controls.Add(edRGB);
+			this.Controls.Add(edHSV);
+			this.Controls.Add(edCMYK);
 			this.SetStyle(ControlStyles.UserMouse, true);
 			// The returned licence is kept so that Dispose can release it.
 			this.license = System.ComponentModel.LicenseManager.Validate(typeof(ColorPicker), (object)this);
@@ -80,7 +79,7 @@ namespace BrataRex
 		/// is outside the swatch because the label holds the mouse capture while the button is
 		/// down.
 		/// </summary>
-		private void OnButtonMouseMouse(object sender, MouseEventArgs e)
+		private void OnButtonMouseMove(object sender, MouseEventArgs e)
 		{
 			if (!m_GlobalPick)
 			{
@@ -127,7 +126,7 @@ namespace BrataRex
 		{
 			components = new System.ComponentModel.Container();
 			lblColor.BackColor = Color.Black;
-			lblColor.MouseMove += new MouseEventHandler(OnButtonMouseMouse);
+			lblColor.MouseMove += new MouseEventHandler(OnButtonMouseMove);
 			lblColor.MouseDown += new MouseEventHandler(OnButtonMouseDown);
 			lblColor.MouseUp += new MouseEventHandler(OnButtonMouseUp);
 			timer1.Tick += new EventHandler(OnTimer);
@@ -176,9 +175,9 @@ namespace BrataRex
 			edHTML.Height = edHTML.Visible ? COLOR_SIZE : 0;
 			edHex.Location = new Point(leftPos, edHTML.Bottom + (edHTML.Visible ? 2 : 0));
 			edHex.Height = edHex.Visible ? COLOR_SIZE : 0;
-			btnRGB.Location = new Point(leftPos, edHex.Bottom + (edHex.Visible ? 2 : 0));
-			btnRGB.Height = btnRGB.Visible ? COLOR_SIZE : 0;
-			edHSV.Location = new Point(leftPos, btnRGB.Bottom + (btnRGB.Visible ? 2 : 0));
+			edRGB.Location = new Point(leftPos, edHex.Bottom + (edHex.Visible ? 2 : 0));
+			edRGB.Height = edRGB.Visible ? COLOR_SIZE : 0;
+			edHSV.Location = new Point(leftPos, edRGB.Bottom + (edRGB.Visible ? 2 : 0));
 			edHSV.Height = edHSV.Visible ? COLOR_SIZE : 0;
 			/// Adjusting new position
 			if (edHSV.Bottom + (edCMYK.Visible ? 2 : 0) > lblColor.Bottom)
@@ -214,7 +213,7 @@ namespace BrataRex
 			edCoords.Coords = pt;
 			edHTML.Value = m_Color;
 			edHex.Value = m_Color;
-			btnRGB.Value = m_Color;
+			edRGB.Value = m_Color;
 			edHSV.Value = m_Color;
 			edCMYK.Value = m_Color;
 			return m_Color;
@@ -227,19 +226,18 @@ namespace BrataRex
 		{
 			IntPtr desk = UserNativeMethods.GetDC(IntPtr.Zero);
 			IntPtr dest = GdiNativeMethods.CreateCompatibleDC(desk);
-			IntPtr src = desk;
 			const int bitmapWidth = 1;
 			const int bitmapHeight = 1;
-			IntPtr hBitmap = GdiNativeMethods.CreateCompatibleBitmap(src, bitmapWidth, bitmapHeight);
+			IntPtr hBitmap = GdiNativeMethods.CreateCompatibleBitmap(desk, bitmapWidth, bitmapHeight);
 			IntPtr hOldBitmap = GdiNativeMethods.SelectObject(dest, hBitmap);
-			GdiNativeMethods.BitBlt(dest, 0, 0, 1, 1, desk, pt.X, pt.Y, m_StrangeConsts);
+			GdiNativeMethods.BitBlt(dest, 0, 0, bitmapWidth, bitmapHeight, desk, pt.X, pt.Y, GdiNativeMethods.SRCCOPY);
 			// The bitmap is selected back out of the memory DC before the managed Bitmap is built
 			// from it and before the GDI handles are released.
 			hBitmap = GdiNativeMethods.SelectObject(dest, hOldBitmap);
 			System.Drawing.Bitmap bmp = Image.FromHbitmap(hBitmap);
 			UserNativeMethods.ReleaseDC(0, desk);
 			GdiNativeMethods.DeleteDC(dest);
-			bool success = GdiNativeMethods.DeleteObject(hBitmap);
+			GdiNativeMethods.DeleteObject(hBitmap);
 			Color pixel = bmp.GetPixel(0,0);
 			bmp.Dispose();
 			return pixel;
@@ -328,7 +326,7 @@ namespace BrataRex
 				edCoords.ShowCopyButton = value;
 				edHTML.ShowCopyButton = value;
 				edHex.ShowCopyButton = value;
-				btnRGB.ShowCopyButton = value;
+				edRGB.ShowCopyButton = value;
 				edHSV.ShowCopyButton = value;
 				edCMYK.ShowCopyButton = value;
 				AdjustButtons();
@@ -399,11 +397,11 @@ namespace BrataRex
 		{
 			get
 			{
-				return btnRGB.Visible;
+				return edRGB.Visible;
 			}
 			set
 			{
-				btnRGB.Visible = value;
+				edRGB.Visible = value;
 				AdjustButtons();
 			}
 		}
@@ -458,7 +456,7 @@ namespace BrataRex
 				edCoords.DesignStyle = value;
 				edHTML.DesignStyle = value;
 				edHex.DesignStyle = value;
-				btnRGB.DesignStyle = value;
+				edRGB.DesignStyle = value;
 				edHSV.DesignStyle = value;
 				edCMYK.DesignStyle = value;
 				lblColor.BorderStyle = value;
@@ -489,7 +487,7 @@ namespace BrataRex
 				edCoords.EditBackColor = value;
 				edHTML.EditBackColor = value;
 				edHex.EditBackColor = value;
-				btnRGB.EditBackColor = value;
+				edRGB.EditBackColor = value;
 				edHSV.EditBackColor = value;
 				edCMYK.EditBackColor = value;
 				Invalidate();
@@ -508,7 +506,7 @@ namespace BrataRex
 				edCoords.EditForeColor = value;
 				edHTML.EditForeColor = value;
 				edHex.EditForeColor = value;
-				btnRGB.EditForeColor = value;
+				edRGB.EditForeColor = value;
 				edHSV.EditForeColor = value;
 				edCMYK.EditForeColor = value;
 				Invalidate();
@@ -527,7 +525,7 @@ namespace BrataRex
 				edCoords.StaticForeColor = value;
 				edHTML.StaticForeColor = value;
 				edHex.StaticForeColor = value;
-				btnRGB.StaticForeColor = value;
+				edRGB.StaticForeColor = value;
 				edHSV.StaticForeColor = value;
 				edCMYK.StaticForeColor = value;
 				Invalidate();
@@ -546,7 +544,7 @@ namespace BrataRex
 				edCoords.EditFont = value;
 				edHTML.EditFont = value;
 				edHex.EditFont = value;
-				btnRGB.EditFont = value;
+				edRGB.EditFont = value;
 				edHSV.EditFont = value;
 				edCMYK.EditFont = value;
 				Invalidate();
@@ -566,7 +564,7 @@ namespace BrataRex
 				edCoords.StaticFont = value;
 				edHTML.StaticFont = value;
 				edHex.StaticFont = value;
-				btnRGB.StaticFont = value;
+				edRGB.StaticFont = value;
 				edHSV.StaticFont = value;
 				edCMYK.StaticFont = value;
 				Invalidate();
@@ -600,7 +598,7 @@ namespace BrataRex
 				lblColor.BackColor = value;
 				edHTML.Value = value;
 				edHex.Value = value;
-				btnRGB.Value = value;
+				edRGB.Value = value;
 				edHSV.Value = value;
 				edCMYK.Value = value;
 			}
@@ -653,7 +651,7 @@ namespace BrataRex
 		[CategoryAttribute("ColorPicker")]
 		public ColorRGB PickedColorRGB
 		{
-			get {return btnRGB.ValueRGB;}
+			get {return edRGB.ValueRGB;}
 		}
 		/// <summary>
 		/// To set and retrieve TabStop property
@@ -665,7 +663,7 @@ namespace BrataRex
 				edCoords.TabStop = value;
 				edHTML.TabStop = value;
 				edHex.TabStop = value;
-				btnRGB.TabStop = value;
+				edRGB.TabStop = value;
 				edHSV.TabStop = value;
 				edCMYK.TabStop = value;
 			}
@@ -686,7 +684,7 @@ namespace BrataRex
 				edCoords.TabIndex = value;
 				edHTML.TabIndex = value;
 				edHex.TabIndex = value;
-				btnRGB.TabIndex = value;
+				edRGB.TabIndex = value;
 				edHSV.TabIndex = value;
 				edCMYK.TabIndex = value;
 				base.TabIndex = value;
