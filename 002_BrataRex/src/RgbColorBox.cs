@@ -1,5 +1,4 @@
 using System;
-using Canvas = System.Drawing.Graphics;
 namespace BrataRex
 {
 	/// <summary>
@@ -10,11 +9,11 @@ namespace BrataRex
 	{
 		private System.ComponentModel.Container components;
 
+		private System.Windows.Forms.Label RedLabel;
+
 		private System.Windows.Forms.Label GreenLabel;
 
 		private System.Windows.Forms.Label BlueLabel;
-
-		private System.Windows.Forms.Label RedLabel;
 
 		private System.Windows.Forms.Label RedValue;
 
@@ -31,9 +30,9 @@ namespace BrataRex
 		public RgbColorBox()
 		{
 			components = null;
+			RedLabel = new System.Windows.Forms.Label();
 			GreenLabel = new System.Windows.Forms.Label();
 			BlueLabel = new System.Windows.Forms.Label();
-			RedLabel = new System.Windows.Forms.Label();
 			RedValue = new System.Windows.Forms.Label();
 			GreenValue = new System.Windows.Forms.Label();
 			BlueValue = new System.Windows.Forms.Label();
@@ -43,9 +42,9 @@ namespace BrataRex
 			// The labels are laid out before they are added to Controls, so the control's width is
 			// already final when they are attached.
 			InitComponents();
+			base.Controls.Add(RedLabel);
 			base.Controls.Add(GreenLabel);
 			base.Controls.Add(BlueLabel);
-			base.Controls.Add(RedLabel);
 			base.Controls.Add(RedValue);
 			base.Controls.Add(GreenValue);
 			base.Controls.Add(BlueValue);
@@ -57,37 +56,37 @@ namespace BrataRex
 
 		private void InitComponents()
 		{
-			GreenLabel.Location = new System.Drawing.Point(0, 1);
-			GreenLabel.Size = new System.Drawing.Size(14, 16);
-			GreenLabel.Text = "R:";
-			GreenLabel.Font = new System.Drawing.Font("Microsoft Sans Serif", 7f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)204);
+			RedLabel.Location = new System.Drawing.Point(0, 1);
+			RedLabel.Size = new System.Drawing.Size(14, 16);
+			RedLabel.Text = "R:";
+			RedLabel.Font = new System.Drawing.Font("Microsoft Sans Serif", 7f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)204);
 			RedValue.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
 			// Each box starts at the Right of the control before it, so changing one Size shifts
 			// everything after it. With the current sizes the boxes sit at 14, 54 and 94 and the
 			// button at 122.
-			RedValue.Location = new System.Drawing.Point(GreenLabel.Right, 0);
+			RedValue.Location = new System.Drawing.Point(RedLabel.Right, 0);
 			RedValue.Size = new System.Drawing.Size(24, 16);
 			RedValue.BackColor = System.Drawing.Color.White;
 			RedValue.Text = "0";
 			RedValue.ForeColor = System.Drawing.Color.Indigo;
 			RedValue.Font = new System.Drawing.Font("Microsoft Sans Serif", 7.5f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)204);
-			BlueLabel.Location = new System.Drawing.Point(RedValue.Right + 2, 1);
-			BlueLabel.Size = new System.Drawing.Size(14, 16);
-			BlueLabel.Text = "G:";
-			BlueLabel.Font = new System.Drawing.Font("Microsoft Sans Serif", 7f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)204);
+			GreenLabel.Location = new System.Drawing.Point(RedValue.Right + 2, 1);
+			GreenLabel.Size = new System.Drawing.Size(14, 16);
+			GreenLabel.Text = "G:";
+			GreenLabel.Font = new System.Drawing.Font("Microsoft Sans Serif", 7f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)204);
 			GreenValue.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			GreenValue.Location = new System.Drawing.Point(BlueLabel.Right, 0);
+			GreenValue.Location = new System.Drawing.Point(GreenLabel.Right, 0);
 			GreenValue.Size = new System.Drawing.Size(24, 16);
 			GreenValue.BackColor = System.Drawing.Color.White;
 			GreenValue.Text = "0";
 			GreenValue.ForeColor = System.Drawing.Color.Indigo;
 			GreenValue.Font = new System.Drawing.Font("Microsoft Sans Serif", 7.5f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)204);
-			RedLabel.Location = new System.Drawing.Point(GreenValue.Right + 2, 1);
-			RedLabel.Size = new System.Drawing.Size(14, 16);
-			RedLabel.Text = "B:";
-			RedLabel.Font = new System.Drawing.Font("Microsoft Sans Serif", 7f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)204);
+			BlueLabel.Location = new System.Drawing.Point(GreenValue.Right + 2, 1);
+			BlueLabel.Size = new System.Drawing.Size(14, 16);
+			BlueLabel.Text = "B:";
+			BlueLabel.Font = new System.Drawing.Font("Microsoft Sans Serif", 7f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)204);
 			BlueValue.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			BlueValue.Location = new System.Drawing.Point(RedLabel.Right, 0);
+			BlueValue.Location = new System.Drawing.Point(BlueLabel.Right, 0);
 			BlueValue.Size = new System.Drawing.Size(24, 16);
 			BlueValue.BackColor = System.Drawing.Color.White;
 			BlueValue.Text = "0";
@@ -136,13 +135,13 @@ namespace BrataRex
 		{
 			get
 			{
-				return GreenLabel.ForeColor;
+				return RedLabel.ForeColor;
 			}
 			set
 			{
+				RedLabel.ForeColor = value;
 				GreenLabel.ForeColor = value;
 				BlueLabel.ForeColor = value;
-				RedLabel.ForeColor = value;
 			}
 		}
 
@@ -150,13 +149,13 @@ namespace BrataRex
 		{
 			get
 			{
-				return GreenLabel.BackColor;
+				return RedLabel.BackColor;
 			}
 			set
 			{
+				RedLabel.BackColor = value;
 				GreenLabel.BackColor = value;
 				BlueLabel.BackColor = value;
-				RedLabel.BackColor = value;
 			}
 		}
 
@@ -164,13 +163,13 @@ namespace BrataRex
 		{
 			get
 			{
-				return GreenLabel.Font;
+				return RedLabel.Font;
 			}
 			set
 			{
+				RedLabel.Font = value;
 				GreenLabel.Font = value;
 				BlueLabel.Font = value;
-				RedLabel.Font = value;
 			}
 		}
 
@@ -328,7 +327,7 @@ namespace BrataRex
 		}
 
 		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
-		public static extern int StretchBlt(IntPtr srchDC, int srcX, int srcY, int srcW, int srcH, IntPtr desthDC, int destX, int destY, int destW, int destH, int op);
+		public static extern int StretchBlt(IntPtr hdcDest, int xDest, int yDest, int wDest, int hDest, IntPtr hdcSrc, int xSrc, int ySrc, int wSrc, int hSrc, int rop);
 
 		[System.Runtime.InteropServices.DllImport("gdi32.dll")]
 		public static extern bool Rectangle(IntPtr hDC, int left, int top, int right, int bottom);
@@ -365,7 +364,7 @@ namespace BrataRex
 		/// Draws with R2_NOTXORPEN, so drawing the same rectangle again with the same pen restores
 		/// the pixels underneath. This lets a selection frame be erased without a repaint.
 		/// </summary>
-		public static void DrawXORRectangle(Canvas graphics, System.Drawing.Pen pen, System.Drawing.Rectangle rectangle)
+		public static void DrawXORRectangle(System.Drawing.Graphics graphics, System.Drawing.Pen pen, System.Drawing.Rectangle rectangle)
 		{
 			// While the HDC is held, the Graphics object must not be used; ReleaseHdc at the end
 			// ends that state. An exception between the two calls would leave the HDC unreleased.
@@ -385,10 +384,10 @@ namespace BrataRex
 			graphics.ReleaseHdc(hdc);
 		}
 
-		public static void DrawXORLine(Canvas e, System.Drawing.Pen p, int x, int y, int x2, int y2)
+		public static void DrawXORLine(System.Drawing.Graphics graphics, System.Drawing.Pen pen, int x, int y, int x2, int y2)
 		{
-			IntPtr hdc = e.GetHdc();
-			IntPtr hObj = GdiNativeMethods.CreatePen((int)p.DashStyle, (int)p.Width, ArgbToColorRef(p.Color.ToArgb()));
+			IntPtr hdc = graphics.GetHdc();
+			IntPtr hObj = GdiNativeMethods.CreatePen((int)pen.DashStyle, (int)pen.Width, ArgbToColorRef(pen.Color.ToArgb()));
 			IntPtr oldObj = GdiNativeMethods.SelectObject(hdc, hObj);
 			GdiNativeMethods.SetROP2(hdc, (int)GdiNativeMethods.DrawingMode.R2_NOTXORPEN);
 			// The previous position is written to a shared static field, so concurrent calls
@@ -398,7 +397,7 @@ namespace BrataRex
 			GdiNativeMethods.LineTo(hdc, x2, y2);
 			GdiNativeMethods.SelectObject(hdc, oldObj);
 			GdiNativeMethods.DeleteObject(hObj);
-			e.ReleaseHdc(hdc);
+			graphics.ReleaseHdc(hdc);
 		}
 	}
 }
