@@ -59,19 +59,17 @@ namespace BrataRex
 			return UserNativeMethods.Handles.Remove(hDC) ? 1 : 0;
 		}
 
-		public static IntPtr BitBlt(IntPtr srchDC, int srcX, int srcY, int srcW, int srcH, IntPtr desthDC, int destX, int destY, int op)
+		public static IntPtr BitBlt(IntPtr hdcDest, int xDest, int yDest, int wDest, int hDest, IntPtr hdcSrc, int xSrc, int ySrc, int rop)
 		{
-			// The parameter names are swapped against GDI's order: the first DC is the one drawn on
-			// at (srcX, srcY), the second the one read from at (destX, destY).
-			UserNativeMethods.DeviceContext target = (UserNativeMethods.DeviceContext)UserNativeMethods.Handles[srchDC];
-			UserNativeMethods.DeviceContext source = (UserNativeMethods.DeviceContext)UserNativeMethods.Handles[desthDC];
+			UserNativeMethods.DeviceContext target = (UserNativeMethods.DeviceContext)UserNativeMethods.Handles[hdcDest];
+			UserNativeMethods.DeviceContext source = (UserNativeMethods.DeviceContext)UserNativeMethods.Handles[hdcSrc];
 			if (!source.Screen || target.Selected == IntPtr.Zero)
 			{
 				return IntPtr.Zero;
 			}
 			using (Graphics g = Graphics.FromImage((Bitmap)UserNativeMethods.Handles[target.Selected]))
 			{
-				g.CopyFromScreen(source.Origin.X + destX, source.Origin.Y + destY, srcX, srcY, new Size(srcW, srcH), (CopyPixelOperation)op);
+				g.CopyFromScreen(source.Origin.X + xSrc, source.Origin.Y + ySrc, xDest, yDest, new Size(wDest, hDest), (CopyPixelOperation)rop);
 			}
 			return new IntPtr(1);
 		}
