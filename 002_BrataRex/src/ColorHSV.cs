@@ -17,8 +17,7 @@ namespace BrataRex
         /// </summary>
         public override string ToString()
         {
-            string result = H.ToString() + "," + S.ToString() + "," + V.ToString();
-            return result;
+            return H.ToString() + "," + S.ToString() + "," + V.ToString();
         }
 
         public ColorHSV(int H, int S, int V)

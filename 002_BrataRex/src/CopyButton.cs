@@ -65,9 +65,8 @@ namespace BrataRex
 
 		protected override void OnPaint(PaintEventArgs e)
 		{
-			Graphics g = e.Graphics;
 			// base.OnPaint is not called, so the whole face is drawn here.
-			ControlPaint.DrawButton(g, 0, 0, Width, Height, m_State);
+			ControlPaint.DrawButton(e.Graphics, 0, 0, Width, Height, m_State);
 			if (m_ButtonImage != null)
 			{
 				e.Graphics.DrawImage(

@@ -70,9 +70,7 @@ namespace BrataRex
         /// </summary>
         protected string Byte2Hex(byte byteValue)
         {
-            string stringHexValue = string.Format("{0:x}" , byteValue).ToUpper().PadLeft(2,'0');
-
-            return stringHexValue;
+            return string.Format("{0:x}" , byteValue).ToUpper().PadLeft(2,'0');
         }
 
         protected override void Dispose(bool disposing)

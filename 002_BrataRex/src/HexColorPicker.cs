@@ -68,8 +68,7 @@ namespace BrataRex
 		{
 			// The format gives lowercase hex with no padding, so it is upper-cased and padded;
 			// e.g. 10 becomes "a", then "A", then "0A".
-			string hex = String.Format("{0:x}",byteValue).ToUpper().PadLeft(2,'0');
-			return hex;
+			return String.Format("{0:x}",byteValue).ToUpper().PadLeft(2,'0');
 		}
 
 		protected override void Dispose( bool disposing )
