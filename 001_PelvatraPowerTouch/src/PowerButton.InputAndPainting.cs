@@ -435,7 +435,7 @@ namespace Pelvatra.PowerTouch
 		/// Nothing to copy: FillTheBackground paints every pixel in OnPaint, the parent's colour included
 		/// outside the rounded XP edge, and TranslucentStyle (which would let the parent show) has no setter.
 		/// </summary>
-		private void DrawParentmemoryDC()
+		private void DrawParentMemoryDC()
 		{
 		}
 

@@ -2422,7 +2422,7 @@ namespace Pelvatra.PowerTouch
 		{
 			// The base is not called, so the default background erase never runs. The background
 			// comes from the parent memory DC instead, which avoids flicker.
-			DrawParentmemoryDC();
+			DrawParentMemoryDC();
 		}
 		#endregion Control event handling methods
 
@@ -3083,14 +3083,14 @@ namespace Pelvatra.PowerTouch
 		unsafe private HBITMAP__ * CreateDarkerOrLighterBitmap(HBITMAP__ *  hBitmap
 						,uint dwWidth, uint dwHeight, uint crTrans, [MarshalAs( UnmanagedType.U1)]bool bDarker)
 		{
-			HDC__ * hdcOr;
+			HDC__ * hdcCopy;
 			HDC__*  hdcCompatible;
 			HBITMAP__* hbmpCopy;
 			HDC__ * hDC;
 			HBITMAP__ * hbmpCopyOld;
 			HBITMAP__ * hbmpOld;
-			int nPixel;
-			int nPixelCol;
+			int nColumn;
+			int nRow;
 			uint dwColor;
 			
 			// Compatible device context
@@ -3100,8 +3100,8 @@ namespace Pelvatra.PowerTouch
 			{
 				return null;
 			}
-			hdcOr = Module.CreateCompatibleDC(hDC);
-			if (hdcOr == null)
+			hdcCopy = Module.CreateCompatibleDC(hDC);
+			if (hdcCopy == null)
 			{
 				Module.ReleaseDC(0,hDC);
 				return null;
@@ -3109,7 +3109,7 @@ namespace Pelvatra.PowerTouch
 			hdcCompatible = Module.CreateCompatibleDC(hDC);
 			if (hdcCompatible == null)
 			{
-				Module.DeleteDC(hdcOr);
+				Module.DeleteDC(hdcCopy);
 				Module.ReleaseDC(0,hDC);
 				return null;
 			}
@@ -3119,16 +3119,16 @@ namespace Pelvatra.PowerTouch
 			hbmpCopy = Module.CreateCompatibleBitmap(hDC, (int)dwWidth, (int)dwHeight);
 			if (hbmpCopy != null)
 			{
-				hbmpCopyOld = (HBITMAP__*) Module.SelectObject(hdcOr, hbmpCopy);
+				hbmpCopyOld = (HBITMAP__*) Module.SelectObject(hdcCopy, hbmpCopy);
 				hbmpOld = (HBITMAP__*) Module.SelectObject(hdcCompatible, hBitmap);
 				
 				// Copy the bitmap
-				for (nPixelCol = 0; nPixelCol < dwHeight; nPixelCol++)
+				for (nRow = 0; nRow < dwHeight; nRow++)
 				{
-					for (nPixel = 0; nPixel < dwWidth; nPixel++)
+					for (nColumn = 0; nColumn < dwWidth; nColumn++)
 					{
 						// Get the color of a single pixel
-						dwColor = Module.GetPixel(hdcCompatible, nPixel, nPixelCol);
+						dwColor = Module.GetPixel(hdcCompatible, nColumn, nRow);
 						
 						// If transparent, do not apply the lighter color
 						if (dwColor != crTrans)
@@ -3140,22 +3140,22 @@ namespace Pelvatra.PowerTouch
 							else
 								crNewColor = LighterColor(dwColor);
 							
-							Module.SetPixel(hdcOr, nPixel, nPixelCol, crNewColor);
+							Module.SetPixel(hdcCopy, nColumn, nRow, crNewColor);
 						} 
 						else
 						{
-							Module.SetPixel( hdcOr, nPixel, nPixelCol, dwColor);
+							Module.SetPixel( hdcCopy, nColumn, nRow, dwColor);
 						}
 					}
 				}
 											
 				// The original bitmaps are selected back in before the DCs are deleted. A bitmap
 				// still selected into a DC cannot be used elsewhere.
-				Module.SelectObject(hdcOr, hbmpCopyOld);
+				Module.SelectObject(hdcCopy, hbmpCopyOld);
 				Module.SelectObject(hdcCompatible, hbmpOld);
 			}
 			
-			Module.DeleteDC(hdcOr);
+			Module.DeleteDC(hdcCopy);
 			Module.DeleteDC(hdcCompatible);
 
 			// release the device context
@@ -3332,7 +3332,7 @@ namespace Pelvatra.PowerTouch
 		/// </summary>
 		private void SetOffice2003LookDefaults()
 		{
-			uint crMouseInColor1, crMouseInColor2, crMouseInBorderColor;
+			uint crGradientColor1, crGradientColor2, crMouseInBorderColor;
             m_bEnableDownProperties = true;
 			m_bEnableMouseInProperties = true;
 			PowerButtonEnum.asdXPColorScheme nXPColorScheme = GetXPColorScheme();
@@ -3343,32 +3343,32 @@ namespace Pelvatra.PowerTouch
 				{
 					// The scheme colors are packed as (B<<16)|(G<<8)|R, the same layout as the
 					// setters.
-					crMouseInColor1 = (uint)((252 << 16) | (225 << 8) | (203));
-					crMouseInColor2 = (uint)((224 << 16) | (165 << 8) | (125));
+					crGradientColor1 = (uint)((252 << 16) | (225 << 8) | (203));
+					crGradientColor2 = (uint)((224 << 16) | (165 << 8) | (125));
 					crMouseInBorderColor = (uint)((128 << 16) | (0 << 8) | (0));
 					break;
 				}
 
 				case PowerButtonEnum.asdXPColorScheme.OliveGreen:
 				{
-					crMouseInColor1 = (uint)((207 << 16) | (240 << 8) | (234));
-					crMouseInColor2 = (uint)((140 << 16) | (192 << 8) | (177));
+					crGradientColor1 = (uint)((207 << 16) | (240 << 8) | (234));
+					crGradientColor2 = (uint)((140 << 16) | (192 << 8) | (177));
 					crMouseInBorderColor = (uint)((56 << 16) | (93 << 8) | (63));
 					break;
 				}
 
 				case PowerButtonEnum.asdXPColorScheme.Silver:
 				{
-					crMouseInColor1 = (uint)((236 << 16) | (226 << 8) | (225));
-					crMouseInColor2 = (uint)((177 << 16) | (147 << 8) | (149));
+					crGradientColor1 = (uint)((236 << 16) | (226 << 8) | (225));
+					crGradientColor2 = (uint)((177 << 16) | (147 << 8) | (149));
 					crMouseInBorderColor = (uint)((11 << 16) | (75 << 8) | (75));
 					break;
 				}
 
 				default:
 				{
-					crMouseInColor1 = 0;
-					crMouseInColor2 = 0;
+					crGradientColor1 = 0;
+					crGradientColor2 = 0;
 					crMouseInBorderColor = 0;
 					break;
 				}
@@ -3377,8 +3377,8 @@ namespace Pelvatra.PowerTouch
 			m_bGradient = true;
 			m_nGradientStyle = PowerButtonEnum.asdGradientFillStyle.GradientStyleHorizontal;
 			m_nGradientStyleVariant = PowerButtonEnum.asdGradientStyleVariant.GradientStyleVariant1;
-			m_crGradientColor1 = crMouseInColor1;
-			m_crGradientColor2 = crMouseInColor2;
+			m_crGradientColor1 = crGradientColor1;
+			m_crGradientColor2 = crGradientColor2;
 
 			m_bMouseInGradient = true;
 			m_nMouseInGradientStyle = PowerButtonEnum.asdGradientFillStyle.GradientStyleHorizontal;
@@ -3671,12 +3671,12 @@ namespace Pelvatra.PowerTouch
 		{
 			HDC__ * hDC;
 			HDC__ * hdcCompatible;
-			HDC__ * hdcOr;
+			HDC__ * hdcSource;
 			HBITMAP__ * hbmpOld;
 			HBITMAP__ * hbmpCopy;
 			HBITMAP__ * hbmpCopyOld;
-			int nPixel;
-			int nPixelCol;
+			int nColumn;
+			int nRow;
 			uint dwColor;
 
 			// Compatible device context
@@ -3692,8 +3692,8 @@ namespace Pelvatra.PowerTouch
 				Module.ReleaseDC(0,hDC);
 				return null;
 			}
-			hdcOr = Module.CreateCompatibleDC(hDC);
-			if (hdcOr == null)
+			hdcSource = Module.CreateCompatibleDC(hDC);
+			if (hdcSource == null)
 			{
 				Module.DeleteDC(hdcCompatible);
 				Module.ReleaseDC(0,hDC);
@@ -3705,27 +3705,27 @@ namespace Pelvatra.PowerTouch
 			if (hbmpCopy != null)
 			{
 				hbmpCopyOld = (HBITMAP__*) Module.SelectObject(hdcCompatible, hbmpCopy);
-				hbmpOld = (HBITMAP__*)Module.SelectObject( hdcOr, hBitmap);
+				hbmpOld = (HBITMAP__*)Module.SelectObject( hdcSource, hBitmap);
 				
 				// Copy the bitmap
-				for (nPixelCol=0; nPixelCol<dwHeight; nPixelCol++)
+				for (nRow=0; nRow<dwHeight; nRow++)
 				{
-					for (nPixel=0; nPixel<dwWidth; nPixel++)
+					for (nColumn=0; nColumn<dwWidth; nColumn++)
 					{
 						// Get the color of a single pixel
-						dwColor = Module.GetPixel(hdcOr, nPixel, nPixelCol);
+						dwColor = Module.GetPixel(hdcSource, nColumn, nRow);
 						
-						Module.SetPixel(hdcCompatible, nPixel, nPixelCol,dwColor);
+						Module.SetPixel(hdcCompatible, nColumn, nRow,dwColor);
 					}
 				}
 											
 				Module.SelectObject(hdcCompatible, hbmpCopyOld);
-				Module.SelectObject(hdcOr, hbmpOld);
+				Module.SelectObject(hdcSource, hbmpOld);
 			}
 			
 			// Releases the device context
 			Module.DeleteDC(hdcCompatible);
-			Module.DeleteDC(hdcOr);
+			Module.DeleteDC(hdcSource);
 			Module.ReleaseDC(0,hDC);
 
 			return hbmpCopy;
