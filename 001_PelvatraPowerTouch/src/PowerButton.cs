@@ -34,7 +34,7 @@ namespace Pelvatra.PowerTouch
 		private uint m_crBevelLowerShade;
 		
 		/// <summary>
-		/// Unmanaged string. The getters read its character buffer through *(char**), so it has to
+		/// Unmanaged string. The getters read its character buffer through m_pchData, so it has to
 		/// point to a valid native string before any getter runs.
 		/// </summary>
 		private	unsafe _String * m_strTooltipText;
@@ -571,7 +571,7 @@ namespace Pelvatra.PowerTouch
 			{
 				// A new managed string is built from the native buffer on every call. Edits to the
 				// returned string never reach the stored value.
-				return new String( *(char**)m_strTooltipText);
+				return new String( m_strTooltipText->m_pchData);
 			}
 			set { SetTooltipText(value); }
 		}
@@ -665,7 +665,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				return new String(*(char**)m_strClickSoundFile);
+				return new String(m_strClickSoundFile->m_pchData);
 			}
 		}
 		
@@ -745,7 +745,7 @@ namespace Pelvatra.PowerTouch
 					DrawTheButton();
 				}
 			}
-			get{ return new string(*(char**)m_strHyperlinkAddress);}
+			get{ return new string(m_strHyperlinkAddress->m_pchData);}
 		}
 		
 		[Category("Appearance"),RefreshProperties(RefreshProperties.Repaint),Description("Returns/sets the color scheme that is associated with the 'XPStyle' Appearance.")]
@@ -1125,7 +1125,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				return new String(*(char**)m_strMouseInSoundFile);
+				return new String(m_strMouseInSoundFile->m_pchData);
 			}
 		}
 
@@ -1137,7 +1137,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				return new String(*(char**)m_strTextMargins);
+				return new String(m_strTextMargins->m_pchData);
 			}
 			set
 			{
@@ -1163,7 +1163,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				return new String(*(char**)this.m_strImageMargins);
+				return new String(this.m_strImageMargins->m_pchData);
 			}
 			set
 			{
@@ -1689,7 +1689,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				return new String(*(char**)m_strCornerStyle);
+				return new String(m_strCornerStyle->m_pchData);
 			}
 		}
 
@@ -1699,7 +1699,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				return new String(*(char**)m_strCornerRoundingLevel);
+				return new String(m_strCornerRoundingLevel->m_pchData);
 			}
 		}
 
@@ -2482,7 +2482,7 @@ namespace Pelvatra.PowerTouch
 			pWnd = support.Module.FromHandle(pWndHnd.ToInt32());
 			// A DC obtained with GetDC must be released with ReleaseDC on every path. Both focus
 			// handlers pair these two calls.
-			pcdc = support.Module.FromHandle(support.Module.GetDC(*(int *)&(pWnd->m_hWnd)));
+			pcdc = support.Module.FromHandle(support.Module.GetDC(pWnd->m_hWnd));
 
 			// Clears Up The Drawing Area
 			if ((m_nFlatStyle == 
@@ -2503,7 +2503,7 @@ namespace Pelvatra.PowerTouch
 				// 1 draws the focus border and 0 removes it, as OnLostFocus shows.
 				DrawFocusBorder(pcdc,1);
 			}
-			Module.ReleaseDC(*(int *)((nint)pWnd + 28), *(int *)((nint)pcdc + 4));
+			Module.ReleaseDC(pWnd->m_hWnd, pcdc->m_hDC);
 			}
 		}
 		protected override void OnLostFocus( EventArgs e)
@@ -2518,10 +2518,10 @@ namespace Pelvatra.PowerTouch
 			// Losing focus drops any pressed state of the menu part.
 			m_bMenuPressed = false;
 
-			pcdc = support.Module.FromHandle(support.Module.GetDC(*((int *)&(pWnd->m_hWnd))));
+			pcdc = support.Module.FromHandle(support.Module.GetDC(pWnd->m_hWnd));
 			DrawFocusBorder(pcdc,0);
 			DrawTheButton();
-			Module.ReleaseDC(*(int *)((nint)pWnd + 28), *(int *)((nint)pcdc + 4));
+			Module.ReleaseDC(pWnd->m_hWnd, pcdc->m_hDC);
 			}
 			base.OnLostFocus( e );
 		}
@@ -2577,7 +2577,7 @@ namespace Pelvatra.PowerTouch
 								// it, and bMouseCaptured records that it was taken here.
 								if( (void *)hCaptureWnd != (void *)pWnd)
 								{
-									support.Module.SetCapture(*((int *)&(pWnd->m_hWnd)));
+									support.Module.SetCapture(pWnd->m_hWnd);
 									bMouseCaptured = 1;
 								}
 							}
@@ -2599,11 +2599,11 @@ namespace Pelvatra.PowerTouch
 							if((bMouseCaptured != 0) && (e.KeyCode == System.Windows.Forms.Keys.Space))
 							{
 								IntPtr hnd2 = this.Handle;
-								support.Module.SendMessageW(hnd2.ToInt32(), (uint)WM_KEYUP, 32, 0);
+								support.Module.SendMessageW(hnd2.ToInt32(), (uint)WM_KEYUP, (int)System.Windows.Forms.Keys.Space, 0);
 								support.Module.ReleaseCapture();
 								if( (void*)hCaptureWnd != null)
 								{
-									support.Module.SetCapture(*((int *)&(hCaptureWnd->m_hWnd)));
+									support.Module.SetCapture(hCaptureWnd->m_hWnd);
 								}
 							}
 						}
@@ -2807,7 +2807,7 @@ namespace Pelvatra.PowerTouch
 			}
 			else
 			{
-				ibR = (byte)(ibR + (byte)iAddRed);
+				ibR = (byte)(ibR + iAddRed);
 			}
 
 			int iAddGreen = (ibG * 6)/100;
@@ -2817,7 +2817,7 @@ namespace Pelvatra.PowerTouch
 			}
 			else
 			{
-				ibG = (byte)(ibG + (byte)iAddGreen);
+				ibG = (byte)(ibG + iAddGreen);
 			}
 
 			int iAddBlue = (ibB * 6)/100;
@@ -2827,7 +2827,7 @@ namespace Pelvatra.PowerTouch
 			}
 			else
 			{
-				ibB = (byte)(ibB + (byte)iAddBlue);
+				ibB = (byte)(ibB + iAddBlue);
 			}
 
 			cRed = ibR;
@@ -2969,7 +2969,7 @@ namespace Pelvatra.PowerTouch
 		private bool IsGradientEnabled()
 		{
 			// The normal gradient depends only on the flag and ignores state and design mode.
-			return m_bGradient ? true : false;
+			return m_bGradient;
 		}
 
 		private void ResetGradientColor2ForXPStyle2()
@@ -3887,7 +3887,7 @@ namespace Pelvatra.PowerTouch
 						m_nImageIndex = imgListCnt - 1;
 					}
 				
-				return ((m_nImageIndex >= 0) ? true : false);
+				return (m_nImageIndex >= 0);
 			}
 
 			return false;
@@ -4018,159 +4018,159 @@ namespace Pelvatra.PowerTouch
 		{
 			// The other ShouldSerialize methods return false when the value equals its packed
 			// default, so the designer omits it from code.
-			return(m_crBevelLowerShade != 0x00808080 ? true : false);
+			return(m_crBevelLowerShade != 0x00808080);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeBevelUpperShade()
 		{
-			return(m_crBevelUpperShade != 0x00FFFFFF ? true : false);
+			return(m_crBevelUpperShade != 0x00FFFFFF);
 		}
 		
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDisabledBackColor()
 		{
-			return(m_crDisabledBackColor != 0x00EAF4F5 ? true : false);
+			return(m_crDisabledBackColor != 0x00EAF4F5);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDisabledBorderColor()
 		{
-			return(m_crDisabledBorderColor != 0x00C8D0D4 ? true : false);
+			return(m_crDisabledBorderColor != 0x00C8D0D4);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDisabledForeColor()
 		{
-			return(m_crDisabledForeColor != 0x0099A8AC ? true : false);
+			return(m_crDisabledForeColor != 0x0099A8AC);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDisabledGradientColor1()
 		{
-			return(m_crDisabledGradientColor1 != 0x00FFFFFF ? true : false);
+			return(m_crDisabledGradientColor1 != 0x00FFFFFF);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDisabledGradientColor2()
 		{
-			return(m_crDisabledGradientColor2 != 0x00F9DED6 ? true : false);
+			return(m_crDisabledGradientColor2 != 0x00F9DED6);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDisabledImageTransparentColor()
 		{
-			return(m_crDisabledImageTransparentColor != 0x00FFFFFF ? true : false);
+			return(m_crDisabledImageTransparentColor != 0x00FFFFFF);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDownBackColor()
 		{
-			return(m_crDownBackColor != 0x00E5E5E5 ? true : false);
+			return(m_crDownBackColor != 0x00E5E5E5);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDownBorderColor()
 		{
-			return(m_crDownBorderColor != 0x00743C00 ? true : false);
+			return(m_crDownBorderColor != 0x00743C00);
 		}
 
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDownForeColor()
 		{
-			return(m_crDownForeColor != 0x00FFFFFF ? true : false);
+			return(m_crDownForeColor != 0x00FFFFFF);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDownGradientColor1()
 		{
-			return(m_crDownGradientColor1 != 0x00FFFFFF ? true : false);
+			return(m_crDownGradientColor1 != 0x00FFFFFF);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDownGradientColor2()
 		{
-			return(m_crDownGradientColor2 != 0x00F9DED6 ? true : false);
+			return(m_crDownGradientColor2 != 0x00F9DED6);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeDownImageTransparentColor()
 		{
-			return(m_crDownImageTransparentColor != 0x00FFFFFF ? true : false);
+			return(m_crDownImageTransparentColor != 0x00FFFFFF);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeGradientColor1()
 		{
-			return(m_crGradientColor1 != 0x00FFFFFF ? true : false);
+			return(m_crGradientColor1 != 0x00FFFFFF);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeGradientColor2()
 		{
-			return(m_crGradientColor2 != 0x00F9DED6 ? true : false);
+			return(m_crGradientColor2 != 0x00F9DED6);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeImageTransparentColor()
 		{
-			return(m_crImageTransparentColor != 0x00FFFFFF ? true : false);
+			return(m_crImageTransparentColor != 0x00FFFFFF);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMouseInBackColor()
 		{
-			return(m_crMouseInBackColor != 0x00C2D1D4 ? true : false);
+			return(m_crMouseInBackColor != 0x00C2D1D4);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMouseInBorderColor()
 		{
-			return(m_crMouseInBorderColor != 0x00743C00 ? true : false);
+			return(m_crMouseInBorderColor != 0x00743C00);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMouseInForeColor()
 		{
-			return(m_crMouseInForeColor != 0 ? true : false);
+			return(m_crMouseInForeColor != 0);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMouseInGradientColor1()
 		{
-			return(m_crMouseInGradientColor1 != 0x00FFFFFF ? true : false);
+			return(m_crMouseInGradientColor1 != 0x00FFFFFF);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMouseInGradientColor2()
 		{
-			return(m_crMouseInGradientColor2 != 0x00F9DED6 ? true : false);
+			return(m_crMouseInGradientColor2 != 0x00F9DED6);
 		}
 		
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMouseInImageTransparentColor()
 		{
-			return(m_crMouseInImageTransparentColor != 0x00FFFFFF ? true : false);
+			return(m_crMouseInImageTransparentColor != 0x00FFFFFF);
 		}
 		// Serialize Methods for the menu colors and fonts
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMenuBackColor()
 		{
-			return (m_crMenuBackColor != Color.FromArgb(246, 246, 246) ? true : false);
+			return (m_crMenuBackColor != Color.FromArgb(246, 246, 246));
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMenuButtonTriangleColor()
 		{
-			return(m_crMenuButtonTriangleColor != 0 ? true : false);
+			return(m_crMenuButtonTriangleColor != 0);
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMenuForeColor()
 		{
-			return(m_crMenuForeColor != Color.FromArgb(0, 0, 0) ? true : false);
+			return(m_crMenuForeColor != Color.FromArgb(0, 0, 0));
 		}
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMenuSelectionBackColor()
 		{
-			return(m_crMenuSelectionBackColor != Color.FromArgb(255, 238, 194) ? true : false);
+			return(m_crMenuSelectionBackColor != Color.FromArgb(255, 238, 194));
 		}
 
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMenuSelectionForeColor()
 		{
-			return(m_crMenuSelectionForeColor != Color.FromArgb(255, 255, 255) ? true : false);
+			return(m_crMenuSelectionForeColor != Color.FromArgb(255, 255, 255));
 		}
 
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMenuSeparatorColor()
 		{
-			return(m_crMenuSeparatorColor != Color.FromArgb(106, 140, 203) ? true : false);
+			return(m_crMenuSeparatorColor != Color.FromArgb(106, 140, 203));
 		}
 
 		[return: MarshalAs( UnmanagedType.U1)]
 		private bool ShouldSerializeMenuSidebarColor()
 		{
-			return(m_crMenuSidebarColor != Color.FromArgb(153, 187, 234) ? true : false);
+			return(m_crMenuSidebarColor != Color.FromArgb(153, 187, 234));
 		}
 
 		[return: MarshalAs( UnmanagedType.U1)]

@@ -124,7 +124,7 @@ namespace Pelvatra.PowerTouch
 			MenuItemID = s_nNextMenuItemID++;
 			if (Enum.IsDefined(typeof(Shortcut), (int)shortcut))
 			{
-				Shortcut = (Shortcut)(int)shortcut;
+				Shortcut = (Shortcut)shortcut;
 			}
 			ShowShortcut = showShortcut;
 			Enabled = enabled;
