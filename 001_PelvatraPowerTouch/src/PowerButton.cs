@@ -737,8 +737,7 @@ namespace Pelvatra.PowerTouch
 					CString.op_Assignment(m_strHyperlinkAddress, Buff
 							, (Buff == null) ?0: (int)BaseModule.wcslen(Buff));
 					
-					IntPtr p2 = new IntPtr(Buff);
-					System.Runtime.InteropServices.Marshal.FreeHGlobal(p2);
+					System.Runtime.InteropServices.Marshal.FreeHGlobal(p);
 				}
 				if ( m_bHyperlink && m_bShowHyperlink)
 				{
@@ -1151,8 +1150,7 @@ namespace Pelvatra.PowerTouch
 						, (Buff == null) ?0: (int)BaseModule.wcslen(Buff));
 					
 					// free IntPtr
-					IntPtr p2 = new IntPtr(Buff);
-					System.Runtime.InteropServices.Marshal.FreeHGlobal(p2);
+					System.Runtime.InteropServices.Marshal.FreeHGlobal(p);
 				}
 				DrawTheButton();
 			}
@@ -1798,8 +1796,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				Color c = m_crMenuBackColor;
-				return c;
+				return m_crMenuBackColor;
 			}
 			set
 			{
@@ -1812,8 +1809,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				Color c = m_crMenuSidebarColor;
-				return c;
+				return m_crMenuSidebarColor;
 			}
 			set
 			{
@@ -1827,8 +1823,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				Color c = m_crMenuSeparatorColor;
-				return c;
+				return m_crMenuSeparatorColor;
 			}
 			set
 			{
@@ -1841,8 +1836,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				Color c = m_crMenuForeColor;
-				return c;
+				return m_crMenuForeColor;
 			}
 			set
 			{
@@ -1855,8 +1849,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				Color c = m_crMenuSelectionBackColor;
-				return c;
+				return m_crMenuSelectionBackColor;
 			}
 			set
 			{
@@ -1921,8 +1914,7 @@ namespace Pelvatra.PowerTouch
 		{
 			get
 			{
-				Color c = m_crMenuSelectionForeColor;
-				return c;
+				return m_crMenuSelectionForeColor;
 			}
 			set
 			{
@@ -2598,8 +2590,7 @@ namespace Pelvatra.PowerTouch
 						{
 							if((bMouseCaptured != 0) && (e.KeyCode == System.Windows.Forms.Keys.Space))
 							{
-								IntPtr hnd2 = this.Handle;
-								support.Module.SendMessageW(hnd2.ToInt32(), (uint)WM_KEYUP, (int)System.Windows.Forms.Keys.Space, 0);
+								support.Module.SendMessageW(hnd.ToInt32(), (uint)WM_KEYUP, (int)System.Windows.Forms.Keys.Space, 0);
 								support.Module.ReleaseCapture();
 								if( (void*)hCaptureWnd != null)
 								{
@@ -2874,13 +2865,11 @@ namespace Pelvatra.PowerTouch
 			if(Parent == null)
 				return 0x00;
 
-			Color cr = Parent.BackColor;
 			Color clrBG = Parent.BackColor;
-			Color clBG = Parent.BackColor;
 
 			uint nClr; 
 
-			nClr = (uint)((clBG.B << 16) | (clrBG.G << 8) | (cr.R));
+			nClr = (uint)((clrBG.B << 16) | (clrBG.G << 8) | (clrBG.R));
 			return nClr;
 		}
 		
