@@ -7,10 +7,10 @@ using System.Collections;
 namespace XtremePropertyGrid
 {
     /// <summary>
-    /// InterfaceType 2 makes this a dispatch-only interface, so calls go through IDispatch by
+    /// InterfaceIsIDispatch makes this a dispatch-only interface, so calls go through IDispatch by
     /// DispId and the DispIds must match the type library.
     /// </summary>
-    [TypeLibTypeAttribute((short)0x1000), ComImport, InterfaceType((short)2), GuidAttribute("1BA49F02-30A2-44EC-80AB-2ED11DD3D998")]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable), ComImport, InterfaceType(ComInterfaceType.InterfaceIsIDispatch), GuidAttribute("1BA49F02-30A2-44EC-80AB-2ED11DD3D998")]
     public interface IItemConstraints
     {
         [DispIdAttribute(2), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
@@ -21,10 +21,10 @@ namespace XtremePropertyGrid
         void Clear();
 
         /// <summary>
-        /// Wraps the COM enumerator as an IEnumerator; TypeLibFunc 1 marks the member as hidden in
+        /// Wraps the COM enumerator as an IEnumerator; FRestricted marks the member as restricted in
         /// the type library.
         /// </summary>
-        [DispIdAttribute(-4), TypeLibFuncAttribute((short)0x1), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        [DispIdAttribute(-4), TypeLibFuncAttribute(TypeLibFuncFlags.FRestricted), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalTypeRef = typeof(System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler))]
         IEnumerator GetEnumerator();
     }

@@ -9,7 +9,7 @@ namespace XtremePropertyGrid
     /// Dispatch-only interface whose default member is Value, so calls resolve by DispId and the
     /// numbers must stay as they are.
     /// </summary>
-    [TypeLibTypeAttribute((short)0x1000), DefaultMember("Value"), InterfaceType((short)2), GuidAttribute("FBA49F02-30A2-44EC-80AB-2ED11DD3D998"), ComImport]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable), DefaultMember("Value"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), GuidAttribute("FBA49F02-30A2-44EC-80AB-2ED11DD3D998"), ComImport]
     public interface IPropertyGridItem
     {
         /// <summary>

@@ -9,7 +9,7 @@ namespace XtremePropertyGrid
     /// Dispatch-only interface with the same DispIds, 100 and 102, as IPropertyGridItem, so child
     /// items get added in the same way.
     /// </summary>
-    [TypeLibTypeAttribute((short)0x1000), DefaultMember("Value"), InterfaceType((short)2), GuidAttribute("04DD39EA-6750-4257-A80A-A33F44022395"), ComImport]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable), DefaultMember("Value"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), GuidAttribute("04DD39EA-6750-4257-A80A-A33F44022395"), ComImport]
     public interface IPropertyGridItemDate
     {
         /// <summary>

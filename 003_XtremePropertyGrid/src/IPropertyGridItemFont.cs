@@ -9,7 +9,7 @@ namespace XtremePropertyGrid
     /// Dispatch-only interface; DispIds 100 and 102 match the other item interfaces and must stay
     /// in step with the type library.
     /// </summary>
-    [TypeLibTypeAttribute((short)0x1000), DefaultMember("Value"), InterfaceType((short)2), GuidAttribute("C0F773A5-62A8-4D96-B165-EE284F8AB188"), ComImport]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable), DefaultMember("Value"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), GuidAttribute("C0F773A5-62A8-4D96-B165-EE284F8AB188"), ComImport]
     public interface IPropertyGridItemFont
     {
         /// <summary>

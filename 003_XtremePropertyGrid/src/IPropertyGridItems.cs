@@ -10,7 +10,7 @@ namespace XtremePropertyGrid
     /// Dispatch-only collection interface; Clear is DispId 3 here but 4 on IItemConstraints, so the
     /// two interfaces do not share a numbering.
     /// </summary>
-    [TypeLibTypeAttribute((short)0x1000), InterfaceType((short)2), GuidAttribute("ABA49F02-30A2-44EC-80AB-2ED11DD3D998"), ComImport]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), GuidAttribute("ABA49F02-30A2-44EC-80AB-2ED11DD3D998"), ComImport]
     public interface IPropertyGridItems
     {
         [DispIdAttribute(2), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
@@ -20,7 +20,7 @@ namespace XtremePropertyGrid
         /// <summary>
         /// DispId -4 is the enumerator member; the marshaler makes foreach work over the items.
         /// </summary>
-        [DispIdAttribute(-4), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), TypeLibFuncAttribute((short)0x1)]
+        [DispIdAttribute(-4), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), TypeLibFuncAttribute(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalTypeRef = typeof(System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler))] 
         IEnumerator GetEnumerator();
         /// <summary>

@@ -10,7 +10,7 @@ namespace XtremePropertyGrid
     /// COM class wrapper; members marked InternalCall are forwarded to the COM object rather than
     /// having a managed body.
     /// </summary>
-    [ComImport, ClassInterfaceAttribute((short)0), GuidAttribute("17AB62BF-2D10-412D-9C62-7BADC3142A14")]
+    [ComImport, ClassInterfaceAttribute(ClassInterfaceType.None), GuidAttribute("17AB62BF-2D10-412D-9C62-7BADC3142A14")]
     public class ItemConstraintsClass : IItemConstraints, ItemConstraints, IEnumerable
     {
         /// <summary>
@@ -27,7 +27,7 @@ namespace XtremePropertyGrid
         /// DispId -4 is the standard COM enumerator member; the marshaler turns the returned
         /// enumerator into an IEnumerator so foreach works.
         /// </summary>
-        [DispIdAttribute(-4), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), TypeLibFuncAttribute((short)1)]
+        [DispIdAttribute(-4), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), TypeLibFuncAttribute(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalTypeRef = typeof(System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler))]
         public virtual extern IEnumerator GetEnumerator();
     }
