@@ -7,8 +7,8 @@ Partial Module staticMain
     Private keyboardDisplay As IntPtr
     Private insertKey As InsertToggle
 
-    Public Function GetKeyState(ByVal ByValnVirtKey As Long) As Integer
-        If ByValnVirtKey = Keys.Insert Then
+    Public Function GetKeyState(ByVal nVirtKey As Long) As Integer
+        If nVirtKey = Keys.Insert Then
             If insertKey Is Nothing Then
                 insertKey = New InsertToggle
                 Application.AddMessageFilter(insertKey)
@@ -16,7 +16,7 @@ Partial Module staticMain
             Return If(insertKey.IsOn, 1, 0)
         End If
         If keyboardDisplay = IntPtr.Zero Then keyboardDisplay = XOpenDisplay(IntPtr.Zero)
-        Dim indicator = If(ByValnVirtKey = Keys.CapsLock, "Caps Lock", If(ByValnVirtKey = Keys.NumLock, "Num Lock", "Scroll Lock"))
+        Dim indicator = If(nVirtKey = Keys.CapsLock, "Caps Lock", If(nVirtKey = Keys.NumLock, "Num Lock", "Scroll Lock"))
         Dim state As Integer
         If keyboardDisplay = IntPtr.Zero OrElse XkbGetNamedIndicator(keyboardDisplay, XInternAtom(keyboardDisplay, indicator, 0), IntPtr.Zero, state, IntPtr.Zero, IntPtr.Zero) = 0 Then Return 0
         Return state
