@@ -265,14 +265,14 @@ Friend Class Win32API
 
     Friend Shared Function GetFileDateTimeStr(ByVal ftFile As System.Runtime.InteropServices.FILETIME) As String
         Dim ftLocal As New System.Runtime.InteropServices.FILETIME()
-        Dim stUtc As New SYSTEMTIME()
-        ' The file time is moved to local time before splitting into fields. Despite its name,
-        ' stUtc therefore holds local time.
+        Dim stLocal As New SYSTEMTIME()
+        ' The file time is moved to local time before splitting into fields, so stLocal holds
+        ' local time.
         FileTimeToLocalFileTime(ftFile, ftLocal)
-        FileTimeToSystemTime(ftLocal, stUtc)
+        FileTimeToSystemTime(ftLocal, stLocal)
         ' If either part fails to format, Nothing is joined as an empty string, leaving only the
         ' other part and the space.
-        Return GetFileDateStr(stUtc) & " " & GetFileTimeStr(stUtc)
+        Return GetFileDateStr(stLocal) & " " & GetFileTimeStr(stLocal)
     End Function
 
 
