@@ -139,23 +139,23 @@ Public Class DriveInfo
             Dim errmode As Integer
 
             Dim VolStr As String
-            Dim SerStr As String
+            Dim FsNameStr As String
             Dim Tar As String
 
             Dim nTFb, nTB As ULong
             Dim nAvailB As ULong
 
             VolStr = New String(" "c, 256)
-            SerStr = New String(" "c, 256)
+            FsNameStr = New String(" "c, 256)
 
             ' Mode 1 (SEM_FAILCRITICALERRORS) stops Windows from showing a "drive not ready"
             ' dialog when an empty removable or optical drive is queried; the call then just
             ' returns 0.
-            errmode = SetErrorMode(1) ' SEM_FAILCRITICALERRORS) 'don't give drive not ready error
+            errmode = SetErrorMode(SEM_FAILCRITICALERRORS) 'don't give drive not ready error
             Tar = m_Drive & ":\"
             ret = GetVolumeInformation(Tar, _
                 VolStr, Len(VolStr), nSerNumb, _
-                nMaxFN, nVolFlags, SerStr, Len(SerStr))
+                nMaxFN, nVolFlags, FsNameStr, Len(FsNameStr))
             SetErrorMode(errmode) ' Restore last error mode
             SetErrorMode(0) ' Return to Window's default mode
 
@@ -167,7 +167,7 @@ Public Class DriveInfo
                 ' The API writes a null-terminated string into the space-filled buffer, so only
                 ' the text before the first Chr(0) is kept.
                 VolStr = VolStr.Split(Chr(0))(0)
-                SerStr = SerStr.Split(Chr(0))(0)
+                FsNameStr = FsNameStr.Split(Chr(0))(0)
                 ' Example: serial &H1A2B3C4D gives "1a2b3c4d" and then "1A2B:3C4D"; &HABC is
                 ' padded to "00000abc" and gives "0000:0ABC". Negative Integers print as eight hex
                 ' digits, so high-bit serials format the same way.
@@ -177,7 +177,7 @@ Public Class DriveInfo
 
                 m_VolumeName = VolStr
                 m_Serial = s.ToUpper()
-                m_FileSystem = SerStr
+                m_FileSystem = FsNameStr
 
 
                 Tar = m_Drive & ":\"
