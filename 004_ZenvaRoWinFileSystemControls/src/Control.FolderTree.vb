@@ -128,7 +128,7 @@ Imports System.Runtime.CompilerServices
   Private m_bShowHidden As Boolean = True
   Private m_bShowRBin As Boolean = True
   Private m_Filter As String = "*.*"
-  Private _EnumFileAtrr As FileAttributes = FileAttributes.Directory
+  Private _EnumFileAttr As FileAttributes = FileAttributes.Directory
   Private m_NodeFound As Boolean = False
   Private m_bAutoRename As Boolean = False
 
@@ -348,9 +348,9 @@ Imports System.Runtime.CompilerServices
       If Value <> _bShowFiles Then
         _bShowFiles = Value
         If _bShowFiles Then
-          _EnumFileAtrr = 0
+          _EnumFileAttr = 0
         Else
-          _EnumFileAtrr = FileAttributes.Directory
+          _EnumFileAttr = FileAttributes.Directory
         End If
         UpdateFolderTree()
       End If
@@ -462,7 +462,7 @@ Imports System.Runtime.CompilerServices
   Private Function RenameItem(ByRef n As FolderTreeNode, ByVal NewLabel As String) As Boolean
     Dim CancelEdits As Boolean
     Dim OldLabel As String = n.Text
-    Dim OldPath2 As String
+    Dim ParentPath As String
     ' This keeps the display path up to and including the last backslash. Example:
     ' "Desktop\Docs\Old" gives "Desktop\Docs\", and the new name is appended to it to reselect the
     ' node.
@@ -471,23 +471,23 @@ Imports System.Runtime.CompilerServices
     Select Case n.Type
       Case NodeTypes.Folder
         Try
-          OldPath2 = DirectCast(New DirectoryInfo(n.FilePath), DirectoryInfo).Parent.FullName
-          If Not OldPath2.EndsWith("\") Then OldPath2 &= "\"
+          ParentPath = New DirectoryInfo(n.FilePath).Parent.FullName
+          If Not ParentPath.EndsWith("\") Then ParentPath &= "\"
           
           ' Rename
-          System.IO.Directory.Move(OldPath2 & n.Text, OldPath2 & NewLabel)
+          System.IO.Directory.Move(ParentPath & n.Text, ParentPath & NewLabel)
 
           ' Below a subfolder, the parent is reloaded and the renamed node is found again by its
           ' new path. Directly under the root node, only this node's text and path are updated
           ' before it is refreshed.
-          If OldPath2 <> Nodes(0).FilePath & "\" Then
+          If ParentPath <> Nodes(0).FilePath & "\" Then
             ' Update local infrastructure
             Refresh(n.Parent)
             SelectNodeFromFullPath(ParentFullPath & NewLabel)
           Else
             ' Update local infrastructure
             n.Text = NewLabel
-            n.m_FilePath = OldPath2 & NewLabel
+            n.m_FilePath = ParentPath & NewLabel
             Refresh(n)
           End If
         Catch
@@ -496,15 +496,15 @@ Imports System.Runtime.CompilerServices
 
       Case NodeTypes.File
         Try
-          OldPath2 = New FileInfo(n.FilePath).DirectoryName
-          If Not OldPath2.EndsWith("\") Then OldPath2 &= "\"
+          ParentPath = New FileInfo(n.FilePath).DirectoryName
+          If Not ParentPath.EndsWith("\") Then ParentPath &= "\"
 
           ' Rename
-          System.IO.File.Move(OldPath2 & n.Text, OldPath2 & NewLabel)
+          System.IO.File.Move(ParentPath & n.Text, ParentPath & NewLabel)
 
           ' Update local infrastructure
           n.Text = NewLabel
-          n.m_FilePath = OldPath2 & NewLabel
+          n.m_FilePath = ParentPath & NewLabel
           SelectNodeFromFullPath(ParentFullPath & NewLabel)
         Catch
           CancelEdits = True
@@ -567,7 +567,7 @@ Imports System.Runtime.CompilerServices
     ' The shell's system image list is attached with a message instead of through an ImageList
     ' object. Node image indexes are therefore system icon indexes, and MyBase.ImageList does not
     ' describe them.
-    Win32API.SendMessage(Me.Handle, TVM_SETIMAGELIST, CInt(TVSIL_NORMAL), _ILHandle)
+    Win32API.SendMessage(Me.Handle, TVM_SETIMAGELIST, TVSIL_NORMAL, _ILHandle)
   End Sub
 
   ''' <summary>
@@ -594,38 +594,36 @@ Imports System.Runtime.CompilerServices
     Dim bSubFolder As Boolean
 
     ' Determine filters based on settings of user
-    Dim RejFlags As Integer = FileAttributes.System
-    Dim ReqFlags As Integer = FileAttributes.Hidden
+    Dim SystemSkip As Integer = FileAttributes.System
+    Dim HiddenSkip As Integer = FileAttributes.Hidden
     
-    ' An entry is rejected when its Hidden bit equals ReqFlags. Example: Hidden is 2, so a hidden
-    ' entry yields 2, equals ReqFlags and is skipped. With -1 the masked value, 0 or 2, never
-    ' equals it, so nothing is rejected. RejFlags works the same way for System.
-    If m_bShowHidden Then ReqFlags = -1
-    If m_bShowSystem Then RejFlags = -1
+    ' An entry is rejected when its Hidden bit equals HiddenSkip. Example: Hidden is 2, so a hidden
+    ' entry yields 2, equals HiddenSkip and is skipped. With -1 the masked value, 0 or 2, never
+    ' equals it, so nothing is rejected. SystemSkip works the same way for System.
+    If m_bShowHidden Then HiddenSkip = -1
+    If m_bShowSystem Then SystemSkip = -1
 
     ' Declare work variables
-    Dim FF2 As New StringBuilder(BasePath + m_Filter)
-    Dim Items As Integer
+    Dim SearchPattern As New StringBuilder(BasePath + m_Filter)
+    Dim hFind As Integer
     Dim wfd As New WIN32_FIND_DATA
 
 
     ' Enumerate directories
-    Items = FindFirstFile(FF2, wfd)
-    Dim SubDirs(10) As String
+    hFind = FindFirstFile(SearchPattern, wfd)
     Dim sTmp As String
-    Dim FolderCount As Integer = -1
 
     ' FindFirstFile returns a non-positive value when nothing matches or the path cannot be read.
     ' The loop and FindClose then run only for a handle that was actually opened.
-    If Items > 0 Then
+    If hFind > 0 Then
       Do
         sTmp = wfd.cFileName.ToString()
-        ' _EnumFileAtrr is Directory when files are hidden, so only entries with that bit pass.
+        ' _EnumFileAttr is Directory when files are hidden, so only entries with that bit pass.
         ' When it is 0, the masked value is always 0, so files pass too. Names starting with "."
         ' are always skipped, which drops "." and "..".
-        If (wfd.dwFileAttributes And _EnumFileAtrr) = _EnumFileAtrr _
-        AndAlso (wfd.dwFileAttributes And FileAttributes.Hidden) <> ReqFlags _
-        AndAlso (wfd.dwFileAttributes And FileAttributes.System) <> RejFlags _
+        If (wfd.dwFileAttributes And _EnumFileAttr) = _EnumFileAttr _
+        AndAlso (wfd.dwFileAttributes And FileAttributes.Hidden) <> HiddenSkip _
+        AndAlso (wfd.dwFileAttributes And FileAttributes.System) <> SystemSkip _
         AndAlso sTmp.StartsWith(".") = False Then
           ' Yes, it is a subfolder
           If (wfd.dwFileAttributes And FileAttributes.Directory) <> FileAttributes.Directory Then
@@ -636,10 +634,10 @@ Imports System.Runtime.CompilerServices
             Exit Do
           End If
         End If
-      Loop While FindNextFile(Items, wfd) <> 0
+      Loop While FindNextFile(hFind, wfd) <> 0
       ' The loop stops at the first matching entry, since one is enough to decide whether a
       ' placeholder is needed. The find handle is closed on every path that opened it.
-      Items = FindClose(Items)
+      hFind = FindClose(hFind)
     End If
 
     ' Add dummy child to node in filesystem, if apropriate.
@@ -672,45 +670,45 @@ Imports System.Runtime.CompilerServices
     If Not BasePath.EndsWith("\") Then BasePath &= "\"
 
     ' Declare and initialize work variables
-    Dim RejFlags As Integer = FileAttributes.System
-    Dim ReqFlags As Integer = FileAttributes.Hidden
-    If m_bShowHidden Then ReqFlags = -1
-    If m_bShowSystem Then RejFlags = -1
+    Dim SystemSkip As Integer = FileAttributes.System
+    Dim HiddenSkip As Integer = FileAttributes.Hidden
+    If m_bShowHidden Then HiddenSkip = -1
+    If m_bShowSystem Then SystemSkip = -1
 
-    Dim FF2 As New StringBuilder(BasePath + m_Filter)
-    Dim Items As Integer
+    Dim SearchPattern As New StringBuilder(BasePath + m_Filter)
+    Dim hFind As Integer
     Dim wfd As New WIN32_FIND_DATA
 
     ' Enumerate directories
-    Items = FindFirstFile(FF2, wfd)
-    Dim SubDirs(10) As String
+    hFind = FindFirstFile(SearchPattern, wfd)
+    Dim Files(10) As String
     Dim ftn_Tmp As FolderTreeNode
     Dim s As String
-    Dim FolderCount As Integer = -1
+    Dim FileCount As Integer = -1
 
-    If Items > 0 Then
+    If hFind > 0 Then
       Do
         ' Fail-safe check for ini file
         If _NoShellCheck AndAlso wfd.cFileName.Trim.ToLower() = "desktop.ini" Then
           UpdateNode(n)
         End If
 
-        If (wfd.dwFileAttributes And _EnumFileAtrr) = _EnumFileAtrr _
-        AndAlso (wfd.dwFileAttributes And FileAttributes.Hidden) <> ReqFlags _
-        AndAlso (wfd.dwFileAttributes And FileAttributes.System) <> RejFlags _
+        If (wfd.dwFileAttributes And _EnumFileAttr) = _EnumFileAttr _
+        AndAlso (wfd.dwFileAttributes And FileAttributes.Hidden) <> HiddenSkip _
+        AndAlso (wfd.dwFileAttributes And FileAttributes.System) <> SystemSkip _
         AndAlso wfd.cFileName.StartsWith(".") = False Then
 
           s = wfd.cFileName.Trim()
 
           If (wfd.dwFileAttributes And FileAttributes.Directory) <> FileAttributes.Directory Then
             ' Yes, it is a file
-            FolderCount += 1
+            FileCount += 1
             ' The file list starts with 11 slots and grows by 10 when full. Example: the 12th file
             ' grows the upper bound from 10 to 20.
-            If FolderCount > SubDirs.GetUpperBound(0) Then
-              ReDim Preserve SubDirs(SubDirs.GetUpperBound(0) + 10)
+            If FileCount > Files.GetUpperBound(0) Then
+              ReDim Preserve Files(Files.GetUpperBound(0) + 10)
             End If
-            SubDirs(FolderCount) = BasePath + s
+            Files(FileCount) = BasePath + s
           Else
             ' Yes it is a directory
             ' In order not to access Shell resources
@@ -739,13 +737,13 @@ Imports System.Runtime.CompilerServices
           End If
         End If
 
-      Loop While FindNextFile(Items, wfd) <> 0
-      Items = FindClose(Items)
+      Loop While FindNextFile(hFind, wfd) <> 0
+      hFind = FindClose(hFind)
 
       ' Add files to the node in order to be displayed below the 
       ' directories, as one could expect
-      For cnt As Integer = 0 To FolderCount
-        ftn_Tmp = CreateNode(SubDirs(cnt))
+      For cnt As Integer = 0 To FileCount
+        ftn_Tmp = CreateNode(Files(cnt))
         ftn_Tmp.ForeColor = n.ForeColor
         n.Nodes.Add(ftn_Tmp)
       Next
@@ -815,15 +813,15 @@ Imports System.Runtime.CompilerServices
   ''' <summary>
   ''' This function locates a node given its FullPath
   ''' </summary>
-  Private Function NodeFromFullPath(ByVal np As TreeNode, ByVal FUll As String) As IntPtr
+  Private Function NodeFromFullPath(ByVal np As TreeNode, ByVal fullPath As String) As IntPtr
     m_NodeFound = False
-    Return NodeFromFullPathInt(np, FUll)
+    Return NodeFromFullPathInt(np, fullPath)
   End Function
 
   ''' <summary>
   ''' This function locates a node given its FullPath; recursively
   ''' </summary>
-  Private Function NodeFromFullPathInt(ByVal np As TreeNode, ByVal FUll As String) As IntPtr
+  Private Function NodeFromFullPathInt(ByVal np As TreeNode, ByVal fullPath As String) As IntPtr
     Dim n As TreeNode, i As IntPtr
 
     ' m_NodeFound is shared by all levels of the recursion, so the search stops once a match is
@@ -832,7 +830,7 @@ Imports System.Runtime.CompilerServices
       For Each n In np.Nodes
 
         ' First compare relevant paths
-        If n.FullPath.ToLower = FUll.ToLower Then
+        If n.FullPath.ToLower = fullPath.ToLower Then
           ' node found!
           m_NodeFound = True
           Return n.Handle
@@ -840,7 +838,7 @@ Imports System.Runtime.CompilerServices
           ' Only loaded children are searched. An unexpanded folder holds at most the "?"
           ' placeholder, so nodes below it are not found.
           If n.GetNodeCount(True) > 0 Then
-            i = NodeFromFullPathInt(n, FUll)
+            i = NodeFromFullPathInt(n, fullPath)
             If m_NodeFound Then
               Return i
             End If
@@ -983,8 +981,8 @@ Imports System.Runtime.CompilerServices
     If m_bSuspendAfterSelect Then Exit Sub
 
     Dim n As FolderTreeNode = DirectCast(e.Node, FolderTreeNode)
-    Dim ttnae As AfterSelectEventArgs = New AfterSelectEventArgs
-    ttnae.m_node = n
+    Dim args As AfterSelectEventArgs = New AfterSelectEventArgs
+    args.m_node = n
 
     ' Check if this is a "Low energy virtual node" that
     ' represents a .ini file in a treenode that was previously not
@@ -996,7 +994,7 @@ Imports System.Runtime.CompilerServices
         UpdateNode(n)
       End If
     End If
-    RaiseEvent AfterSelect(Me, ttnae)
+    RaiseEvent AfterSelect(Me, args)
   End Sub
 #End Region
 
@@ -1089,7 +1087,7 @@ Imports System.Runtime.CompilerServices
     ' declare some vars
     Dim FileFlags As SHGFI_FLAGS = SHGFI_FLAGS.PIDL + SHGFI_FLAGS.SYSICONINDEX + SHGFI_FLAGS.DISPLAYNAME
     FileFlags = FileFlags Or m_IconSize
-    Dim IconIndex, ICoK As Integer
+    Dim IconIndex, IconOpen As Integer
     Dim PathName As String
     Dim pidl As IntPtr
     Dim SHFI As New SHFILEINFO
@@ -1126,7 +1124,7 @@ Imports System.Runtime.CompilerServices
 
     ' The second call adds OPENICON to get the icon shown for the selected node. pidl is freed
     ' right after this, so every call that needs it must stay above the free.
-    ICoK = SHFI.iIcon
+    IconOpen = SHFI.iIcon
 
     ' Free the PIDL
     CoTaskMemFree(pidl)
@@ -1137,7 +1135,7 @@ Imports System.Runtime.CompilerServices
     ' Use the display name as path if no file system path is returned
     If PathName = "" Then PathName = SHFI.szDisplayName
     ' Virtual folders have no file system path; their display name then serves as FilePath.
-    Return New FolderTreeNode(SHFI.szDisplayName, PathName, IconIndex, ICoK, FolderType)
+    Return New FolderTreeNode(SHFI.szDisplayName, PathName, IconIndex, IconOpen, FolderType)
   End Function
 
   ''' <summary>
@@ -1180,7 +1178,7 @@ Imports System.Runtime.CompilerServices
   ''' </remarks>
   Public Sub UpdateNode(ByVal n As FolderTreeNode)
     Dim FileFlags As SHGFI_FLAGS = SHGFI_FLAGS.SYSICONINDEX Or m_IconSize Or SHGFI_FLAGS.DISPLAYNAME
-    Dim ipg, IconOpen As Integer
+    Dim IconIndex, IconOpen As Integer
     Dim SHFI As New SHFILEINFO
     Dim sUpdate As String = n.FilePath
 
@@ -1191,7 +1189,7 @@ Imports System.Runtime.CompilerServices
     352, _
     FileFlags)
 
-    ipg = SHFI.iIcon
+    IconIndex = SHFI.iIcon
     FileFlags = FileFlags Or SHGFI_FLAGS.OPENICON
     SHGetFileInfo( _
     sUpdate, _
@@ -1207,8 +1205,8 @@ Imports System.Runtime.CompilerServices
     If n.Text <> SHFI.szDisplayName AndAlso SHFI.szDisplayName <> "" Then
       n.Text = SHFI.szDisplayName
     End If
-    If n.ImageIndex <> ipg Then
-      n.ImageIndex = ipg
+    If n.ImageIndex <> IconIndex Then
+      n.ImageIndex = IconIndex
     End If
     If n.SelectedImageIndex <> IconOpen Then
       n.SelectedImageIndex = IconOpen
@@ -1232,7 +1230,7 @@ Imports System.Runtime.CompilerServices
     ' declare some vars
     Dim FileFlags As SHGFI_FLAGS = SHGFI_FLAGS.SYSICONINDEX + SHGFI_FLAGS.DISPLAYNAME
     FileFlags = FileFlags Or m_IconSize
-    Dim ipg, IconOpen As Integer
+    Dim IconIndex, IconOpen As Integer
     Dim SHFI As New SHFILEINFO
 
     ' get Icon
@@ -1242,7 +1240,7 @@ Imports System.Runtime.CompilerServices
       SHFI, _
       352, _
       FileFlags)
-    ipg = SHFI.iIcon
+    IconIndex = SHFI.iIcon
 
     ' get IconOpen , if necessary
     FileFlags = FileFlags Or SHGFI_FLAGS.OPENICON
@@ -1256,7 +1254,7 @@ Imports System.Runtime.CompilerServices
 
     ' Every node built from a path gets type Folder, files included. Callers that need another
     ' type overwrite m_NodeType afterwards.
-    Return New FolderTreeNode(SHFI.szDisplayName, FilePath, ipg, IconOpen, NodeTypes.Folder)
+    Return New FolderTreeNode(SHFI.szDisplayName, FilePath, IconIndex, IconOpen, NodeTypes.Folder)
   End Function
 
 #End Region
@@ -1455,7 +1453,7 @@ Imports System.Runtime.CompilerServices
     Dim ix As Integer
     Dim MyDrive As DriveInfo.Drive
     
-    Dim myComputer1 As System.IO.DirectoryInfo
+    Dim DriveRoot As System.IO.DirectoryInfo
 
     ' Add a special root
     Select Case m_RootFolder.ToLower
@@ -1498,9 +1496,9 @@ Imports System.Runtime.CompilerServices
           ' The drive is checked for readiness before its attributes are read, since reading the
           ' root of a drive that is not ready fails.
           If (MyDrive.DriveIsReady) Then
-            myComputer1 = New System.IO.DirectoryInfo(MyDrive.DriveLetter & ":\")
+            DriveRoot = New System.IO.DirectoryInfo(MyDrive.DriveLetter & ":\")
 
-            If (myComputer1.Attributes And System.IO.FileAttributes.Compressed) = System.IO.FileAttributes.Compressed Then
+            If (DriveRoot.Attributes And System.IO.FileAttributes.Compressed) = System.IO.FileAttributes.Compressed Then
               DriveNode.ForeColor = System.Drawing.Color.Blue
             End If
           End If
@@ -1543,8 +1541,8 @@ Imports System.Runtime.CompilerServices
     If m_RootFolder.EndsWith(":\") Then
       ' The root text becomes "Label (C)" when the root is a drive. Unlike drive nodes, the root
       ' text has no colon.
-      RootNode.Text = CStr(Drives.Item(m_RootFolder.Chars(0)).VolumeLabel & " (" _
-      & m_RootFolder.ToUpper.Chars(0) & ")")
+      RootNode.Text = Drives.Item(m_RootFolder.Chars(0)).VolumeLabel & " (" _
+      & m_RootFolder.ToUpper.Chars(0) & ")"
     End If
 
     MyBase.Nodes.Add(RootNode)
