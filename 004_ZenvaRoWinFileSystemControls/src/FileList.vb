@@ -75,7 +75,7 @@ Public Class FileList
     ' Header item mask constants (incomplete set as used here)
     Const HDF_SORTUP = &H400
     Const HDF_SORTDOWN = &H200
-    Const HDF_RIGHT1 = &H1
+    Const HDF_RIGHT = &H1
     Const HDI_DI_SETITEM = &H40
     Const HDI_ORDER = &H80
     Const HDI_FILTER = &H100
@@ -217,7 +217,7 @@ Public Class FileList
             ' Entries are lower-cased here and the file extension is lower-cased in
             ' IsFileIncluded, so the match ignores case. Entries are not trimmed. For example,
             ' ".jpg, .bmp" gives " .bmp", which still ends with ".bmp".
-            If _FilterOn Then _Included = Value.ToLower.Split(CType(",", Char))
+            If _FilterOn Then _Included = Value.ToLower.Split(","c)
 
 
             UpdateFileList()
@@ -599,7 +599,7 @@ Public ReadOnly Property SelectedItem() As FileListItem
             If dv.DriveSize > 0 Then
                 ' Bytes to MB. For example, 500,107,862,016 bytes gives about 476,940.02,
                 ' shown as "476,940 MB".
-                Dim Value As Double = CDbl(dv.DriveSize / 1024 / 1024)
+                Dim Value As Double = dv.DriveSize / 1024 / 1024
                 SizeStr = Format(Value, "###,###,### MB")
             Else
                 SizeStr = ""
@@ -610,35 +610,35 @@ Public ReadOnly Property SelectedItem() As FileListItem
     End Sub
     Friend ReadOnly Property HandleLargeImageList() As IntPtr
         Get
-            Return _hIList1
+            Return _hLargeImageList
         End Get
     End Property
     Friend ReadOnly Property HandleSmallImageList() As IntPtr
         Get
-            Return _hIList0
+            Return _hSmallImageList
         End Get
     End Property
 
-    Private _hIList0 As IntPtr, _hIList1 As IntPtr
+    Private _hSmallImageList As IntPtr, _hLargeImageList As IntPtr
     Private _ilBColor As Integer = Not 0
     ' Sets the large and small image lists of the listview.
     Private Sub SetImageList()
-        _hIList0 = IntPtr.Zero
-        _hIList1 = IntPtr.Zero
+        _hSmallImageList = IntPtr.Zero
+        _hLargeImageList = IntPtr.Zero
         Dim shfi As New Win32API.SHFILEINFO
 
         ' Get handles to the system small and large image lists
-        _hIList0 = Win32API.SHGetFileInfoHandle("", 0, shfi, 352, 16385)
-        _hIList1 = Win32API.SHGetFileInfoHandle("", 0, shfi, 352, 16384)
+        _hSmallImageList = Win32API.SHGetFileInfoHandle("", 0, shfi, 352, Win32API.SHGFI_FLAGS.SYSICONINDEX Or Win32API.SHGFI_FLAGS.SMALLICON)
+        _hLargeImageList = Win32API.SHGetFileInfoHandle("", 0, shfi, 352, Win32API.SHGFI_FLAGS.SYSICONINDEX Or Win32API.SHGFI_FLAGS.LARGEICON)
         ' Not 0 is -1, used to mean "not read yet", so the background colour is read only on
         ' the first call.
-        If _ilBColor = Not 0 Then _ilBColor = Win32API.ImageList_GetBkColor(_hIList1)
+        If _ilBColor = Not 0 Then _ilBColor = Win32API.ImageList_GetBkColor(_hLargeImageList)
 
         ' Sets the imagelist handle for the listview control. The control
         ' does not set the LVSIL_SMALL imagelist handle automatically if
         ' LVSIL_NORMAL is set.
-        Win32API.SendMessage(MyBase.Handle, LVM_SETIMAGELIST, LVSIL_SMALL, _hIList0)
-        Win32API.SendMessage(MyBase.Handle, LVM_SETIMAGELIST, LVSIL_NORMAL, _hIList1)
+        Win32API.SendMessage(MyBase.Handle, LVM_SETIMAGELIST, LVSIL_SMALL, _hSmallImageList)
+        Win32API.SendMessage(MyBase.Handle, LVM_SETIMAGELIST, LVSIL_NORMAL, _hLargeImageList)
 
         If Not _CCTL60 Then
             Dim hhdr As IntPtr
@@ -658,9 +658,9 @@ Public ReadOnly Property SelectedItem() As FileListItem
         ' A trailing backslash lets names be appended directly to form full paths.
         If Not p.EndsWith("\") Then p &= "\"
 
-        Dim dAttrEx As Integer = 2, dAttr As Integer = 4, lCount As Integer
-        If m_bShowHidden Then dAttrEx = -1
-        If m_bShowSystem Then dAttr = -1
+        Dim hiddenSkip As Integer = FileAttributes.Hidden, systemSkip As Integer = FileAttributes.System, lCount As Integer
+        If m_bShowHidden Then hiddenSkip = -1
+        If m_bShowSystem Then systemSkip = -1
 
         Dim sb As New StringBuilder(p & "*.*")
         Dim hFind As Integer
@@ -683,7 +683,7 @@ Public ReadOnly Property SelectedItem() As FileListItem
             MyBase.Items.Add(fls)
         End If
 
-        Dim validAttr As Boolean = True, TypeDesc As String = "", shfi As Win32API.SHFILEINFO, DisplayName As String
+        Dim included As Boolean = True, TypeDesc As String = "", shfi As Win32API.SHFILEINFO, DisplayName As String
         ' Taken before enumeration, so the count reflects the page size of the view.
         _VisibleCount = GetVisibleCount()
         If hFind > 0 Then
@@ -692,19 +692,19 @@ Public ReadOnly Property SelectedItem() As FileListItem
             Do
                 sTemp = FindData.cFileName.ToString
                 lCount += 1
-                ' Attribute 2 is hidden and 4 is system. The masked bit equals dAttrEx or
-                ' dAttr only when that kind of item is being hidden, and -1 never matches, so
+                ' Attribute 2 is hidden and 4 is system. The masked bit equals hiddenSkip or
+                ' systemSkip only when that kind of item is being hidden, and -1 never matches, so
                 ' nothing is dropped. Every name starting with "." is skipped, which removes
                 ' the "." and ".." entries.
-                If ((((FindData.dwFileAttributes And 2) <> dAttrEx) AndAlso ((FindData.dwFileAttributes And 4) <> dAttr)) AndAlso (Not sTemp.StartsWith("."))) Then
+                If ((((FindData.dwFileAttributes And FileAttributes.Hidden) <> hiddenSkip) AndAlso ((FindData.dwFileAttributes And FileAttributes.System) <> systemSkip)) AndAlso (Not sTemp.StartsWith("."))) Then
                     ' Attribute 16 is directory. Everything without it goes through the file
                     ' branch.
-                    If ((FindData.dwFileAttributes And 16) <> 16) Then
+                    If ((FindData.dwFileAttributes And FileAttributes.Directory) <> FileAttributes.Directory) Then
                         If _ShowFileS Then
                             sTemp = sTemp.Trim
                             DisplayName = sTemp
-                            If _FilterOn Then validAttr = IsFileIncluded(sTemp)
-                            If validAttr Then
+                            If _FilterOn Then included = IsFileIncluded(sTemp)
+                            If included Then
                                 If _Speed Then TypeDesc = "File" Else TypeDesc = ""
                                 iIcon = -1
                                 ' Only the first _VisibleCount entries get shell details now,
@@ -730,15 +730,15 @@ Public ReadOnly Property SelectedItem() As FileListItem
                                 ' Size is rounded up to whole KB. For example, 1 byte shows "1
                                 ' KB" and 1536 bytes shows "2 KB". The trailing "0" in the
                                 ' format makes an empty file show "0 KB".
-                                Dim sK As Double = Math.Ceiling(((FindData.nFileSizeHigh * 4294967295.0#) + FindData.nFileSizeLow) / 1024), _
+                                Dim sK As Double = Math.Ceiling(((FindData.nFileSizeHigh * Win32API.MAXDWORD) + FindData.nFileSizeLow) / 1024), _
                                 ms As String = sK.ToString("###,###,###,##0") & " KB", dt As String = Win32API.GetFileDateTimeStr(FindData.ftLastWriteTime)
-                                Dim fl As New FileListItem(DisplayName, p & sTemp, dt, FileListItem.ItemTypes.File, iIcon, CDbl(FindData.ftLastWriteTime.dwHighDateTime * 4294967295.0# + (FindData.ftLastWriteTime.dwLowDateTime And &HFFFFFFFFL)), sK)
+                                Dim fl As New FileListItem(DisplayName, p & sTemp, dt, FileListItem.ItemTypes.File, iIcon, FindData.ftLastWriteTime.dwHighDateTime * Win32API.MAXDWORD + (FindData.ftLastWriteTime.dwLowDateTime And &HFFFFFFFFL), sK)
                                 fl.SubItems.Add(ms)
                                 fl.SubItems.Add(TypeDesc)
                                 fl.SubItems.Add(dt)
                                 ' Attribute 2048 is compressed. Compressed items are drawn in
                                 ' blue.
-                                If ((FindData.dwFileAttributes And 2048) = 2048) Then fl.ForeColor = Color.Blue
+                                If ((FindData.dwFileAttributes And FileAttributes.Compressed) = FileAttributes.Compressed) Then fl.ForeColor = Color.Blue
                                 _Items.Add(fl)
                             End If
                         End If
@@ -768,11 +768,11 @@ Public ReadOnly Property SelectedItem() As FileListItem
                         iIcon = shfi.iIcon
                         End If
                         Dim ms As String = "", dt As String = Win32API.GetFileDateTimeStr(FindData.ftLastWriteTime)
-                        Dim fl As New FileListItem(DisplayName, p & sTemp, dt, FileListItem.ItemTypes.Folder, iIcon, CDbl(FindData.ftLastWriteTime.dwHighDateTime * 4294967295.0# + (FindData.ftLastWriteTime.dwLowDateTime And &HFFFFFFFFL)), 0)
+                        Dim fl As New FileListItem(DisplayName, p & sTemp, dt, FileListItem.ItemTypes.Folder, iIcon, FindData.ftLastWriteTime.dwHighDateTime * Win32API.MAXDWORD + (FindData.ftLastWriteTime.dwLowDateTime And &HFFFFFFFFL), 0)
                         fl.SubItems.Add(ms)
                         fl.SubItems.Add(TypeDesc)
                         fl.SubItems.Add(dt)
-                        If ((FindData.dwFileAttributes And 2048) = 2048) Then fl.ForeColor = Color.Blue
+                        If ((FindData.dwFileAttributes And FileAttributes.Compressed) = FileAttributes.Compressed) Then fl.ForeColor = Color.Blue
 
                         _Items.Add(fl)
                     End If
@@ -914,7 +914,7 @@ Public ReadOnly Property SelectedItem() As FileListItem
         End If
         ' HDM_SETITEM replaces the whole format, so the Size column's right alignment has to
         ' be set again each time.
-        If colNo = 1 Then uHD.fmt = uHD.fmt Or HDF_RIGHT1   ' align text right
+        If colNo = 1 Then uHD.fmt = uHD.fmt Or HDF_RIGHT   ' align text right
         rc = SendMessageHD(hhd, HDM_SETITEM, colNo, uHD) ' set header icon
     End Sub
 
@@ -930,8 +930,8 @@ Public ReadOnly Property SelectedItem() As FileListItem
             ' implicitly destroyed because their ownership by the
             ' Library. Explicit collection of all the application
             ' resources in the .net way(?) is on going.
-            _hIList0 = IntPtr.Zero
-            _hIList1 = IntPtr.Zero
+            _hSmallImageList = IntPtr.Zero
+            _hLargeImageList = IntPtr.Zero
 
             If Not components Is Nothing Then components.Dispose()
         End If
