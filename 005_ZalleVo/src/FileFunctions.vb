@@ -26,8 +26,6 @@ Module FileFunctions
     Public Function updateSymbols()
         Dim symb = MainWindow1.cboSymbols.SelectedItem
 
-        Dim argh
-
         ' With nothing selected, this branch only shows the first entry and loads no file.
         ' Items(0) needs the list to hold at least one entry.
         If symb = "" And MainWindow1.cboSymbols.Items(0) = "" = False Then
@@ -53,7 +51,6 @@ Module FileFunctions
                 symItem = Split(symRow(x1), vbTab)
                 MainWindow1.lstSymbols.Items.Add(symItem(0))
                 MainWindow1.lstSymbols.Items(x1).SubItems(1).Text = symItem(1)
-                argh = Nothing
             Next
             objSR.Close()
             objSym.Close()
@@ -77,15 +74,15 @@ Module FileFunctions
 
     Public Function specialTruncate(ByRef txtObj, ByVal txt, ByRef hostObj)
         If txt = "" = False Then
-            Dim fitz = 1
+            Dim tooWide = 1
             Dim flag = 0
-            While fitz = 1
+            While tooWide = 1
                 txtObj.text = txt
                 If txtObj.width > hostObj - 35 Then
                     txt = Mid(txt, 1, Len(txt) - 1)
                     flag = 1
                 Else
-                    fitz = 0
+                    tooWide = 0
                 End If
             End While
             If flag = 1 Then
@@ -97,7 +94,7 @@ Module FileFunctions
 
     Public Function specialTruncate(ByRef txtObj, ByVal txt, ByRef hostObj, ByVal dir)
         If txt = "" = False Then
-            Dim fitz = 1
+            Dim tooWide = 1
             Dim flag = 0
             Dim z = 1
 
@@ -105,7 +102,7 @@ Module FileFunctions
             ' passed to Mid becomes -1.
             txt = Mid(txt, 1, InStrRev(txt, "|") - 1)
 
-            While fitz = 1
+            While tooWide = 1
                 txtObj.text = txt
                 If txtObj.width > hostObj - 35 Then
                     ' z grows on every pass and Mid works on the text that is already shortened,
@@ -114,7 +111,7 @@ Module FileFunctions
                     txt = Mid(txt, z)
                     flag = 1
                 Else
-                    fitz = 0
+                    tooWide = 0
                 End If
             End While
             If flag = 1 Then
@@ -127,7 +124,7 @@ Module FileFunctions
     Public Function truncate(ByVal txt)
 
         If txt = "" = False Then
-            Dim fn, pt, et
+            Dim fn, pt
 
             ' Keeps only the text before the first "|", which must be present.
             txt = Mid(txt, 1, InStr(txt, "|") - 1)
@@ -138,7 +135,6 @@ Module FileFunctions
                 ' searching from character 5, plus the file name.
                 fn = Mid(txt, InStrRev(txt, "\"))
                 pt = Mid(txt, 1, InStr(5, txt, "\"))
-                et = "..."
                 Return pt & "..." & fn
             End If
 
@@ -194,7 +190,7 @@ Module FileFunctions
 
     Public Function GetPreferences()
         Dim thisLine As String
-        Dim hold1
+        Dim helpFolder
         Dim it As ListViewItem = New ListViewItem
 
         If IO.File.Exists(Application.StartupPath & "\zenvaro.config") Then
@@ -209,14 +205,14 @@ Module FileFunctions
                 If thisLine = "" Then
                     Exit Do
                 End If
-                Dim p3 As Array = Nothing
+                Dim parts As Array = Nothing
                 ' Only the first two pieces are kept, so a value that contains "=" is cut at that
                 ' sign.
-                p3 = Split(thisLine, "=")
+                parts = Split(thisLine, "=")
 
-                it = preferences1.prefsList.Items.Add(p3(0))
-                If UBound(p3) > 0 Then
-                    it.SubItems.Add(p3(1))
+                it = preferences1.prefsList.Items.Add(parts(0))
+                If UBound(parts) > 0 Then
+                    it.SubItems.Add(parts(1))
                 End If
             Loop
 
@@ -270,20 +266,20 @@ Module FileFunctions
 
         ' Locate Help Languages...
         Dim f As IEnumerator
-        Dim hld() As String
-        hld = Directory.GetDirectories(Application.StartupPath & "\help\")
+        Dim helpFolders() As String
+        helpFolders = Directory.GetDirectories(Application.StartupPath & "\help\")
         MainWindow1.hlpLanguage.Items.Clear()
         MainWindow1.hlpLanguage.Text = "Language..."
 
-        f = hld.GetEnumerator
+        f = helpFolders.GetEnumerator
         Dim cnt = 0
 
         While f.MoveNext
-            hold1 = f.Current
-            hold1 = Mid(hold1, InStrRev(hold1, "/") + 1)
+            helpFolder = f.Current
+            helpFolder = Mid(helpFolder, InStrRev(helpFolder, "/") + 1)
             ' These two folders hold help support data and are not listed as languages.
-            If hold1 = "infotips" = False And hold1 = "infolists" = False Then
-                MainWindow1.hlpLanguage.Items.Add(hold1)
+            If helpFolder = "infotips" = False And helpFolder = "infolists" = False Then
+                MainWindow1.hlpLanguage.Items.Add(helpFolder)
             End If
         End While
 
@@ -358,22 +354,22 @@ Module FileFunctions
 
     End Sub
 
-    Public Sub CloseDocument(ByVal g As TabbedGroups, ByVal docName As docWindow)
+    Public Sub CloseDocument(ByVal g As TabbedGroups, ByVal doc As docWindow)
         Dim nd As TabPageCollection = MainWindow1.TabbedGroups1.ActiveNode.TabPages
         Dim x = GetActiveTab()
         For i = 0 To nd.Count - 1
-            If nd(i).Control Is docName Then x = i
+            If nd(i).Control Is doc Then x = i
         Next
-        docName.Tag = ""
-        docName.Text = ""
-        docName.thisFile = ""
-        docName.assignedProject = ""
-        docName.thisFileLoading = True
-        docName.codeWindow2.Text = ""
-        docName.autoSaveTimer.Enabled = False
-        docName = Nothing
+        doc.Tag = ""
+        doc.Text = ""
+        doc.thisFile = ""
+        doc.assignedProject = ""
+        doc.thisFileLoading = True
+        doc.codeWindow2.Text = ""
+        doc.autoSaveTimer.Enabled = False
+        doc = Nothing
 
-        ' Removes docName's tab of the active group by index.
+        ' Removes doc's tab of the active group by index.
         nd.RemoveAt(x)
 
         MainWindow1.RebuildDocumentsList()
@@ -425,23 +421,23 @@ Module FileFunctions
         If IO.File.Exists(Application.StartupPath & "\projects\" & proj & ".HCP") Then
             Dim objProj As New FileStream(Application.StartupPath & "\projects\" & proj & ".HCP", FileMode.Open)
             Dim objPrjR As StreamReader = New StreamReader(objProj)
-            Dim sErr, sFox
-            sErr = objPrjR.ReadLine
-            sErr = objPrjR.ReadLine
-            sErr = objPrjR.ReadLine
-            sErr = objPrjR.ReadLine
-            sErr = objPrjR.ReadLine
-            sErr = objPrjR.ReadLine
-            sErr = objPrjR.ReadLine
-            sErr = objPrjR.ReadLine
-            sErr = objPrjR.ReadLine
+            Dim line, url
+            line = objPrjR.ReadLine
+            line = objPrjR.ReadLine
+            line = objPrjR.ReadLine
+            line = objPrjR.ReadLine
+            line = objPrjR.ReadLine
+            line = objPrjR.ReadLine
+            line = objPrjR.ReadLine
+            line = objPrjR.ReadLine
+            line = objPrjR.ReadLine
 
             ' The ninth line is a flag. Any value other than "False" means the tenth line holds
             ' the URL; otherwise "" is returned. A missing project returns Nothing.
-            If sErr = "False" = False Then
-                sFox = objPrjR.ReadLine
+            If line = "False" = False Then
+                url = objPrjR.ReadLine
             Else
-                sFox = ""
+                url = ""
             End If
 
             objPrjR.Close()
@@ -449,7 +445,7 @@ Module FileFunctions
 
             objProj = Nothing
 
-            Return sFox
+            Return url
 
         End If
     End Function
