@@ -105,14 +105,14 @@ Public Class ColorPalette
             ' nothing was set before.
             If SaveFileDialog1.FileName <> "" Then
                 CurrentPaletteFile = SaveFileDialog1.FileName
-                Dim a2 As System.IO.StreamWriter
-                a2 = New System.IO.StreamWriter(SaveFileDialog1.FileName, False)
+                Dim writer As System.IO.StreamWriter
+                writer = New System.IO.StreamWriter(SaveFileDialog1.FileName, False)
                 ' Writes PaletteSize + 1 white lines so the new file fills every slot.
                 For i As Integer = 0 To PaletteSize
-                    a2.WriteLine("#FFFFFF")
+                    writer.WriteLine("#FFFFFF")
                 Next
-                a2.Close()
-                a2 = Nothing
+                writer.Close()
+                writer = Nothing
             End If
             loadColorPalette(CurrentPaletteFile)
         Catch
@@ -123,16 +123,16 @@ Public Class ColorPalette
         If CurrentPaletteFile = "" Then
             CurrentPaletteFile = Application.StartupPath & "\colors\default.clr"
         End If
-        Dim a2 As System.IO.StreamWriter
-        a2 = New System.IO.StreamWriter(CurrentPaletteFile, False)
+        Dim writer As System.IO.StreamWriter
+        writer = New System.IO.StreamWriter(CurrentPaletteFile, False)
         For i As Integer = 0 To PaletteSize
             ' ColorPicker1 only converts the colour to HTML text here, and it is left holding the
             ' last swatch's colour.
             ColorPicker1.PickedColor = Colors(i).backColor
-            a2.WriteLine(ColorPicker1.PickedColorHTML)
+            writer.WriteLine(ColorPicker1.PickedColorHTML)
         Next
-        a2.Close()
-        a2 = Nothing
+        writer.Close()
+        writer = Nothing
     End Function
 
     Function saveAsColorPalette()
@@ -145,14 +145,14 @@ Public Class ColorPalette
         Try
             If SaveFileDialog1.FileName <> "" Then
                 CurrentPaletteFile = SaveFileDialog1.FileName
-                Dim a2 As System.IO.StreamWriter
-                a2 = New System.IO.StreamWriter(SaveFileDialog1.FileName, False)
+                Dim writer As System.IO.StreamWriter
+                writer = New System.IO.StreamWriter(SaveFileDialog1.FileName, False)
                 For i As Integer = 0 To PaletteSize
                     ColorPicker1.PickedColor = Colors(i).backColor
-                    a2.WriteLine(ColorPicker1.PickedColorHTML)
+                    writer.WriteLine(ColorPicker1.PickedColorHTML)
                 Next
-                a2.Close()
-                a2 = Nothing
+                writer.Close()
+                writer = Nothing
             End If
         Catch
         End Try
@@ -270,20 +270,20 @@ Public Class ColorPalette
         Dim results
         Dim contents
         Dim resultpart
-        Dim isnum As Boolean
+        Dim notHex As Boolean
 
         For I As Integer = 1 To Len(doccontents)
             If Mid(doccontents, I, 1) = "#" Then
                 resultpart = Mid(doccontents, I, 7)
-                isnum = False
-                ' isnum becomes True when a character is not hex, so only "#" followed by six hex
+                notHex = False
+                ' notHex becomes True when a character is not hex, so only "#" followed by six hex
                 ' digits is kept. "#1234567" yields "#123456".
                 For J As Integer = 2 To 7
                     If InStr("0123456789ABCDEFabcdef", Mid(resultpart, J, 1)) = 0 Then
-                        isnum = True
+                        notHex = True
                     End If
                 Next
-                If isnum = False Then
+                If notHex = False Then
                     results = results & resultpart & ","
                 End If
             End If
@@ -291,17 +291,17 @@ Public Class ColorPalette
         ' The trailing comma leaves an empty last element, which the loop below stops before.
         contents = Split(results, ",")
 
-        Dim i2
+        Dim slot
         ' Found colours fill from the selected slot onward, repeats included.
-        i2 = selectedColorIndex
+        slot = selectedColorIndex
 
         Try
             For I As Integer = 0 To UBound(contents) - 1
                 If contents(I) <> "" Then
-                    Colors(i2).BackColor = System.Drawing.ColorTranslator.FromHtml(contents(I))
-                    i2 = i2 + 1
+                    Colors(slot).BackColor = System.Drawing.ColorTranslator.FromHtml(contents(I))
+                    slot = slot + 1
                     ' Stops before index 256, so a scan never writes the last slot.
-                    If i2 >= 256 Then
+                    If slot >= 256 Then
                         Exit Sub
                     End If
                 End If
