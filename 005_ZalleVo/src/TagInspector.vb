@@ -109,7 +109,7 @@ Module TagInspector
             '####################################
             '#  START PROCESSING HTML KEYWORD   #
             '####################################
-            Dim tmparray2(,), tmparray3, tmparray4
+            Dim attributes(,), defFields, defLines
             Dim selectedTag
             selectedTag = parse
 
@@ -135,33 +135,33 @@ Module TagInspector
                     Exit Function
                 End Try
 
-                Dim tmparray
+                Dim tokens
                 ' Tokens are split on single spaces. Tokens without "=" are ignored.
-                tmparray = Split(selectedTag, " ")
+                tokens = Split(selectedTag, " ")
                 ' Column 0 holds the attribute name and column 1 its value.
-                ReDim tmparray2(UBound(tmparray) + 1, 1)
-                'enhanced 8/7 -- populate property inspector
-                Dim defval
-                Dim tmparray5
+                ReDim attributes(UBound(tokens) + 1, 1)
+                'populate property inspector
+                Dim firstValueChar
+                Dim attrParts
 
-                For i = 0 To UBound(tmparray)
-                    If InStr(tmparray(i), "=") <> 0 Then
-                        tmparray5 = Split(tmparray(i), "=")
+                For i = 0 To UBound(tokens)
+                    If InStr(tokens(i), "=") <> 0 Then
+                        attrParts = Split(tokens(i), "=")
                         ' Rejoin the parts after the first "=" so a value holding "=" survives,
                         ' e.g. href="a.asp?x=1" splits into href / "a.asp?x / 1" and becomes
                         ' "a.asp?x=1" again.
-                        For j = 1 To UBound(tmparray5)
-                            tmparray2(i, 1) = tmparray2(i, 1) & tmparray5(j) & "="
+                        For j = 1 To UBound(attrParts)
+                            attributes(i, 1) = attributes(i, 1) & attrParts(j) & "="
 
                         Next
-                        If Microsoft.VisualBasic.Right(tmparray2(i, 1), 1) = "=" Then tmparray2(i, 1) = Mid(tmparray2(i, 1), 1, Len(tmparray2(i, 1)) - 1)
-                        tmparray2(i, 0) = tmparray5(0)
-                        defval = Mid(tmparray5(1), 1, 1)
-                        If defval = Chr(34) Or defval = "'" Then
+                        If Microsoft.VisualBasic.Right(attributes(i, 1), 1) = "=" Then attributes(i, 1) = Mid(attributes(i, 1), 1, Len(attributes(i, 1)) - 1)
+                        attributes(i, 0) = attrParts(0)
+                        firstValueChar = Mid(attrParts(1), 1, 1)
+                        If firstValueChar = Chr(34) Or firstValueChar = "'" Then
                             Try
                                 ' Strip the surrounding quotes. A one-character value makes Mid
                                 ' throw, and the value is then kept as it is.
-                                tmparray2(i, 1) = Mid(tmparray2(i, 1), 2, Len(tmparray2(i, 1)) - 2)
+                                attributes(i, 1) = Mid(attributes(i, 1), 2, Len(attributes(i, 1)) - 2)
                             Catch
                             End Try
                         End If
@@ -191,48 +191,48 @@ Module TagInspector
                     myreader.Close()
                     ' Definition lines must end in CRLF. A line starting with "#" opens a
                     ' category; other lines read name,type,description.
-                    tmparray4 = Split(filedata, vbCrLf)
+                    defLines = Split(filedata, vbCrLf)
                     Dim tmplinedata, tempStr
-                    For i = 0 To UBound(tmparray4)
-                        tmplinedata = tmparray4(i)
+                    For i = 0 To UBound(defLines)
+                        tmplinedata = defLines(i)
                         If Mid(tmplinedata, 1, 1) = "#" Then
                             ' addCategory replaces tmpCategory by reference, so the items that
                             ' follow go into the new category.
                             addCategory(Mid(tmplinedata, 2), tmpCategory)
                         ElseIf tmplinedata <> "" Then
-                            tmparray3 = Split(tmplinedata, ",")
-                            For z = 0 To UBound(tmparray2)
+                            defFields = Split(tmplinedata, ",")
+                            For z = 0 To UBound(attributes)
                                 ' Blank out attributes the definition lists, matched
                                 ' case-insensitively, so only unlisted ones reach "Unknown
                                 ' Properties".
-                                If LCase(tmparray2(z, 0)) = LCase(tmparray3(0)) Then
-                                    tmparray2(z, 0) = ""
+                                If LCase(attributes(z, 0)) = LCase(defFields(0)) Then
+                                    attributes(z, 0) = ""
                                 End If
                             Next
                             tempStr = ""
                             ' The description is every field from the third on, rejoined because
                             ' it may contain commas.
-                            For j = 2 To UBound(tmparray3)
-                                tempStr = tempStr & tmparray3(j) & ","
+                            For j = 2 To UBound(defFields)
+                                tempStr = tempStr & defFields(j) & ","
                             Next
                             Try
                                 tempStr = Mid(tempStr, 1, Len(tempStr) - 1)
                             Catch
-                                tempStr = tmparray3(2)
+                                tempStr = defFields(2)
                             End Try
                             ' The shown value is read again from the raw tag text, not from the
                             ' parsed array.
-                            tagDefault = getDefaultValue(parse, tmparray3(0))
-                            addItem(tmparray3(0), tmparray3(1), Mid(tagDefault, 2), Mid(tagDefault, 1, 1), tempStr, tmpCategory)
+                            tagDefault = getDefaultValue(parse, defFields(0))
+                            addItem(defFields(0), defFields(1), Mid(tagDefault, 2), Mid(tagDefault, 1, 1), tempStr, tmpCategory)
                         End If
                         tmplinedata = ""
                     Next 'this wraps up the reading in of the tag file
                 End If
                 addCategory("Unknown Properties", tmpCategory)
 
-                For i = 0 To UBound(tmparray2)
-                    If tmparray2(i, 0) <> "" Then
-                        addItem(tmparray2(i, 0), "string", tmparray2(i, 1), "", "Unsupported Tag", tmpCategory)
+                For i = 0 To UBound(attributes)
+                    If attributes(i, 0) <> "" Then
+                        addItem(attributes(i, 0), "string", attributes(i, 1), "", "Unsupported Tag", tmpCategory)
                     End If
                 Next
 
