@@ -13,7 +13,7 @@ Public Class StartPage
     ''' <summary>
     ''' All four task items share this handler, so each one shows the same hostTasks window.
     ''' </summary>
-    Private Sub ExplorerBarBoxItem8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles welTask1.Click, welTask2.Click, welTask3.Click, welTask4.Click
+    Private Sub welTask_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles welTask1.Click, welTask2.Click, welTask3.Click, welTask4.Click
         MainWindow1.hostTasks.Show()
     End Sub
 
@@ -36,7 +36,7 @@ Public Class StartPage
 
 #Region "Soft-key Handlers"
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, _
+    Private Sub newDoc_LinkClicked(ByVal sender As System.Object, _
 ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles newDoc.LinkClicked
         MainWindow1.CreateNewDocument()
     End Sub
