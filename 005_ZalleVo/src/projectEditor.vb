@@ -155,11 +155,11 @@ Public Class projectEditor
 
     End Sub
 
-    Private Sub btnDeleteProject_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteProject.Click
+    Private Sub btnDeleteProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteProject.Click
         Dim retVal
         Try
             retVal = MsgBox("Are you sure you wish to delete the project '" & projectList.SelectedItem & "'", MsgBoxStyle.YesNo, "ZenvaRo Pro")
-            If retVal = 6 Then
+            If retVal = vbYes Then
                 File.Delete(Application.StartupPath + "\projects\" + projectList.SelectedItem + ".HCP")
                 getProjectLists()
                 MainWindow1.projectSelect.Text = "No Project Selected"
@@ -171,10 +171,8 @@ Public Class projectEditor
     End Sub
 
     Private Sub projectList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles projectList.SelectedIndexChanged
-        Dim selectedProjectVariant
-        selectedProjectVariant = projectList.SelectedItem
         'Get Details Of Project To Edit
-        showProjectEdit(selectedProjectVariant)
+        showProjectEdit(projectList.SelectedItem)
     End Sub
     Private Sub ftpTransferMode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ftpTransferMode.KeyPress
         e.Handled = True
