@@ -135,7 +135,7 @@ Module staticMain
         End With
         Return d
     End Function
-    Public Function locateTab(ByVal nme)
-        Return MainWindow1.LocateAndSelectTab(nme, True)
+    Public Function locateTab(ByVal tabTag)
+        Return MainWindow1.LocateAndSelectTab(tabTag, True)
     End Function
 End Module
