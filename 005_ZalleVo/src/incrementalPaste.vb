@@ -14,7 +14,7 @@ Public Class incrementalPaste
         Dim sElements(1000) As Object
         Dim i As Object = 0
         Dim iChar As Integer = 1
-        Dim nmTmp As Object
+        Dim digits As Object
         Dim x As Integer
         Dim c As Integer
 
@@ -27,10 +27,10 @@ Public Class incrementalPaste
             If InStr("0123456789", sChar) = 0 Then
                 sElements(i) &= sChar
             Else
-                nmTmp = ""
+                digits = ""
                 For x = c To Len(txtCopy)
                     If InStr("0123456789", Mid(txtCopy, x, 1)) <> 0 Then
-                        nmTmp &= Mid(txtCopy, x, 1)
+                        digits &= Mid(txtCopy, x, 1)
                     Else
                         c = x + 1
                         Exit For
