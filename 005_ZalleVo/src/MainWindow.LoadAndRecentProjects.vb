@@ -68,8 +68,7 @@ Partial Public Class MainWindow
         Catch
         End Try
 
-        Dim pgiClassProperties As XtremePropertyGrid.PropertyGridItem
-        pgiClassProperties = MainWindow1.wndPropertyGrid.AddCategory("Keyword Properties")
+        MainWindow1.wndPropertyGrid.AddCategory("Keyword Properties")
 
         MainWindow1.ActiveHelpBrowser.Navigate2("about:blank")
 
@@ -90,7 +89,7 @@ Partial Public Class MainWindow
     ''' start page, then sizes the task pane group to fit them.
     ''' </summary>
     Function recentProjects()
-        Dim anyProjects As Boolean = True
+        Dim allSlotsEmpty As Boolean = True
         Dim pHeight = 54
         Dim recentProject As String
         Dim prefvar As String
@@ -140,9 +139,9 @@ Partial Public Class MainWindow
             prefvar = "recentProject" & i
             recentProject = preferences1.getPrefVal(prefvar, "")
 
-            ' anyProjects starts True and turns False once any slot holds text, so it is still
+            ' allSlotsEmpty starts True and turns False once any slot holds text, so it is still
             ' True at the end only when all five preferences were empty.
-            If recentProject <> "" Then anyProjects = False
+            If recentProject <> "" Then allSlotsEmpty = False
 
             If i = 1 Then
 
@@ -308,7 +307,7 @@ Partial Public Class MainWindow
         Next
 
         ' The no-recent-project item shows only when all five slots were empty.
-        If anyProjects = True Then
+        If allSlotsEmpty = True Then
             noRecentProject.Visible = True
         Else
             noRecentProject.Visible = False
