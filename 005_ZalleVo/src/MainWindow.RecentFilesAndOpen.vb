@@ -18,9 +18,9 @@ Partial Public Class MainWindow
         Dim recentFilesHeight As Object
         Dim recentName, recentFullName As String
 
-        ' This local hides the field of the same name, which is why the menu item is reached
-        ' through Me.noRecent further down.
-        Dim noRecent As Boolean = True
+        ' This stays True only while every slot is empty, and then the noRecent menu item is
+        ' shown further down.
+        Dim allSlotsEmpty As Boolean = True
         recentFilesHeight = 24
         ' All five links are cleared first, so a shorter list does not leave stale names or tags
         ' from an earlier refresh.
@@ -50,7 +50,7 @@ Partial Public Class MainWindow
                 recentFullName = ""
             End If
             If Not recentFullName = "" Then
-                noRecent = False
+                allSlotsEmpty = False
             End If
 
             If a = 1 Then
@@ -192,10 +192,10 @@ Partial Public Class MainWindow
             mnuOpenRecentDocument.Items(a - 1).Tag = Mid(recentFullName, InStr(recentFullName, "|") + 1)
             a = a + 1
         Loop
-        If noRecent = True Then
-            Me.noRecent.Visible = True
+        If allSlotsEmpty = True Then
+            noRecent.Visible = True
         Else
-            Me.noRecent.Visible = False
+            noRecent.Visible = False
         End If
 
 
@@ -243,7 +243,6 @@ Partial Public Class MainWindow
         Try
             ' Any exception while adding to the active group falls back to a new group in the root
             ' sequence, and the tab is then not selected.
-            Dim g As Object = _
             TabbedGroups1.ActiveNode.TabPages.Add(New NETXP.Controls.Docking.TabPage(c.Text, c))
 
             ' The tab is found again by its title, so titles must be unique. The numbering above
@@ -317,21 +316,21 @@ Partial Public Class MainWindow
             LocateAndSelectTab(filename, True)
             ' When cancelLoad comes back True, nothing further happens and no new tab is made.
             If cancelLoad = False Then
-                Dim withName As Object
+                Dim openTitle As Object
                 Dim alreadyOpen As Object = 0
                 Dim i, j As Integer
                 For i = 0 To MainWindow1.mnuDocuments.Items.Count - 1
-                    withName = MainWindow1.mnuDocuments.Items(i).Text
-                    If Not withName = "" Then
+                    openTitle = MainWindow1.mnuDocuments.Items(i).Text
+                    If Not openTitle = "" Then
                         ' A trailing "*" is dropped from a title before it is compared.
-                        If Mid(withName, Len(withName), 1) = "*" Then
-                            withName = Mid(withName, 1, Len(withName) - 1)
+                        If Mid(openTitle, Len(openTitle), 1) = "*" Then
+                            openTitle = Mid(openTitle, 1, Len(openTitle) - 1)
                         End If
                         ' Titles already ending in "]" are numbered copies and are not used as the
                         ' base. If several titles match, the last one wins.
-                        If Not InStr(CType(withName, String), Mid(filename, InStrRev(filename, "\") + 1)) = 0 And Not Mid(withName, Len(withName)) = "]" Then
+                        If Not InStr(CType(openTitle, String), Mid(filename, InStrRev(filename, "\") + 1)) = 0 And Not Mid(openTitle, Len(openTitle)) = "]" Then
                             alreadyOpen = 1
-                            baseTitle = withName
+                            baseTitle = openTitle
                         End If
                     End If
                 Next i
@@ -374,8 +373,7 @@ Partial Public Class MainWindow
                     End With
 
                     Try
-                        Dim g As Object = _
-                            TabbedGroups1.ActiveNode.TabPages.Add(New NETXP.Controls.Docking.TabPage(NewWindow.Text, NewWindow))
+                        TabbedGroups1.ActiveNode.TabPages.Add(New NETXP.Controls.Docking.TabPage(NewWindow.Text, NewWindow))
 
                         TabbedGroups1.ActiveNode.TabControl.SelectedTab = _
                             TabbedGroups1.ActiveNode.TabPages(NewWindow.Text)
