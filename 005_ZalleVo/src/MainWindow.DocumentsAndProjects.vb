@@ -47,24 +47,24 @@ Partial Public Class MainWindow
 
 
         If File.Exists(filename) = False Then
-            MsgBox("File doesn't exist", 16, "Open File")
+            MsgBox("File doesn't exist", MsgBoxStyle.Critical, "Open File")
             Exit Function
         End If
 
 
         ' Set the filename as Untitled_x+1 into the next untitled_x value
-        Dim baseFilename, localFilename
+        Dim baseFilename, untitledTitle
         baseFilename = "Untitled"
 
         Dim i As Integer
         ' The first free name from Untitled[1] to Untitled[100] is used. If all are taken,
-        ' localFilename is never assigned.
+        ' untitledTitle is never assigned.
         For i = 1 To 100
             LocateTab(baseFilename & "[" & i & "]", False)
             ' cancelLoad true means that name is already a tab, so the next number is tried.
             If cancelLoad = True Then
             Else
-                localFilename = baseFilename & "[" & i & "]"
+                untitledTitle = baseFilename & "[" & i & "]"
                 Exit For
             End If
         Next
@@ -72,7 +72,7 @@ Partial Public Class MainWindow
 
         'Create a window
         Dim d As New docWindow
-        d.Text = localFilename
+        d.Text = untitledTitle
         d.Tag = ""
 
         If InStr(assignedProject, "|") <> 0 Then
@@ -88,8 +88,7 @@ Partial Public Class MainWindow
         ' group at the root.
         Try
 
-            Dim hostCodeWindows As Object
-            hostCodeWindows = Me.TabbedGroups1.ActiveNode.TabPages.Add(New NETXP.Controls.Docking.TabPage(d.Text, d))
+            Me.TabbedGroups1.ActiveNode.TabPages.Add(New NETXP.Controls.Docking.TabPage(d.Text, d))
             Me.TabbedGroups1.ActiveNode.TabControl.SelectedTab = Me.TabbedGroups1.ActiveNode.TabPages(d.Text)
 
         Catch E As Exception
@@ -136,15 +135,15 @@ Partial Public Class MainWindow
 
 
         ' see if there is an associated syntax definition
-        Dim pref1, fileExt
+        Dim hasSyntaxDefinition, fileExt
         ' Text after the last "." is the extension: "site\page.html" gives "html". A name with no
         ' "." gives InStrRev 0, so the whole name is used.
         fileExt = Mid(filename, InStrRev(filename, ".") + 1)
         ' A file can be highlighted only when "syntax\<extension>.def" exists under the startup
         ' folder; otherwise the user is asked first.
-        pref1 = File.Exists(Application.StartupPath & "\syntax\" & fileExt & ".def")
+        hasSyntaxDefinition = File.Exists(Application.StartupPath & "\syntax\" & fileExt & ".def")
 
-        If pref1 = False Then
+        If hasSyntaxDefinition = False Then
             openAnyway1.ShowDialog()
 
             Do While openAnyway1.Visible = True
@@ -160,7 +159,7 @@ Partial Public Class MainWindow
                 Try
                     Process.Start(filename)
                 Catch
-                    MsgBox("Cannot find application associated with selected file", 16, "ZenvaRo Pro")
+                    MsgBox("Cannot find application associated with selected file", MsgBoxStyle.Critical, "ZenvaRo Pro")
                 End Try
                 Exit Function
             End If
@@ -177,7 +176,7 @@ Partial Public Class MainWindow
 
         ' see if its a valid file
         If File.Exists(filename) = False Then
-            MsgBox("File doesn't exist", 16, "Open File")
+            MsgBox("File doesn't exist", MsgBoxStyle.Critical, "Open File")
             Exit Function
         End If
 
@@ -197,8 +196,7 @@ Partial Public Class MainWindow
 
         Try
 
-            Dim hostCodeWindows As Object
-            hostCodeWindows = Me.TabbedGroups1.ActiveNode.TabPages.Add(New NETXP.Controls.Docking.TabPage(d.Text, d))
+            Me.TabbedGroups1.ActiveNode.TabPages.Add(New NETXP.Controls.Docking.TabPage(d.Text, d))
             Me.TabbedGroups1.ActiveNode.TabControl.SelectedTab = Me.TabbedGroups1.ActiveNode.TabPages(d.Text)
 
         Catch E As Exception
@@ -228,7 +226,7 @@ Partial Public Class MainWindow
     ''' extension. A row with an empty name is skipped.
     ''' </summary>
     Public Function openDocumentPrompt()
-        Dim filename As String, fileTypePrompt1 As String, fileTypeFiltersTwo
+        Dim filename As String, perTypeFilters As String, allPatterns
 
         OpenFileDialog1.Filter = ""
         Dim i As Integer
@@ -242,18 +240,18 @@ Partial Public Class MainWindow
                 ' ".htm" becomes "*.htm". An example filter is "All editable files
                 ' (*.htm,*.css)|*.htm;*.css|HTML(*.htm)|*.htm|...|All Files (*.*)|*.*".
                 fileTypePrompt = fileTypePrompt & Replace(FileTypes(i, 2), ".", "*.") & ","
-                fileTypeFiltersTwo = fileTypeFiltersTwo & Replace(FileTypes(i, 2), ".", "*.") & ";"
-                fileTypePrompt1 = fileTypePrompt1 & FileTypes(i, 1) & "(" & Replace(FileTypes(i, 2), ".", "*.") & ")|" & Replace(FileTypes(i, 2), ".", "*.") & "|"
+                allPatterns = allPatterns & Replace(FileTypes(i, 2), ".", "*.") & ";"
+                perTypeFilters = perTypeFilters & FileTypes(i, 1) & "(" & Replace(FileTypes(i, 2), ".", "*.") & ")|" & Replace(FileTypes(i, 2), ".", "*.") & "|"
             End If
         Next
 
         ' This drops the trailing "," and ";". At least one row must be filled; with none, Mid
-        ' gets a length of -1 for fileTypeFiltersTwo and throws.
+        ' gets a length of -1 for allPatterns and throws.
         fileTypePrompt = Mid(CStr(fileTypePrompt), 1, (Len(fileTypePrompt) - 1)) & ")|"
-        fileTypeFiltersTwo = Mid(CStr(fileTypeFiltersTwo), 1, (Len(fileTypeFiltersTwo) - 1)) & "|"
+        allPatterns = Mid(CStr(allPatterns), 1, (Len(allPatterns) - 1)) & "|"
 
 
-        Me.OpenFileDialog1.Filter = fileTypePrompt & fileTypeFiltersTwo & fileTypePrompt1 & "All Files (*.*)|*.*"
+        Me.OpenFileDialog1.Filter = fileTypePrompt & allPatterns & perTypeFilters & "All Files (*.*)|*.*"
 
         OpenFileDialog1.ShowDialog()
         filename = OpenFileDialog1.FileName
@@ -264,7 +262,7 @@ Partial Public Class MainWindow
         End If
 
         If File.Exists(filename) = False Then
-            MsgBox("File doesn't exist", 16, "Open File")
+            MsgBox("File doesn't exist", MsgBoxStyle.Critical, "Open File")
             Exit Function
         End If
 
@@ -289,49 +287,49 @@ Partial Public Class MainWindow
 
     Public Sub CreateNewDocument()
 
-        Dim myAttrText, attributeValueText
+        Dim defaultFormat, templateFolder
 
         ' The default save format picks a templates subfolder, e.g. "htm" opens "templates\HTML".
         ' An unlisted format leaves the subfolder name unassigned.
-        myAttrText = preferences1.getPrefVal("defaultSaveFormat", "html")
+        defaultFormat = preferences1.getPrefVal("defaultSaveFormat", "html")
 
-        Select Case myAttrText
+        Select Case defaultFormat
 
             Case "asp", "asa", "inc"
-                attributeValueText = "ASP"
+                templateFolder = "ASP"
             Case "aspx"
-                attributeValueText = "ASP.NET (VB)"
+                templateFolder = "ASP.NET (VB)"
             Case "bb"
-                attributeValueText = "BlitzBasic"
+                templateFolder = "BlitzBasic"
             Case "cgi", "pl"
-                attributeValueText = "CGI Perl"
+                templateFolder = "CGI Perl"
             Case "cs"
-                attributeValueText = "C#"
+                templateFolder = "C#"
             Case "css"
-                attributeValueText = "CSS"
+                templateFolder = "CSS"
             Case "htm", "html"
-                attributeValueText = "HTML"
+                templateFolder = "HTML"
             Case "js"
-                attributeValueText = "JavaScript"
+                templateFolder = "JavaScript"
             Case "php"
-                attributeValueText = "PHP"
+                templateFolder = "PHP"
             Case "py"
-                attributeValueText = "Python"
+                templateFolder = "Python"
             Case "sql"
-                attributeValueText = "SQL"
+                templateFolder = "SQL"
             Case "vb"
-                attributeValueText = "VB.NET"
+                templateFolder = "VB.NET"
             Case "vbs"
-                attributeValueText = "VBScript"
+                templateFolder = "VBScript"
             Case "wdl"
-                attributeValueText = "3D GameStudio"
+                templateFolder = "3D GameStudio"
             Case "xml"
-                attributeValueText = "XML"
+                templateFolder = "XML"
         End Select
 
 
         templates1.Show()
-        templates1.templatesView.Folder = Application.StartupPath & "\templates\" & attributeValueText
+        templates1.templatesView.Folder = Application.StartupPath & "\templates\" & templateFolder
 
     End Sub
 
@@ -437,7 +435,6 @@ Partial Public Class MainWindow
 
         ' Rebuild the tag, update the codewindow
         Dim sourceData As String
-        Dim i As Integer
         Dim catItem As XtremePropertyGrid.PropertyGridItem
         Dim item As XtremePropertyGrid.PropertyGridItem
         Dim k As Integer
@@ -449,7 +446,6 @@ Partial Public Class MainWindow
         ' before ">". Items with an empty value are left out.
         sourceData = "<" & TagInspector.masterkeyword & " "
 
-        i = 1
         ' Categories and Childs are indexed from 1.
         For k = 1 To Me.wndPropertyGrid.Categories.Count
             catItem = wndPropertyGrid.Categories(k)
@@ -458,7 +454,6 @@ Partial Public Class MainWindow
                 If item.Value = "" Then
                 Else
                     sourceData = sourceData & item.Caption & "=" & TagInspector.locateDelimiter(item.Value) & item.Value & TagInspector.locateDelimiter(item.Value) & " "
-                    i = i + 1
                 End If
             Next
         Next
@@ -552,14 +547,14 @@ Partial Public Class MainWindow
 
 
     Private Sub FunctionRescan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FunctionRescan.Click
-        Dim formToSwitchOne As Object = staticMain.getCurrentDocumentWindow()
-        formToSwitchOne.FunctionsScan()
+        Dim doc As Object = staticMain.getCurrentDocumentWindow()
+        doc.FunctionsScan()
     End Sub
 
 
     Private Sub LabelsRescan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelsRescan.Click
-        Dim formToSwitchOne As Object = staticMain.getCurrentDocumentWindow()
-        formToSwitchOne.LabelsScan()
+        Dim doc As Object = staticMain.getCurrentDocumentWindow()
+        doc.LabelsScan()
     End Sub
 
 
