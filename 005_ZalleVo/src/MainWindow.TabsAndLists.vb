@@ -12,32 +12,32 @@ Partial Public Class MainWindow
 #End Region
 
     Private Sub snippetsTree_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles snippetsTree.DoubleClick
-        Dim value1 As Object = snippetsTree.SelectedNode.FullPath
+        Dim snippetPath As Object = snippetsTree.SelectedNode.FullPath
         ' Only nodes ending in .snp are inserted, so double-clicking a folder does nothing.
-        If Not value1 Like "*.snp" Then Exit Sub
+        If Not snippetPath Like "*.snp" Then Exit Sub
         ' The tree's root name maps to the Snippets folder. For example, "Snippets
         ' Library\HTML\table.snp" becomes StartupPath\Snippets\HTML\table.snp.
-        value1 = Replace(value1, "Snippets Library", Application.StartupPath & "\snippets")
-        Dim File_str As Object
-        Dim descriptorA As StreamReader
+        snippetPath = Replace(snippetPath, "Snippets Library", Application.StartupPath & "\snippets")
+        Dim snippetText As Object
+        Dim reader As StreamReader
         Try
-            descriptorA = New StreamReader(value1.ToString)
+            reader = New StreamReader(snippetPath.ToString)
         Catch ex As Exception
             MsgBox("Error opening file" & vbCrLf & Err.Description, vbCritical + vbOKOnly, "ZenvaRo Pro")
             Exit Sub
         End Try
-        File_str = descriptorA.ReadToEnd()
+        snippetText = reader.ReadToEnd()
         Try
             Dim documentWindow As docWindow
             documentWindow = staticMain.getCurrentDocumentWindow
             ' The snippet replaces the current selection. If no document window is open, the error
             ' is ignored and nothing is inserted.
-            documentWindow.codeWindow2.SelectedView.SelectedText = File_str
+            documentWindow.codeWindow2.SelectedView.SelectedText = snippetText
         Catch
         End Try
         ' The reader is closed whether or not the insert succeeded.
-        descriptorA.Close()
-        descriptorA = Nothing
+        reader.Close()
+        reader = Nothing
     End Sub
     Public Function RebuildDocumentsList()
         ' The menu is cleared first so a rebuild does not duplicate entries.
@@ -114,19 +114,19 @@ Partial Public Class MainWindow
     End Sub
     Private Sub FunctionsList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles FunctionsList.DoubleClick
         Try
-            Dim tp As Object = getCurrentDocumentWindow()
+            Dim doc As Object = getCurrentDocumentWindow()
             ' The second column holds the line number. No selection or non-numeric text throws,
             ' and the error is ignored.
-            tp.jumpToLine(CInt(FunctionsList.SelectedItems(0).SubItems(1).Text))
+            doc.jumpToLine(CInt(FunctionsList.SelectedItems(0).SubItems(1).Text))
         Catch
         End Try
     End Sub
     Private Sub LabelsList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LabelsList.DoubleClick
         Try
-            Dim tp As Object = getCurrentDocumentWindow()
+            Dim doc As Object = getCurrentDocumentWindow()
             ' The second column holds the line number. No selection or non-numeric text throws,
             ' and the error is ignored.
-            tp.jumpToLine(CInt(LabelsList.SelectedItems(0).SubItems(1).Text))
+            doc.jumpToLine(CInt(LabelsList.SelectedItems(0).SubItems(1).Text))
         Catch
         End Try
     End Sub
@@ -134,111 +134,111 @@ Partial Public Class MainWindow
         updateSymbols()
     End Sub
     Private Sub lstSymbols_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstSymbols.DoubleClick
-        Dim tp As Object = getCurrentDocumentWindow()
+        Dim doc As Object = getCurrentDocumentWindow()
         Try
             ' The second column holds the text that is inserted in place of the current selection.
             Dim x As Object = lstSymbols.SelectedItems(0).SubItems(1).Text
-            tp.codeWindow2.SelectedView.SelectedText = x
+            doc.codeWindow2.SelectedView.SelectedText = x
         Catch
         End Try
     End Sub
     Private Sub mnuReflow_Activate(ByVal sender As Object, ByVal e As System.EventArgs)
         'Check for errors in activation and ignore
-        Dim tp As Object = getCurrentDocumentWindow()
+        Dim doc As Object = getCurrentDocumentWindow()
         Try
-            tp.reflowSource()
+            doc.reflowSource()
         Catch
         End Try
     End Sub
     Private Sub CSSTree_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles CSSTree.AfterSelect
         'Load CSS in to browser
-        Dim C, t, css, V, x
+        Dim lines, line, css, nodeTag, selectors
         Dim i, i2 As Integer
-        Dim val As Object = staticMain.MainWindow1.CSSTree.SelectedNode.Text
-        V = staticMain.MainWindow1.CSSTree.SelectedNode.Tag
+        Dim nodeText As Object = staticMain.MainWindow1.CSSTree.SelectedNode.Text
+        nodeTag = staticMain.MainWindow1.CSSTree.SelectedNode.Tag
         ' The root node has no stylesheet to preview.
-        If val = "StyleSheets" Then Exit Sub
-        If val = "<style>" Then
+        If nodeText = "StyleSheets" Then Exit Sub
+        If nodeText = "<style>" Then
             css = ""
-            C = Split(Replace(V, ".", ""), vbCrLf)
+            lines = Split(Replace(nodeTag, ".", ""), vbCrLf)
 
-            For i = 1 To UBound(C) - 1
-                t = Replace(Trim(C(i)), vbTab, "")
-                If Not t = "" Then
-                    If t Like "*{*" Then
-                        t = Mid(t, 1, InStr(t, "{") - 1)
-                        t = Trim(t)
+            For i = 1 To UBound(lines) - 1
+                line = Replace(Trim(lines(i)), vbTab, "")
+                If Not line = "" Then
+                    If line Like "*{*" Then
+                        line = Mid(line, 1, InStr(line, "{") - 1)
+                        line = Trim(line)
                         ' Each selector name is added with a trailing comma, so "box" and "#head"
                         ' give "box,#head,".
-                        x = x & Replace(t, ".", "") & ","
+                        selectors = selectors & Replace(line, ".", "") & ","
                         ' A leading dot is restored only for a non-empty selector that does not
                         ' start with "<".
-                        If t <> "" And Not Mid(t, 1, 1) = "<" Then
-                            css = css & "." & Replace(Trim(C(i)), vbTab, "") & vbCrLf
+                        If line <> "" And Not Mid(line, 1, 1) = "<" Then
+                            css = css & "." & Replace(Trim(lines(i)), vbTab, "") & vbCrLf
                         Else
-                            css = css & Trim(C(i)) & vbCrLf
+                            css = css & Trim(lines(i)) & vbCrLf
                         End If
                     Else
-                        css = css & Trim(C(i)) & vbCrLf
+                        css = css & Trim(lines(i)) & vbCrLf
                     End If
                 End If
             Next
             ' The buffer file is overwritten on each selection, so the temp folder under the
             ' startup path must exist.
-            Dim descriptorb As New StreamWriter(Application.StartupPath & "\temp\cssbuffer.htm", False)
-            descriptorb.WriteLine("<html><head><style>")
-            descriptorb.WriteLine(css)
-            descriptorb.WriteLine("</style></head>")
-            descriptorb.WriteLine("<body>")
+            Dim writer As New StreamWriter(Application.StartupPath & "\temp\cssbuffer.htm", False)
+            writer.WriteLine("<html><head><style>")
+            writer.WriteLine(css)
+            writer.WriteLine("</style></head>")
+            writer.WriteLine("<body>")
             ' The trailing comma leaves an empty last element: "box,#head," splits into three
             ' parts, and the loop up to UBound - 1 writes two spans.
-            x = Split(x, ",")
-            For i2 = 0 To UBound(x) - 1
+            selectors = Split(selectors, ",")
+            For i2 = 0 To UBound(selectors) - 1
                 ' There is one sample span per selector. The id drops "#" while the class keeps
                 ' the name as it stands.
-                descriptorb.WriteLine("<span id='" & Replace(x(i2), "#", "") & "' class='" & x(i2) & "'>" & x(i2) & "</span><br />")
+                writer.WriteLine("<span id='" & Replace(selectors(i2), "#", "") & "' class='" & selectors(i2) & "'>" & selectors(i2) & "</span><br />")
             Next
-            descriptorb.WriteLine("</body></html>")
-            descriptorb.Close()
-            descriptorb = Nothing
+            writer.WriteLine("</body></html>")
+            writer.Close()
+            writer = Nothing
             CSSBrowser.Navigate2(Application.StartupPath & "\temp\cssbuffer.htm")
             CSSBrowser.Navigate2(Application.StartupPath & "\temp\cssbuffer.htm")
             Exit Sub
         End If
         ' An empty tag means the node carries no stylesheet path.
-        If V = "" Then Exit Sub
+        If nodeTag = "" Then Exit Sub
         css = ""
         '******************STYLE SHEET BROWSING*******************
-        If Not File.Exists(V) Then
-            Dim descriptorb As New StreamWriter(Application.StartupPath & "\temp\cssbuffer.htm", False)
-            descriptorb.WriteLine("<html><head>")
-            descriptorb.WriteLine("</head>")
-            descriptorb.WriteLine("<body><span style='font-family:verdana;font-size:9pt;'>")
-            descriptorb.WriteLine("Cannot locate Stylesheet file, this could be because of the usage of include files</span></body>")
-            descriptorb.Close()
-            descriptorb = Nothing
+        If Not File.Exists(nodeTag) Then
+            Dim writer As New StreamWriter(Application.StartupPath & "\temp\cssbuffer.htm", False)
+            writer.WriteLine("<html><head>")
+            writer.WriteLine("</head>")
+            writer.WriteLine("<body><span style='font-family:verdana;font-size:9pt;'>")
+            writer.WriteLine("Cannot locate Stylesheet file, this could be because of the usage of include files</span></body>")
+            writer.Close()
+            writer = Nothing
             CSSBrowser.Navigate2(Application.StartupPath & "\temp\cssbuffer.htm")
             CSSBrowser.Navigate2(Application.StartupPath & "\temp\cssbuffer.htm")
             Exit Sub
         End If
 
         'Load file contents into css variable
-        Dim descriptorA As New StreamReader(V.ToString)
+        Dim descriptorA As New StreamReader(nodeTag.ToString)
 
         css = descriptorA.ReadToEnd()
         descriptorA.Close()
         descriptorA = Nothing
-        V = css
+        nodeTag = css
         ' Only the selector list is built from the dot-stripped copy. The style block below writes
         ' the file's text as read.
-        C = Split(Replace(V, ".", ""), vbCrLf)
-        For i = 0 To UBound(C) - 1
-            t = Replace(Trim(C(i)), vbTab, "")
-            If Not t = "" Then
-                If t Like "*{*" Then
-                    t = Mid(t, 1, InStr(t, "{") - 1)
-                    t = Trim(t)
-                    x = x & Replace(t, ".", "") & ","
+        lines = Split(Replace(nodeTag, ".", ""), vbCrLf)
+        For i = 0 To UBound(lines) - 1
+            line = Replace(Trim(lines(i)), vbTab, "")
+            If Not line = "" Then
+                If line Like "*{*" Then
+                    line = Mid(line, 1, InStr(line, "{") - 1)
+                    line = Trim(line)
+                    selectors = selectors & Replace(line, ".", "") & ","
                 End If
             End If
         Next
@@ -248,9 +248,9 @@ Partial Public Class MainWindow
         descriptor.WriteLine(css)
         descriptor.WriteLine("</style></head>")
         descriptor.WriteLine("<body>")
-        x = Split(x, ",")
-        For i2 = 0 To UBound(x) - 1
-            descriptor.WriteLine("<span id='" & Replace(x(i2), "#", "") & "' class='" & x(i2) & "'>" & x(i2) & "</span><br />")
+        selectors = Split(selectors, ",")
+        For i2 = 0 To UBound(selectors) - 1
+            descriptor.WriteLine("<span id='" & Replace(selectors(i2), "#", "") & "' class='" & selectors(i2) & "'>" & selectors(i2) & "</span><br />")
         Next
         descriptor.WriteLine("</body></html>")
         descriptor.Close()
@@ -259,16 +259,16 @@ Partial Public Class MainWindow
         CSSBrowser.Navigate2(Application.StartupPath & "\temp\cssbuffer.htm")
     End Sub
     Private Sub btnReflowSource_Activate(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim tp As Object = getCurrentDocumentWindow()
+        Dim doc As Object = getCurrentDocumentWindow()
         Try
-            tp.reflowSource()
+            doc.reflowSource()
         Catch
         End Try
     End Sub
     Private Sub refreshCSS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles refreshCSS.Click
-        Dim tp As Object = getCurrentDocumentWindow()
+        Dim doc As Object = getCurrentDocumentWindow()
         Try
-            tp.ScanCSS()
+            doc.ScanCSS()
         Catch
         End Try
     End Sub
@@ -317,13 +317,13 @@ Partial Public Class MainWindow
         openDocumentPrompt()
     End Sub
     Private Sub CmdSaveDocument_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveDocument.Click
-        Dim tp As Object = getCurrentDocumentWindow()
+        Dim doc As Object = getCurrentDocumentWindow()
         Try
             ' If Save throws, SaveAs is tried instead, and a failure there is ignored.
-            tp.saveDocument("Save")
+            doc.saveDocument("Save")
         Catch
             Try
-                tp.saveDocument("SaveAs")
+                doc.saveDocument("SaveAs")
             Catch
             End Try
         End Try
