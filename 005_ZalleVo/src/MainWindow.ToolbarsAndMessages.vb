@@ -40,12 +40,12 @@ Partial Public Class MainWindow
     ''' Any exception from a plain save falls back to Save As on the same window.
     ''' </summary>
     Private Sub ctsSaveDocument_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctsSaveDocument.Click
-        Dim currentParent As Object = staticMain.getCurrentDocumentWindow
+        Dim currentDocument As Object = staticMain.getCurrentDocumentWindow
 
         Try
-            currentParent.saveDocument("Save")
+            currentDocument.saveDocument("Save")
         Catch
-            currentParent.saveDocument("SaveAs")
+            currentDocument.saveDocument("SaveAs")
         End Try
     End Sub
 
@@ -55,14 +55,14 @@ Partial Public Class MainWindow
     ''' </summary>
     Private Sub ctsCloseDocument_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctsCloseDocument.Click
         Try
-            Dim currentParent As Object = staticMain.getCurrentDocumentWindow
-            If Mid(currentParent.Text, Len(currentParent.Text), 1) = "*" Then
-                Dim Msg = MsgBox(currentParent.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNo, "ZenvaRo Pro")
+            Dim currentDocument As Object = staticMain.getCurrentDocumentWindow
+            If Mid(currentDocument.Text, Len(currentDocument.Text), 1) = "*" Then
+                Dim Msg = MsgBox(currentDocument.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNo, "ZenvaRo Pro")
                 If Msg = vbYes Then
-                    currentParent.saveDocument("Save")
+                    currentDocument.saveDocument("Save")
                 End If
             End If
-            CloseDocument(Me.TabbedGroups1, currentParent)
+            CloseDocument(Me.TabbedGroups1, currentDocument)
 
         Catch
         End Try
@@ -105,14 +105,14 @@ Partial Public Class MainWindow
     ''' intact. Yes saves first, and No goes straight on to closing.
     ''' </summary>
     Private Sub TabbedGroups1_PageCloseRequest(ByVal tg As NETXP.Controls.Docking.TabbedGroups, ByVal e As NETXP.Controls.Docking.CloseRequestEventArgs) Handles TabbedGroups1.PageCloseRequest
-        Dim currentParent As Object = staticMain.getCurrentDocumentWindow
+        Dim currentDocument As Object = staticMain.getCurrentDocumentWindow
         If TabbedGroups1.ActiveNode.TabControl.SelectedTab.Tag <> "StartPage-Welcome" Then
 
             Try
-                If Mid(currentParent.Text, Len(currentParent.Text), 1) = "*" Then
-                    Dim Msg = MsgBox(currentParent.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNoCancel, "ZenvaRo Pro")
+                If Mid(currentDocument.Text, Len(currentDocument.Text), 1) = "*" Then
+                    Dim Msg = MsgBox(currentDocument.Text & " has been modified, do you want to save this file before closing it?", MsgBoxStyle.YesNoCancel, "ZenvaRo Pro")
                     If Msg = vbYes Then
-                        currentParent.saveDocument("Save")
+                        currentDocument.saveDocument("Save")
                     End If
 
                     If Msg = vbNo Then
@@ -129,22 +129,22 @@ Partial Public Class MainWindow
 
             ' The document's fields are blanked and its auto-save timer is switched off, so the
             ' closing page's timer is disabled.
-            currentParent.Tag = ""
-            currentParent.Text = ""
-            currentParent.thisFile = ""
-            currentParent.assignedProject = ""
-            currentParent.thisFileLoading = True
+            currentDocument.Tag = ""
+            currentDocument.Text = ""
+            currentDocument.thisFile = ""
+            currentDocument.assignedProject = ""
+            currentDocument.thisFileLoading = True
 
             staticMain.getCurrentDocumentWindow.codeWindow2.Text = ""
             staticMain.getCurrentDocumentWindow.autoSaveTimer.Enabled = False
 
 
-            currentParent = Nothing
+            currentDocument = Nothing
             RebuildDocumentsList()
 
             For n As Integer = 0 To staticMain.MainWindow1.mnuDocuments.Items.Count - 1
                 Try
-                    If staticMain.MainWindow1.mnuDocuments.Items(n).Tag = currentParent.tag Then
+                    If staticMain.MainWindow1.mnuDocuments.Items(n).Tag = currentDocument.tag Then
                         staticMain.MainWindow1.mnuDocuments.Items.RemoveAt(n)
                     End If
                 Catch
@@ -188,7 +188,7 @@ Partial Public Class MainWindow
         stbStatusBar.SendToBack()
 
         Dim currentDoc As New docWindow
-        Dim dragDropDoc As IDataObject
+        Dim clipboardData As IDataObject
 
         Dim newNode As NETXP.Controls.Docking.TabGroupNode = Me.TabbedGroups1.RootSequence.AddNewNode
         newNode.TabPages.Add(New NETXP.Controls.Docking.TabPage("Welcome", staticMain.startPage1))
@@ -200,8 +200,8 @@ Partial Public Class MainWindow
 
         ' Text already on the system clipboard is mirrored into hcProClipboard, and only written
         ' when it differs.
-        dragDropDoc = If(Clipboard.GetDataObject, New DataObject)
-        With dragDropDoc
+        clipboardData = If(Clipboard.GetDataObject, New DataObject)
+        With clipboardData
             If .GetDataPresent(DataFormats.Text) = True Then
                 If staticMain.MainWindow1.hcProClipboard.Text <> .GetData(DataFormats.Text) Then
                     staticMain.MainWindow1.hcProClipboard.Text = .GetData(DataFormats.Text)
@@ -218,7 +218,7 @@ Partial Public Class MainWindow
     ''' the base WndProc. Any other message, or one with no command line, falls through to MyBase.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        If m.Msg = CInt(&H4A) Then
+        If m.Msg = AppMessager.WM_COPYDATA Then
             Dim commandLine As String = AppMessager.ProcessWM_COPYDATA(m)
             If commandLine <> Nothing Then
                 ProcessCommandLine(commandLine)
@@ -365,19 +365,19 @@ Partial Public Class MainWindow
     ''' the folder path and ".ahlp" removed, so "...\help\PHP\echo.ahlp" lists as "echo".
     ''' </summary>
     Private Sub hlpLanguage_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles hlpLanguage.SelectedValueChanged
-        Dim File As String
-        Dim Files() As String
+        Dim helpFile As String
+        Dim helpFiles() As String
 
         Try
-            Files = Directory.GetFiles(Application.StartupPath & "\help\" & sender.text)
+            helpFiles = Directory.GetFiles(Application.StartupPath & "\help\" & sender.text)
             ' The list is cleared before refilling so commands from the previous language do not
             ' remain.
             staticMain.MainWindow1.hlpCommands.Items.Clear()
             staticMain.MainWindow1.hlpCommands.Text = "Commands..."
 
-            For Each File In Files
-                File = Replace(Mid(File, InStrRev(File, "/") + 1), ".ahlp", "")
-                staticMain.MainWindow1.hlpCommands.Items.Add(File)
+            For Each helpFile In helpFiles
+                helpFile = Replace(Mid(helpFile, InStrRev(helpFile, "/") + 1), ".ahlp", "")
+                staticMain.MainWindow1.hlpCommands.Items.Add(helpFile)
             Next
         Catch
             MsgBox("Invalid ActiveHelp Language", MsgBoxStyle.Critical, "ZenvaRo Pro")
