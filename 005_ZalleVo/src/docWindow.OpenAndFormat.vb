@@ -11,7 +11,7 @@ Partial Public Class docWindow
 
         thisFile = filename
 
-        Dim fileExtension, inBuffer, f, fontName, fontSize, lineNumbers, currentLine, whiteSpace, doAutoRefresh
+        Dim fileExtension, showIndentGuides, f, fontName, fontSize, lineNumbers, currentLine, whiteSpace, browserFlag
         Dim fr, fg, fb As Integer
 
         thisDateStamp = File.GetLastWriteTime(filename)
@@ -95,10 +95,10 @@ Partial Public Class docWindow
             codeWindow2.LineNumberMarginBackgroundFill.color = Color.FromArgb(fr, fg, fb)
             codeWindow2.SelectionMarginBackgroundFill.color = Color.FromArgb(fr, fg, fb)
 
-            doAutoRefresh = r.ReadLine()
+            browserFlag = r.ReadLine()
             ' Both branches set every control, because the same window may earlier have been set
             ' up for the other kind of format.
-            If doAutoRefresh = "NoBrowser" Then
+            If browserFlag = "NoBrowser" Then
                 btnAutoRefresh.Checked = False
                 btnAutoRefresh.Enabled = False
                 Splitter1.SplitPosition = 0
@@ -131,11 +131,11 @@ Partial Public Class docWindow
             fontSize = r.ReadLine
             f = New Font(CType(fontName, String), CInt(fontSize))
             codeWindow2.Font = f
-            inBuffer = r.ReadLine
+            showIndentGuides = r.ReadLine
 
             ' The line must read True or False (or a number), because the text is converted to
             ' Boolean when assigned.
-            codeWindow2.IndentationGuidesVisible = inBuffer
+            codeWindow2.IndentationGuidesVisible = showIndentGuides
 
 
             fr = 255
@@ -221,7 +221,7 @@ Partial Public Class docWindow
 
         'Is the document Local or called from the server
 
-        If doAutoRefresh <> "NoBrowser" Then
+        If browserFlag <> "NoBrowser" Then
             If projectServer = "False" Or projectServer = Nothing Then
                 baseUrl.Text = "file://" & filename
             Else
@@ -257,7 +257,7 @@ Partial Public Class docWindow
         Catch
             ' This returns before the refresh, the spell check and the documents list rebuild. The
             ' status bar, date stamp, path and format box already name the new file.
-            MsgBox("Error opening file" & Chr(13) & Chr(10) & Err.Description, MsgBoxStyle.Critical, "ZenvaRo Pro")
+            MsgBox("Error opening file" & vbCrLf & Err.Description, MsgBoxStyle.Critical, "ZenvaRo Pro")
             Exit Function
         End Try
 
@@ -275,7 +275,7 @@ Partial Public Class docWindow
     Public Function changeFormat(ByVal fileExtension)
 
 
-        Dim f, inBuffer, fontName, fontSize, lineNumbers, currentLine, whiteSpace, doAutoRefresh
+        Dim f, showIndentGuides, fontName, fontSize, lineNumbers, currentLine, whiteSpace, browserFlag
         Dim fr, fg, fb As Integer
 
         ' Names not listed pass through lower-cased and are looked up as their own .def name. For
@@ -329,9 +329,9 @@ Partial Public Class docWindow
             codeWindow2.SelectionMarginBackgroundFill.color = Color.FromArgb(fr, fg, fb)
 
 
-            doAutoRefresh = r.ReadLine()
+            browserFlag = r.ReadLine()
 
-            If doAutoRefresh = "NoBrowser" Then
+            If browserFlag = "NoBrowser" Then
                 btnAutoRefresh.Checked = False
                 btnAutoRefresh.Enabled = False
                 Splitter1.SplitPosition = 0
@@ -364,9 +364,9 @@ Partial Public Class docWindow
             f = New Font(CType(fontName, String), CInt(fontSize))
             codeWindow2.Font = f
 
-            inBuffer = r.ReadLine
+            showIndentGuides = r.ReadLine
 
-            codeWindow2.IndentationGuidesVisible = inBuffer
+            codeWindow2.IndentationGuidesVisible = showIndentGuides
 
             fr = 255
             fg = 255
@@ -473,8 +473,6 @@ Partial Public Class docWindow
     End Function
 
     Public Function printDocument()
-        Dim Test As Object
-        Test = Me.Tag
         codeWindow2.Print(True)
 
 
