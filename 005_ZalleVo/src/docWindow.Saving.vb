@@ -285,10 +285,10 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
         ' otherwise continue with the save document
         Try
             ' Passing False overwrites any existing file instead of appending.
-            Dim newReader As New StreamWriter(filename, False)
-            newReader.Write(codeWindow2.Document.Text)       ' write the document
-            newReader.Close()
-            newReader = Nothing
+            Dim writer As New StreamWriter(filename, False)
+            writer.Write(codeWindow2.Document.Text)       ' write the document
+            writer.Close()
+            writer = Nothing
 
             ' alter the caption
             Me.Text = Mid(filename, InStrRev(Replace(filename, "/", "\"), "\") + 1)
@@ -329,7 +329,7 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
                     ' path; only the folder is kept, not the file name. With ProjectPath
                     ' "C:\site", remote path "/www" and "C:\site\css\a.css", this gives
                     ' "/www\css\", which becomes "/www/css/" once backslashes are replaced.
-                    Dim remotefile As String = Replace(Mid(filename, 1, InStrRev(Replace(filename, "/", "\"), "\")), ProjectPath, projectFTPRemotePath)
+                    Dim remoteFolder As String = Replace(Mid(filename, 1, InStrRev(Replace(filename, "/", "\"), "\")), ProjectPath, projectFTPRemotePath)
                     Dim locFN As String
                     ' Long paths are shortened for the label. Mid from Len - 40 keeps the last 41
                     ' characters, so a 50-character path shows "..." plus characters 10 to 50.
@@ -339,7 +339,7 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
                         locFN = thisFile
                     End If
                     FTPUploader.localFilename.Text = locFN
-                    FTPUploader.remoteFilename.Text = Replace(remotefile, "\", "/")
+                    FTPUploader.remoteFilename.Text = Replace(remoteFolder, "\", "/")
                     FTPUploader.ProgressBar1.Value = 0
                     FTPUploader.transfered.Text = "connecting..."
                     ' The tabs stay disabled until both Try blocks finish, so the document cannot
@@ -378,7 +378,7 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
                             .Ftp1.Connect()
                             FTPUploader.transfered.Text = "Uploading"
                             .Refresh()
-                            .Ftp1.PutFile(thisFile, Replace(remotefile, "\", "/"))
+                            .Ftp1.PutFile(thisFile, Replace(remoteFolder, "\", "/"))
                         Catch ex As Exception
                             .transfered.Text = "Error : " & ex.Message
                             .selfClose.Enabled = True
@@ -419,10 +419,10 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
 
         ' otherwise continue with the save document
         Try
-            Dim newReader As New StreamWriter(filename, False)
-            newReader.Write(codeWindow2.Document.Text)       ' write the document
-            newReader.Close()
-            newReader = Nothing
+            Dim writer As New StreamWriter(filename, False)
+            writer.Write(codeWindow2.Document.Text)       ' write the document
+            writer.Close()
+            writer = Nothing
 
             ' alter the caption
             Me.Text = Mid(filename, InStrRev(filename, "\") + 1)
