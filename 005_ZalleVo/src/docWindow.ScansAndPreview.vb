@@ -48,7 +48,7 @@ Partial Public Class docWindow
                     tmp = Replace(tmp, "function ", "")
                     tmp = Replace(tmp, "Sub ", "")
                     tmp = Replace(tmp, "sub ", "")
-                    Dim dat = MainWindow1.FunctionsList.Items.Add(Replace(LCase(tmp), "function ", ""), 0)
+                    Dim functionItem = MainWindow1.FunctionsList.Items.Add(Replace(LCase(tmp), "function ", ""), 0)
                     Dim strToolTip As String = ""
                     ' The line after the declaration becomes the tooltip. On the last line the
                     ' index overflows, and the item stays listed with no tag or line number.
@@ -60,8 +60,8 @@ Partial Public Class docWindow
                     If Mid(strToolTip, 1, 1) = "/" Then
                         strToolTip = Mid(strToolTip, 3)
                     End If
-                    dat.Tag = strToolTip
-                    dat.SubItems.Add(a)
+                    functionItem.Tag = strToolTip
+                    functionItem.SubItems.Add(a)
                 Catch
                 End Try
             End If
@@ -70,29 +70,29 @@ Partial Public Class docWindow
     Sub ScanCSS()
         MainWindow1.buffer.Text = codeWindow2.Document.Text
         MainWindow1.CSSTree.Nodes.Clear()
-        Dim CSSFiles As New TreeNode
+        Dim CSSFiles As TreeNode
         CSSFiles = MainWindow1.CSSTree.Nodes.Add("StyleSheets")
         Dim array() As String = Split(Replace(MainWindow1.buffer.Text, vbCr, ""), vbLf)
         For a As Integer = 1 To UBound(array)
             Dim tmp As String : tmp = Replace(Trim(array(a)), vbTab, "")
             If Trim(LCase(tmp)) Like "<link*href=*.css*>" Then
-                Dim dat = InStr(LCase(tmp), ".css")
-                Dim dat2 = dat
+                Dim extensionPos = InStr(LCase(tmp), ".css")
+                Dim nameStart = extensionPos
                 ' This walks back from ".css" to the nearest =, " or '. For <link
-                ' href="main.css">, dat is 17 and dat2 is 13, so filec is "main".
-                For b As Integer = dat To 0 Step -1
+                ' href="main.css">, extensionPos is 17 and nameStart is 13, so cssName is "main".
+                For b As Integer = extensionPos To 0 Step -1
                     If Mid(tmp, b, 1) = "=" Or Mid(tmp, b, 1) = """" Or Mid(tmp, b, 1) = "'" Then
-                        dat2 = b + 1
+                        nameStart = b + 1
                         Exit For
                     End If
                 Next
-                Dim filec = Mid(tmp, dat2, (dat - dat2))
+                Dim cssName = Mid(tmp, nameStart, (extensionPos - nameStart))
                 CSSFiles.ExpandAll()
-                Dim cssEntry = CSSFiles.Nodes.Add(filec & ".css")
-                cssEntry.Tag = filePath & filec & ".css"
+                Dim cssEntry = CSSFiles.Nodes.Add(cssName & ".css")
+                cssEntry.Tag = filePath & cssName & ".css"
             End If
         Next
-        Dim stylestart = -1, stylenum = -1
+        Dim stylestart = -1
         Dim styletext
         ' Only the first style block is captured, from the opening to the closing tag inclusive.
         For a As Integer = 1 To UBound(array)
@@ -102,7 +102,6 @@ Partial Public Class docWindow
             End If
             If Not stylestart = -1 Then styletext = styletext & tmp & vbCrLf
             If Trim(LCase(tmp)) Like "</style*>" Then
-                stylenum = a
                 Exit For
             End If
         Next
@@ -204,10 +203,10 @@ Partial Public Class docWindow
                     Call NavigateBrowsers(tmpFilename)
                 Else
                     tmpFilename = "~tmpFile"
-                    Dim tmpdat, tmpdir
+                    Dim extension, tmpdir
                     tmpdir = Mid(thisFile, 1, InStrRev(Replace(thisFile, "/", "\"), "\"))
-                    tmpdat = Mid(thisFile, InStrRev(thisFile, "."))
-                    tmpFilename = tmpFilename & tmpdat
+                    extension = Mid(thisFile, InStrRev(thisFile, "."))
+                    tmpFilename = tmpFilename & extension
                     tmpFilename = tmpdir & tmpFilename
                     Try
                         Kill(tmpFilename)
@@ -217,8 +216,8 @@ Partial Public Class docWindow
                     Catch
                     End Try
                     saveTempFile(tmpFilename)
-                    Dim tofile As Object = Replace(tmpFilename, tmpdir, Mid(baseUrl.Text, 1, InStrRev(baseUrl.Text, "/")))
-                    Call NavigateBrowsers(tofile)
+                    Dim previewUrl As Object = Replace(tmpFilename, tmpdir, Mid(baseUrl.Text, 1, InStrRev(baseUrl.Text, "/")))
+                    Call NavigateBrowsers(previewUrl)
                 End If
                 
 
