@@ -15,23 +15,21 @@ Partial Public Class docWindow
     Function reflowSource()
         Dim thisLine
         Dim breaker() As String
-        Dim A As Object
-        Dim B As Object
-        Dim C As Object
-        Dim D As Object
-        Dim E As Object
+        Dim lowerLine As Object
+        Dim strippedLine As Object
+        Dim indentWidth As Object
+        Dim firstWord As Object
         Dim response = MsgBox("Are you sure you want to reflow the source code, this process can take a while?", MsgBoxStyle.OKCancel, "ZenvaRo Pro")
         If response = MsgBoxResult.Cancel Then
             Exit Function
         End If
         Me.codeWindow2.Refresh()
-        D = 1
         Dim indent_count = 0
         Dim spaces = ""
         ' Width of one indent level when spaces are chosen. The string becomes 5 as a loop bound.
-        C = "5"
+        indentWidth = "5"
         If preferences1.sourceFlow_useSpace.Checked = True Then
-            For c3 = 1 To C
+            For c3 = 1 To indentWidth
                 spaces = spaces + " "
             Next
         Else
@@ -52,31 +50,31 @@ Partial Public Class docWindow
             ' Trim removes spaces but not tabs, so leading tabs and spaces are skipped here first.
             For n2 = 1 To Len(thisLine)
                 If Mid(thisLine, n2, 1) <> vbTab And Mid(thisLine, n2, 1) <> " " Then
-                    B = thisLine
-                    B = Mid(B, n2)
-                    breaker(n) = B
+                    strippedLine = thisLine
+                    strippedLine = Mid(strippedLine, n2)
+                    breaker(n) = strippedLine
                     Exit For
                 End If
             Next
             breaker(n) = Trim(breaker(n))
             ' Matching uses the lowercased line, so list entries are compared with lowercase text.
-            A = LCase(breaker(n))
+            lowerLine = LCase(breaker(n))
             Dim spacer = ""
-            If A <> "" Then
-                If InStr(A, " ") <> 0 Then
-                    E = Mid(A, 1, InStr(A, " ") - 1)
-                    E = Trim(E)
+            If lowerLine <> "" Then
+                If InStr(lowerLine, " ") <> 0 Then
+                    firstWord = Mid(lowerLine, 1, InStr(lowerLine, " ") - 1)
+                    firstWord = Trim(firstWord)
                 Else
-                    E = Trim(A)
+                    firstWord = Trim(lowerLine)
                 End If
             Else
-                E = ""
+                firstWord = ""
             End If
             Dim found = False
             For n3 = 0 To preferences1.sourceFlow_outdentList.Items.Count - 1
                 ' Only the first word is tested, as a prefix, since each entry gets a trailing
                 ' "*". Like wildcards in an entry (?, #, [ ]) act as patterns.
-                If (E Like preferences1.sourceFlow_outdentList.Items(n3) & "*") = True Then
+                If (firstWord Like preferences1.sourceFlow_outdentList.Items(n3) & "*") = True Then
                     found = True
                     ' The count drops before the padding is built, so a closing line sits at the
                     ' outer level.
@@ -90,7 +88,7 @@ Partial Public Class docWindow
             For n3 = 0 To preferences1.sourceFlow_indentList.Items.Count - 1
                 ' An opener is padded at the current level, then the count rises, so only the
                 ' lines after it go deeper.
-                If (A Like preferences1.sourceFlow_indentList.Items(n3) & "*") = True Then
+                If (lowerLine Like preferences1.sourceFlow_indentList.Items(n3) & "*") = True Then
                     found = True
                     For n2 = 1 To indent_count
                         spacer = spaces & spacer
@@ -112,7 +110,6 @@ Partial Public Class docWindow
         Next
         Me.codeWindow2.Document.Text = MainWindow1.buffer.Text
         MainWindow1.stbStatusBar.Panels(2).Text = Me.Tag
-        D = 0
     End Function
 
     ''' <summary>
@@ -132,8 +129,8 @@ Partial Public Class docWindow
 
     Private Sub codeWindow2_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles codeWindow2.Click
         MainWindow1.stbStatusBar.Panels(2).Text = Me.Tag & " (" & thisLastsave & ")"
-        Dim language = Me.codeWindow2.Document.Tokens.GetTokenAtOffset(Me.codeWindow2.Caret.Offset)
-        MainWindow1.stbStatusBar.Panels(1).Text = language.language.key
+        Dim caretToken = Me.codeWindow2.Document.Tokens.GetTokenAtOffset(Me.codeWindow2.Caret.Offset)
+        MainWindow1.stbStatusBar.Panels(1).Text = caretToken.language.key
         If codeWindow2.WordWrap = WordWrapType.None Then
             MainWindow1.mnuWordWrapOff.Checked = True
             MainWindow1.mnuWordWrapSet.Checked = False
@@ -144,15 +141,15 @@ Partial Public Class docWindow
         ' Errors from the path or the reload are ignored here, so a click never fails on the file
         ' check.
         Try
-            Dim attr As Date = System.IO.File.GetLastWriteTime(fullFileName)
+            Dim diskWriteTime As Date = System.IO.File.GetLastWriteTime(fullFileName)
             ' A reload is offered only when the disk write time is more than fileDetectDrift
             ' seconds (default 5) past the stored stamp. With the stamp at t, a write at t+4s is
             ' ignored and one at t+6s prompts.
-            If DateAdd(DateInterval.Second, preferences1.getPrefVal("fileDetectDrift", 5), thisDateStamp) < attr Then
+            If DateAdd(DateInterval.Second, preferences1.getPrefVal("fileDetectDrift", 5), thisDateStamp) < diskWriteTime Then
                 checkFileStatus = False
                 ' The stamp is taken before asking, so answering No does not bring the prompt back
                 ' for the same change.
-                thisDateStamp = attr
+                thisDateStamp = diskWriteTime
                 Dim response = MsgBox("This file has been modified outside of ZenvaRo Pro. Do you want to reload it?", vbYesNo, "ZenvaRo Pro")
                 If response <> MsgBoxResult.Yes Then
                     Exit Sub
@@ -162,7 +159,7 @@ Partial Public Class docWindow
                     Me.codeWindow2.Document.LoadFile(fullFileName)
                     thisFileLoading = False
                 Catch
-                    MsgBox("Error opening file" + Chr(13) + Chr(10) + Err.Description, vbCritical + vbOKOnly, "ZenvaRo Pro")
+                    MsgBox("Error opening file" + vbCrLf + Err.Description, vbCritical + vbOKOnly, "ZenvaRo Pro")
                     Exit Sub
                 End Try
                 Refresh()
@@ -201,8 +198,8 @@ Partial Public Class docWindow
     End Sub
 
     Private Sub codeWindow2_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles codeWindow2.KeyUp
-        Dim i As System.Windows.Forms.IDataObject = If(System.Windows.Forms.Clipboard.GetDataObject(), New DataObject)
-        With i
+        Dim clipboardData As System.Windows.Forms.IDataObject = If(System.Windows.Forms.Clipboard.GetDataObject(), New DataObject)
+        With clipboardData
             If .GetDataPresent(DataFormats.Text) Then
                 ' Copies clipboard text into the shared clipboard box only when it differs.
                 If MainWindow1.hcProClipboard.Text <> .GetData(DataFormats.Text) Then
@@ -211,10 +208,10 @@ Partial Public Class docWindow
             End If
         End With
         Try
-            Dim texts = Me.codeWindow2.Document.GetTokenStream(Me.codeWindow2.Document.Tokens.IndexOf(Me.codeWindow2.Caret.Offset - 1))
-            Dim thisToken = texts.Read
-            Dim lastToken = texts.ReadReverse
-            Dim beforeLastToken = texts.ReadReverse
+            Dim tokenReader = Me.codeWindow2.Document.GetTokenStream(Me.codeWindow2.Document.Tokens.IndexOf(Me.codeWindow2.Caret.Offset - 1))
+            Dim thisToken = tokenReader.Read
+            Dim lastToken = tokenReader.ReadReverse
+            Dim beforeLastToken = tokenReader.ReadReverse
 
             Dim thisWord = Me.codeWindow2.Document.GetTokenText(thisToken)
             Dim lastWord = Me.codeWindow2.Document.GetTokenText(lastToken)
@@ -226,13 +223,13 @@ Partial Public Class docWindow
                 ShowInfoTip(getFunctionDetails(lastWord) & "")
             End If
 
-            Dim thisLanguage = Me.codeWindow2.Document.Tokens.GetTokenAtOffset(Me.codeWindow2.Caret.Offset)
-            Dim currentLanguage = thisLanguage.language.key
+            Dim caretToken = Me.codeWindow2.Document.Tokens.GetTokenAtOffset(Me.codeWindow2.Caret.Offset)
+            Dim currentLanguage = caretToken.language.key
             ' Tips are looked up by language and word. For example, language "JavaScript" and word
             ' "alert" give help\infotips\JavaScript-alert.tip.
-            Dim durl = System.Windows.Forms.Application.StartupPath & "\help\infotips\" & currentLanguage & "-" & lastWord & ".tip"
-            If System.IO.File.Exists(durl) Then
-                ShowInfoTipFile(durl)
+            Dim tipFile = System.Windows.Forms.Application.StartupPath & "\help\infotips\" & currentLanguage & "-" & lastWord & ".tip"
+            If System.IO.File.Exists(tipFile) Then
+                ShowInfoTipFile(tipFile)
             End If
             ' A closing parenthesis ends the call, so its tip is hidden.
             If lastWord = ")" Then
@@ -276,11 +273,9 @@ skipped:
         Dim BracketEnd
         Dim BracketStart
         Dim keyword = ""
-        Dim fullTag
         Dim lineAt
-        Dim i3 = 0
+        Dim tagLength = 0
 
-        Dim ch = Me.codeWindow2.Caret.CharacterColumn
         Dim thisPos = Me.codeWindow2.SelectedView.Selection.EndOffset
 
         Dim textStream As ActiproSoftware.SyntaxEditor.TextStream
@@ -297,7 +292,6 @@ skipped:
             findActiveHelp(thisKey, language.Key)
         End If
 
-        fullTag = Me.codeWindow2.SelectedView.CurrentDocumentLine.Text
         lineAt = Me.codeWindow2.Caret.Position.Line
 
         Try
@@ -319,9 +313,9 @@ skipped:
         Catch
         End Try
 
-        Dim stripped
+        Dim tagText
         Try
-            stripped = Mid(Me.codeWindow2.Document.Text, BracketStart, BracketEnd - BracketStart + 1)
+            tagText = Mid(Me.codeWindow2.Document.Text, BracketStart, BracketEnd - BracketStart + 1)
         Catch
             ' If either bracket was not found, its position is Nothing and Mid throws, so the
             ' click leaves the panel unchanged.
@@ -329,21 +323,21 @@ skipped:
         End Try
         ' The keyword is the tag name without attributes: "<a href=x>" gives "a", and "<br>" gives
         ' "br".
-        If InStr(stripped, " ") = 0 And Len(stripped) <> 0 Then
-            keyword = Mid(stripped, 2, Len(stripped) - 2)
+        If InStr(tagText, " ") = 0 And Len(tagText) <> 0 Then
+            keyword = Mid(tagText, 2, Len(tagText) - 2)
         Else
-            For n = 1 To Len(stripped)
-                If Mid(stripped, n, 1) = " " Then
-                    keyword = Mid(stripped, 2, n - 2)
+            For n = 1 To Len(tagText)
+                If Mid(tagText, n, 1) = " " Then
+                    keyword = Mid(tagText, 2, n - 2)
                     Exit For
                 End If
             Next
         End If
-        i3 = Len(stripped)
+        tagLength = Len(tagText)
         Dim thisToken = Me.codeWindow2.Document.Tokens.GetTokenAtOffset(Me.codeWindow2.Caret.Offset)
         Dim currentLanguage = thisToken.language.key
         If keyword <> "" Then
-            processKeyword(keyword, stripped, lineAt, BracketStart, i3, currentLanguage)
+            processKeyword(keyword, tagText, lineAt, BracketStart, tagLength, currentLanguage)
         Else
             ' With no tag under the cursor, the property grid is emptied. For HTML an empty
             ' category is added back.
@@ -355,7 +349,7 @@ skipped:
             Catch
             End Try
             If currentLanguage = "HTML" Then
-                Dim P1 = MainWindow1.wndPropertyGrid.AddCategory("Keyword Properties")
+                MainWindow1.wndPropertyGrid.AddCategory("Keyword Properties")
             End If
         End If
         findActiveHelp(thisKey, language.Key)
