@@ -11,47 +11,47 @@ Partial Public Class docWindow
     Inherits System.Windows.Forms.UserControl
 
     Private Sub codeWindow2_Trigger(ByVal sender As Object, ByVal e As ActiproSoftware.SyntaxEditor.TriggerEventArgs) Handles codeWindow2.Trigger
-        Dim thisLanguage
-        Dim thisToken1, thisToken2 As Token
+        Dim languageKey
+        Dim typedToken, previousToken As Token
         Dim thisStream As TokenStream
         Try
             ' IndexOf is given the offset one before the caret, so the stream starts at the token
             ' just typed. A failure leaves both tokens Nothing, and the next Try then returns.
             thisStream = Me.codeWindow2.Document.GetTokenStream(Me.codeWindow2.Document.Tokens.IndexOf((Me.codeWindow2.Caret.Offset - 1)))
-            thisToken1 = thisStream.ReadReverse
+            typedToken = thisStream.ReadReverse
             ' The second reverse read is the token before that one. For a CSS value this is the
             ' property name, so the tip file for that property is used.
-            thisToken2 = thisStream.ReadReverse
+            previousToken = thisStream.ReadReverse
         Catch
         End Try
-        Dim thisText
-        Dim thatText
+        Dim previousText
+        Dim typedText
         Try
-            thisText = Me.codeWindow2.Document.GetTokenText(thisToken2)
-            thatText = Me.codeWindow2.Document.GetTokenText(thisToken1)
+            previousText = Me.codeWindow2.Document.GetTokenText(previousToken)
+            typedText = Me.codeWindow2.Document.GetTokenText(typedToken)
         Catch
             Return
         End Try
-        Dim thisLanguage2 As Token
-        thisLanguage2 = Me.codeWindow2.Document.Tokens.GetTokenAtOffset((Me.codeWindow2.Caret.Offset - 1))
-        thisLanguage = thisLanguage2.Language.Key
+        Dim caretToken As Token
+        caretToken = Me.codeWindow2.Document.Tokens.GetTokenAtOffset((Me.codeWindow2.Caret.Offset - 1))
+        languageKey = caretToken.Language.Key
         ' CSS and CSSInline share the same "CSS-" tip files.
-        If thisLanguage = "CSS" Or thisLanguage = "CSSInline" Then
-            thisLanguage = "CSS"
-            If thisLanguage2.LexicalState.Key = "ValueState" Then
+        If languageKey = "CSS" Or languageKey = "CSSInline" Then
+            languageKey = "CSS"
+            If caretToken.LexicalState.Key = "ValueState" Then
                 ' The tip file name is language, hyphen, token text and ".tip", e.g.
                 ' "CSS-color.tip". If no such file exists, no tip is shown.
-                If File.Exists(Application.StartupPath & "\help\infolists\" & thisLanguage & "-" & thisText & ".tip") Then
-                    ShowInfoListFile(Application.StartupPath & "\help\infolists\" & thisLanguage & "-" & thisText & ".tip")
+                If File.Exists(Application.StartupPath & "\help\infolists\" & languageKey & "-" & previousText & ".tip") Then
+                    ShowInfoListFile(Application.StartupPath & "\help\infolists\" & languageKey & "-" & previousText & ".tip")
                 End If
             Else
-                If File.Exists(Application.StartupPath & "\help\infolists\" & thisLanguage & "-css.tip") Then
-                    ShowInfoListFile(Application.StartupPath & "\help\infolists\" & thisLanguage & "-css.tip")
+                If File.Exists(Application.StartupPath & "\help\infolists\" & languageKey & "-css.tip") Then
+                    ShowInfoListFile(Application.StartupPath & "\help\infolists\" & languageKey & "-css.tip")
                 End If
             End If
         Else
-            If File.Exists(Application.StartupPath & "\help\infolists\" & thisLanguage & "-" & thatText & ".tip") Then
-                ShowInfoListFile(Application.StartupPath & "\help\infolists\" & thisLanguage & "-" & thatText & ".tip")
+            If File.Exists(Application.StartupPath & "\help\infolists\" & languageKey & "-" & typedText & ".tip") Then
+                ShowInfoListFile(Application.StartupPath & "\help\infolists\" & languageKey & "-" & typedText & ".tip")
             End If
         End If
 
@@ -175,7 +175,6 @@ Partial Public Class docWindow
 
     Public Function jumpToLine(ByVal ln)
         codeWindow2.SelectedView.GoToLine(ln, 0)
-        Dim thr = Me.codeWindow2.Document.Lines(ln).Text
     End Function
 
     Private Sub docWindow_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
@@ -201,11 +200,11 @@ Partial Public Class docWindow
             thisFirstToken = thisTokenStream.Read()
         Catch
         End Try
-        Dim thisPhrase As Object
-        thisPhrase = Me.codeWindow2.Document.GetTokenText(thisFirstToken)
-        Dim myStatus As Object
-        myStatus = Me.checkSpellingWord(thisPhrase)
-        If myStatus = "" Then
+        Dim word As Object
+        word = Me.codeWindow2.Document.GetTokenText(thisFirstToken)
+        Dim suggestions As Object
+        suggestions = Me.checkSpellingWord(word)
+        If suggestions = "" Then
             ' Items 1 to 7 are hidden and cleared first, so no suggestions from an earlier word
             ' are left behind.
             For i = 1 To 7
@@ -215,13 +214,13 @@ Partial Public Class docWindow
             Me.contextMenuPlus.MenuItems.Item(0).Text = "No Spelling Suggestions"
             ' Add to Dictionary shows only when a custom dictionary is loaded.
             If MainWindow1.customDictionary = "OK" Then
-                Me.contextMenuPlus.MenuItems.Item(9).Visible = True
+                Me.addToDictionary.Visible = True
             Else
-                Me.contextMenuPlus.MenuItems.Item(9).Visible = False
+                Me.addToDictionary.Visible = False
             End If
         Else
             Dim SuggestionArray
-            SuggestionArray = Split(myStatus, "|")
+            SuggestionArray = Split(suggestions, "|")
             For i = 1 To 7
                 Me.contextMenuPlus.MenuItems.Item(i).Visible = False
                 Me.contextMenuPlus.MenuItems.Item(i).Text = ""
@@ -240,8 +239,8 @@ Partial Public Class docWindow
                 Catch
                 End Try
             Next
-            Me.contextMenuPlus.MenuItems.Item(9).Text = "Add to Dictionary"
-            Me.contextMenuPlus.MenuItems.Item(9).Visible = True
+            Me.addToDictionary.Text = "Add to Dictionary"
+            Me.addToDictionary.Visible = True
         End If
     End Sub
 
@@ -342,7 +341,7 @@ Partial Public Class docWindow
             ' This is only the folder part of the path, with the local project root swapped for
             ' the remote root. E.g. "C:\site\css\a.css", root "C:\site\" and remote "/www/" give
             ' "/www/css\", which becomes "/www/css/" below.
-            Dim uploadRemoteFilename = Replace(Mid(thisFile, 1, InStrRev(Replace(thisFile, "/", "\"), "\")), ProjectPath, projectFTPRemotePath)
+            Dim uploadRemoteFolder = Replace(Mid(thisFile, 1, InStrRev(Replace(thisFile, "/", "\"), "\")), ProjectPath, projectFTPRemotePath)
             Dim thisFTPTransfer As New ftpTransfer
             Dim tmpLocalFilename
             ' Long paths show "..." and the last 41 characters.
@@ -352,7 +351,7 @@ Partial Public Class docWindow
                 tmpLocalFilename = thisFile
             End If
             thisFTPTransfer.localFilename.Text = tmpLocalFilename
-            thisFTPTransfer.remoteFilename.Text = Replace(uploadRemoteFilename, "\", "/")
+            thisFTPTransfer.remoteFilename.Text = Replace(uploadRemoteFolder, "\", "/")
             thisFTPTransfer.ProgressBar1.Value = 0
             thisFTPTransfer.transfered.Text = "Connecting..."
 
@@ -373,10 +372,10 @@ Partial Public Class docWindow
                 .Ftp1.Port = projectFTPport
                 If projectFTPTransferMode = "" Then projectFTPTransferMode = "Binary"
                 If projectFTPTransferMode = "Binary" Then
-                    ' Binary maps to TransferMode 2, and any other mode maps to 1.
-                    .Ftp1.TransferMode = 2
+                    ' Binary maps to TransferType.Binary, and any other mode maps to ASCII.
+                    .Ftp1.TransferMode = DevPower.Net.Ftp.TransferType.Binary
                 Else
-                    .Ftp1.TransferMode = 1
+                    .Ftp1.TransferMode = DevPower.Net.Ftp.TransferType.ASCII
                 End If
 
                 .Ftp1.ConnectTimeOutMS = 10000
@@ -387,7 +386,7 @@ Partial Public Class docWindow
                     .Ftp1.Connect()
                     .transfered.Text = "Uploading"
                     Application.DoEvents()
-                    .Ftp1.PutFile(thisFile, Replace(uploadRemoteFilename, "\", "/"))
+                    .Ftp1.PutFile(thisFile, Replace(uploadRemoteFolder, "\", "/"))
                 Catch excpt As Exception
                     .transfered.Text = "Error : " & excpt.Message
                     .selfClose.Enabled = True
