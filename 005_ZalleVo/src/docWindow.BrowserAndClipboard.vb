@@ -52,9 +52,9 @@ Partial Public Class docWindow
     End Sub
 
     Private Sub WebAddressPress_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles webUrl.KeyPress
-        ' ChrW(13) is Enter. Unlike the Go button, there is no Try here, so a navigation exception
+        ' vbCr is Enter. Unlike the Go button, there is no Try here, so a navigation exception
         ' propagates.
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = vbCr Then
             NavigateBrowsers(webUrl.Text)
             webUrl.Items.Add(webUrl.Text)
         End If
@@ -165,9 +165,7 @@ Partial Public Class docWindow
     End Sub
 
     Private Sub fileFormat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles fileFormat.Click
-        Dim t As Object
-        t = sender.comboText
-        changeFormat(t)
+        changeFormat(sender.comboText)
     End Sub
 
     Private Sub docWindow_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
