@@ -16,7 +16,7 @@ Partial Public Class preferences
                 Exit Function
             End If
         Next
-        Dim preference As New ListViewItem
+        Dim preference As ListViewItem
         preference = prefsList.Items.Add(pref)
 
         ' The null-to-empty guard applies only to new items; the update path above stores pid as
@@ -113,7 +113,7 @@ Partial Public Class preferences
     End Function
 
     Public Function addProject(ByVal projName, ByVal projPath, ByVal Server, ByVal BaseUrl, ByVal BasePort)
-        Dim tmpProject As New ListViewItem
+        Dim tmpProject As ListViewItem
         tmpProject = projectsList.Items.Add(projName)
         tmpProject.SubItems.Add(projPath)
         tmpProject.SubItems.Add(Server)
@@ -273,12 +273,12 @@ Partial Public Class preferences
         'display preferences
         prefsLoad()
         ' GetFiles throws if the folder is missing, and the form load stops there.
-        Dim spellingDirs() As String = System.IO.Directory.GetFiles(Application.StartupPath & "\dictionaries\")
+        Dim foundFiles() As String = System.IO.Directory.GetFiles(Application.StartupPath & "\dictionaries\")
         Dim s As Object
 
         spellingdictionary.Items.Clear()
 
-        For Each s In spellingDirs
+        For Each s In foundFiles
             ' Takes the last four characters, e.g. "en-GB.dic" gives ".dic"; only the file name
             ' after the last slash is listed.
             If Mid(s, (Len(s) - 3)) = ".dic" Then
@@ -286,12 +286,12 @@ Partial Public Class preferences
             End If
         Next
 
-        spellingDirs = System.IO.Directory.GetFiles(Application.StartupPath & "\syntax\")
+        foundFiles = System.IO.Directory.GetFiles(Application.StartupPath & "\syntax\")
         s = 0
 
         defaultSaveFormat.Items.Clear()
 
-        For Each s In spellingDirs
+        For Each s In foundFiles
             If Mid(s, (Len(s) - 3)) = ".def" Then
                 ' "php.def" is listed as "php", the name used to build the .def path again later.
                 defaultSaveFormat.Items.Add(Replace(Mid(s, InStrRev(s, "/") + 1), ".def", ""))
@@ -418,7 +418,7 @@ Partial Public Class preferences
         If IO.File.Exists(Application.StartupPath & "\syntax\" & selectFormat & ".def") Then
             Dim syntaxColours As New IO.FileStream(Application.StartupPath & "\syntax\" & selectFormat & ".def", IO.FileMode.Open)
             Dim syntaxColoursTR As New IO.StreamReader(syntaxColours)
-            Dim backColour As Object
+            Dim browserFlag As Object
             ' Under Resume Next a line that fails to read or convert leaves its control as it was,
             ' and reading carries on with the next statement.
             On Error Resume Next
@@ -429,10 +429,10 @@ Partial Public Class preferences
             ' file order.
             docBackColour.Text = syntaxColoursTR.ReadLine & ", " & syntaxColoursTR.ReadLine & ", " & syntaxColoursTR.ReadLine
 
-            backColour = syntaxColoursTR.ReadLine
+            browserFlag = syntaxColoursTR.ReadLine
             ' An empty fifth line marks the format as previewable; any other text disables browser
             ' previews.
-            If backColour = "" Then
+            If browserFlag = "" Then
                 webBrowserSupport.Text = "Browser Previews Enabled"
             Else
                 webBrowserSupport.Text = "Format is not web capable"
