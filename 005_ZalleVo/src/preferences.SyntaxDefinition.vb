@@ -40,42 +40,42 @@ Partial Public Class preferences
 
 
     Private Sub PowerButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton5.Click
-        Dim tempText, tempFrame, Theme1, Theme
+        Dim fontParts, colourParts, formatExtension, definitionPath
         Select Case ComboBox1.Text
             Case "HTML (.htm)"
-                Theme1 = "htm"
+                formatExtension = "htm"
             Case "HTML (.html)"
-                Theme1 = "html"
+                formatExtension = "html"
             Case "Active Server Pages (.asp)"
-                Theme1 = "asp"
+                formatExtension = "asp"
             Case "Active Server Pages (.asa)"
-                Theme1 = "asa"
+                formatExtension = "asa"
             Case "PHP (.php)"
-                Theme1 = "php"
+                formatExtension = "php"
             Case "Cascading Style Sheets (.css)"
-                Theme1 = "css"
+                formatExtension = "css"
             Case "JavaScript (.js)"
-                Theme1 = "js"
+                formatExtension = "js"
             Case "VBScript (.vbs)"
-                Theme1 = "vbs"
+                formatExtension = "vbs"
             Case "XML (.xml)"
-                Theme1 = "xml"
+                formatExtension = "xml"
             Case "SQL (.sql)"
-                Theme1 = "sql"
+                formatExtension = "sql"
             Case "Perl (.pl)"
-                Theme1 = "pl"
+                formatExtension = "pl"
             Case "CGI (.cgi)"
-                Theme1 = "cgi"
+                formatExtension = "cgi"
             Case "ASP.NET VB.NET (.aspx)"
-                Theme1 = "aspx"
+                formatExtension = "aspx"
             Case "BlitzBasic (.bb)"
-                Theme1 = "bb"
+                formatExtension = "bb"
             Case "C Sharp (.cs)"
-                Theme1 = "cs"
+                formatExtension = "cs"
             Case "VB.NET (.vb)"
-                Theme1 = "vb"
+                formatExtension = "vb"
             Case "3D Game Studio - A6 (.wdl)"
-                Theme1 = "wdl"
+                formatExtension = "wdl"
             ' An unlisted type resets the prompt and returns before any file is opened, so nothing
             ' is written.
             Case Else
@@ -84,20 +84,20 @@ Partial Public Class preferences
         End Select
         ' For example, "Cascading Style Sheets (.css)" saves to syntax\css.def under the startup
         ' folder.
-        Theme = Application.StartupPath & "\syntax\" & Theme1 & ".def"
+        definitionPath = Application.StartupPath & "\syntax\" & formatExtension & ".def"
         ' Opening with append set to False replaces the whole definition file for this type each
         ' time.
-        Dim sw As New StreamWriter(CStr(Theme), False)
+        Dim sw As New StreamWriter(CStr(definitionPath), False)
 
         ' Each value goes on its own line with no key, so line order is the file's layout. Adding
         ' or moving a line shifts every value after it.
         sw.WriteLine(XMLDef.Text)
         ' The text must have three parts separated by ", ", as the colour buttons write it. For
         ' example, "255, 0, 0" becomes three lines: 255, 0 and 0.
-        tempFrame = Split(docBackColour.Text, ", ")
-        sw.WriteLine(tempFrame(0))
-        sw.WriteLine(tempFrame(1))
-        sw.WriteLine(tempFrame(2))
+        colourParts = Split(docBackColour.Text, ", ")
+        sw.WriteLine(colourParts(0))
+        sw.WriteLine(colourParts(1))
+        sw.WriteLine(colourParts(2))
         If webBrowserSupport.Text = "Browser Previews Enabled" Then
             ' An empty line means previews are on. Any other combo text writes "NoBrowser".
             sw.WriteLine("")
@@ -106,9 +106,9 @@ Partial Public Class preferences
         End If
         ' The font text is expected as "family, size" from the font button. For example,
         ' "Consolas, 9.75" writes "Consolas" and then "9.75".
-        tempText = Split(docFont.Text, ", ")
-        sw.WriteLine(tempText(0))
-        sw.WriteLine(tempText(1))
+        fontParts = Split(docFont.Text, ", ")
+        sw.WriteLine(fontParts(0))
+        sw.WriteLine(fontParts(1))
         ' Check states are written as the text True or False.
         sw.WriteLine(showIndent.Checked)
         Dim lineNumberBorderColourTemp As Object = Split(lineNumberBorderColour.Text, ", ")
@@ -124,10 +124,10 @@ Partial Public Class preferences
         sw.WriteLine(highlightLineTemp(0))
         sw.WriteLine(highlightLineTemp(1))
         sw.WriteLine(highlightLineTemp(2))
-        tempFrame = Split(docDefaultTextColour.Text, ", ")
-        sw.WriteLine(tempFrame(0))
-        sw.WriteLine(tempFrame(1))
-        sw.WriteLine(tempFrame(2))
+        colourParts = Split(docDefaultTextColour.Text, ", ")
+        sw.WriteLine(colourParts(0))
+        sw.WriteLine(colourParts(1))
+        sw.WriteLine(colourParts(2))
         sw.Close()
         sw = Nothing
     End Sub
