@@ -42,7 +42,7 @@ Partial Public Class MainWindow
 
         Dim a As Integer
         a = 1
-        Do While a <= 10
+        Do While a <= RECENT_DOCUMENT_SLOTS
             recentName = "recent" & a
             recentFullName = Trim(preferences1.getPrefVal(recentName, ""))
             ' A lone "|" is an entry with no path and no project, and it counts as empty.
@@ -179,7 +179,7 @@ Partial Public Class MainWindow
                 End If
             End If
 
-            If a = ITEM_DIRECTORY Then
+            If a = RECENT_DOCUMENT_SLOTS Then
                 If recentFullName = "" Or recentFullName = Nothing Then
                     mnuRecentDocument10.Visible = False
                 Else

@@ -372,7 +372,7 @@ Partial Public Class MainWindow
     ''' </summary>
     Private layoutInfo As String
     Private menuLayout As String
-    Private Const ITEM_DIRECTORY As Integer = 10
+    Private Const RECENT_DOCUMENT_SLOTS As Integer = 10
 
     ''' <summary>
     ''' These option controls are Private and lack WithEvents, so Handles clauses cannot bind to
