@@ -1,4 +1,0 @@
-Partial Public Class MainWindow
-    Inherits System.Windows.Forms.Form
-
-End Class
