@@ -223,11 +223,11 @@ Partial Public Class MainWindow
         End If
 
         'Load file contents into css variable
-        Dim descriptorA As New StreamReader(nodeTag.ToString)
+        Dim reader As New StreamReader(nodeTag.ToString)
 
-        css = descriptorA.ReadToEnd()
-        descriptorA.Close()
-        descriptorA = Nothing
+        css = reader.ReadToEnd()
+        reader.Close()
+        reader = Nothing
         nodeTag = css
         ' Only the selector list is built from the dot-stripped copy. The style block below writes
         ' the file's text as read.
