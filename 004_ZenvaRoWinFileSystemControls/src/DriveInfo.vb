@@ -157,7 +157,6 @@ Public Class DriveInfo
                 VolStr, Len(VolStr), nSerNumb, _
                 nMaxFN, nVolFlags, FsNameStr, Len(FsNameStr))
             SetErrorMode(errmode) ' Restore last error mode
-            SetErrorMode(0) ' Return to Window's default mode
 
             ' Ready is cleared on every refresh, so a drive that goes offline reports not ready
             ' while its earlier label, serial and sizes stay as they were.
@@ -282,7 +281,7 @@ Public Class DriveInfo
                 If DV.DriveLetter = DriveLetter Then
 
                     If (DV.DriveType = DriveTypes.DRIVE_REMOVABLE) Then
-                        DV.Update()
+                        DV.Refresh()
                     End If
 
                     Return (DV)
