@@ -39,6 +39,7 @@ Module ActiproFunctions
             sr.Close()
             sr = Nothing
         Catch
+            sr.Close()
             Exit Function
         End Try
         'split into lines
@@ -83,6 +84,7 @@ Module ActiproFunctions
             sr.Close()
             sr = Nothing
         Catch
+            sr.Close()
             Exit Function
         End Try
         'split into lines
