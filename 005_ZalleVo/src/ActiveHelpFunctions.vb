@@ -21,6 +21,9 @@ Module ActiveHelpFunctions
             Try
                 fileData = sr.ReadToEnd()
             Catch
+                sr.Close()
+                MsgBox("Error reading help file", MsgBoxStyle.Critical, "ZenvaRo Pro")
+                Exit Function
             End Try
             body = "<body topmargin=2 leftmargin=2 style='font-family:Arial;font-size:9pt;'>"
             'split into lines
