@@ -33,7 +33,9 @@ Public Class AppMessager
         If processes.Length <= 1 Then Return IntPtr.Zero
         For Each p As Process In processes
             ' Another copy must share this executable path; the current process is skipped.
-            If (p.Id <> currentProcess.Id) AndAlso (p.MainModule.FileName = curFileName) Then
+            Dim pFileName As String = Nothing
+            Try : pFileName = p.MainModule.FileName : Catch : End Try
+            If (p.Id <> currentProcess.Id) AndAlso (pFileName = curFileName) Then
                 Dim hWnd As IntPtr = IntPtr.Zero
                 ' A failure reading the handle counts as no window, and the search continues.
                 Try : hWnd = p.MainWindowHandle : Catch : End Try
@@ -60,7 +62,7 @@ Public Class AppMessager
     <StructLayout(LayoutKind.Sequential)> _
     Private Class COPYDATASTRUCT
 
-        Public dwData As Integer = 0
+        Public dwData As IntPtr = IntPtr.Zero
         Public cbData As Integer = 0
         Public lpData As String
 
