@@ -239,8 +239,9 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
         If filename = "--get--" Then
             filename = thisFile
         End If
-        ' The filename needs a dot, because Mid with a start of 0 throws. The extension is
+        ' Without a dot there is no extension, so the previous settings stay. The extension is
         ' lowercased and keeps its dot, e.g. ".css".
+        If InStrRev(filename, ".") = 0 Then Exit Function
         Dim thisType As String = LCase(Mid(filename, InStrRev(filename, ".")))
         Dim i As Integer
         ' FileTypes rows run from 1 to 100, and the first empty name ends the table. Column 1 is
@@ -264,6 +265,7 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
 
     ' save a file
     Public Function saveFile(ByVal filename, ByVal autosave)
+        saveCancel = False
         filename = Trim(filename)
 
         ' reset the autosave timer
@@ -311,6 +313,8 @@ Partial Public Class docWindow : Inherits System.Windows.Forms.UserControl
             End If
         Catch
             MessageBox.Show("Error: Unable to save file", "ZenvaRo Pro", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            saveCancel = True
+            Exit Function
         End Try
 
         ' Saving outside ProjectPath detaches the document from its project, which also skips the
