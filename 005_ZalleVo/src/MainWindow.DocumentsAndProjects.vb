@@ -185,8 +185,12 @@ Partial Public Class MainWindow
         Dim d As New docWindow
         d.Text = newName
         d.Tag = ""
-        ' This takes CurrentProject as it is before openProject below runs, not projectAssigned.
-        d.assignedProject = CurrentProject
+        ' This takes projectAssigned, or CurrentProject when no project is passed.
+        If projectAssigned = "" Then
+            d.assignedProject = CurrentProject
+        Else
+            d.assignedProject = Replace(projectAssigned, "|", "")
+        End If
 
 
         Me.openProject(projectAssigned, "")
