@@ -53,7 +53,6 @@ Partial Public Class MainWindow
             readStream = New StreamReader(selectedSnippet.ToString)
         Catch
             MsgBox("Error opening file" + vbCrLf + Err.Description, MsgBoxStyle.Critical, "ZenvaRo Pro")
-            Close()
             Exit Sub
         End Try
 
@@ -157,16 +156,17 @@ Partial Public Class MainWindow
 
         Dim tab As NETXP.Controls.Docking.TabPage
         Dim win
-        Try
-            For Each tab In n.TabPages
-                win = tab.Control
-                ' The start page is a tab but not a document, so it is never saved.
-                If win.name <> "StartPage" Then
+        For Each tab In n.TabPages
+            win = tab.Control
+            ' The start page is a tab but not a document, so it is never saved.
+            If win.name <> "StartPage" Then
+                Try
                     win.saveDocument("Save")
-                End If
-            Next
-        Catch
-        End Try
+                Catch
+                    MsgBox("Error saving file" + vbCrLf + Err.Description, MsgBoxStyle.Critical, "ZenvaRo Pro")
+                End Try
+            End If
+        Next
 
     End Sub
 
@@ -203,9 +203,8 @@ Partial Public Class MainWindow
                             names(x) = win.text
                         End If
 
-                        ' After the first modified document is prompted, the routine returns
-                        ' before the closing loop, so nothing is closed in this pass.
-                        Exit Sub
+                        ' After the prompt the document is queued for closing like any other.
+                        x += 1
                     Else
                         docs(x) = win
                         names(x) = win.text

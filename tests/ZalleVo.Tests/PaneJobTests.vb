@@ -97,6 +97,12 @@ Public Class PaneJobTests
             Assert.Equal("TestCat", UI(Function() snippetsEditor1.btnCategory.ComboText))
             Assert.Equal("<p>grab me</p>", UI(Function() snippetsEditor1.snippetCode.Document.Text))
             UI(Sub() snippetsEditor1.cmdClose.PerformClick())
+            ' A snippet file that can't be opened is reported, and the program stays open.
+            File.Move(Path.Combine(category, "Para.snp"), Path.Combine(category, "Para.moved"))
+            Answer("OK")
+            UI(Sub() Window.btnEditSnippet.PerformClick())
+            Assert.True(UI(Function() Window.Visible))
+            File.Move(Path.Combine(category, "Para.moved"), Path.Combine(category, "Para.snp"))
             UI(Sub() doc.codeWindow2.Caret.Offset = 16)
             Raise(Window.snippetsTree, "OnDoubleClick")
             Assert.Equal("<p>grab me</p>" & vbCrLf & "<p>grab me</p>", UI(Function() doc.codeWindow2.Document.Text))
