@@ -20,9 +20,9 @@ Public Class TasksEditor
             ' loadTasks reads fields back in this order, so both methods must change together.
             For x = 0 To MainWindow1.TasksList.Items.Count - 1
                 objWriter.Write(MainWindow1.TasksList.Items.Item(x).Text & "|")
-                objWriter.Write(MainWindow1.TasksList.Items.Item(x).SubItems(1).Text & "|")
+                objWriter.Write(cleanField(MainWindow1.TasksList.Items.Item(x).SubItems(1).Text) & "|")
                 objWriter.Write(MainWindow1.TasksList.Items.Item(x).SubItems(2).Text & "|")
-                objWriter.Write((MainWindow1.TasksList.Items.Item(x).SubItems(3).Text & vbNewLine))
+                objWriter.Write((cleanField(MainWindow1.TasksList.Items.Item(x).SubItems(3).Text) & vbNewLine))
             Next
             objWriter.Close()
             objWriter = Nothing
@@ -41,6 +41,7 @@ Public Class TasksEditor
             ' the current tasks untouched.
             MainWindow1.TasksList.Items.Clear()
             Dim taskString As String = objReader.ReadToEnd
+            objReader.Close()
             Dim taskData = Split(taskString, vbNewLine)
             ' Every line ends with vbNewLine, so Split leaves one empty element after the last
             ' line, which the "- 1" skips. For example, "a|b|0|x" plus a newline splits into 2
@@ -62,6 +63,9 @@ Public Class TasksEditor
                 objItem.SubItems.Add(taskInfo(1))
                 objItem.SubItems.Add(taskInfo(2))
                 objItem.SubItems.Add(taskInfo(3))
+                If taskInfo(2) = "100" Then
+                    objItem.ImageIndex = 0
+                End If
             Next
             objReader.Close()
             objReader = Nothing
@@ -213,4 +217,8 @@ Public Class TasksEditor
     Private Sub btnclose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnclose.Click
         Me.Hide()
     End Sub
+
+    Private Function cleanField(ByVal value As String) As String
+        Return value.Replace("|", " ").Replace(vbCr, " ").Replace(vbLf, " ")
+    End Function
 End Class

@@ -156,6 +156,7 @@ Public Class PaneJobTests
                End Sub)
             Assert.Equal({"Low", "Write tests", "100", "pane jobs"}, UI(Function() Window.TasksList.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()))
             Assert.Equal("Write tests", UI(Function() Window.exTask1.Text))
+            Assert.Equal(0, UI(Function() Window.TasksList.Items(0).ImageIndex))
             UI(Sub()
                    Window.TasksList.Items(0).Selected = True
                    Window.btnDeleteTask.PerformClick()
@@ -163,6 +164,22 @@ Public Class PaneJobTests
             Assert.Equal(0, UI(Function() Window.TasksList.Items.Count))
             Assert.Equal("", File.ReadAllText(taskFile))
             Assert.Equal("", UI(Function() startPage1.welTask1.Text))
+            ' Details typed over several lines stay on their task's line, so every task reloads whole.
+            For Each name In {"Two lines", "After"}
+                UI(Sub()
+                       Window.btnNewTask.PerformClick()
+                       tasksEditor1.TaskName.Text = name
+                       tasksEditor1.TaskDetails.Text = "first" & vbCrLf & "second"
+                       tasksEditor1.btnSaveTask.PerformClick()
+                   End Sub)
+            Next
+            UI(Sub()
+                   Window.TasksList.Items.Clear()
+                   tasksEditor1.loadTasks()
+               End Sub)
+            Assert.Equal({"Two lines", "After"}, UI(Function() Window.TasksList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray()))
+            Assert.Equal("first  second", UI(Function() Window.TasksList.Items(1).SubItems(3).Text))
+            UI(Sub() Window.TasksList.Items.Clear())
         End Using
         File.Delete(taskFile)
     End Sub
