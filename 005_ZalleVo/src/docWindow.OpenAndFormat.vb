@@ -69,6 +69,7 @@ Partial Public Class docWindow
             ' change together.
             Dim fs As New FileStream(Application.StartupPath & "\syntax\" & fileExtension & ".def", FileMode.Open)
             Dim r As New StreamReader(fs)
+            Try
 
             'Syntax Highlighting File
             f = r.ReadLine
@@ -212,10 +213,12 @@ Partial Public Class docWindow
 
             End Try
 
+            Finally
             r.Close()
             r = Nothing
             fs.Close()
             fs = Nothing
+            End Try
         End If
 
 
@@ -306,6 +309,7 @@ Partial Public Class docWindow
         If File.Exists(Application.StartupPath & "\syntax\" & fileExtension & ".def") Then
             Dim fs As New FileStream(Application.StartupPath & "\syntax\" & fileExtension & ".def", FileMode.Open)
             Dim r As New StreamReader(fs)
+            Try
 
             'Syntax Highlighting File
             f = r.ReadLine
@@ -443,10 +447,12 @@ Partial Public Class docWindow
             End Try
 
 
+            Finally
             r.Close()
             r = Nothing
             fs.Close()
             fs = Nothing
+            End Try
         End If
 
         If SyntaxFile <> "" Then
