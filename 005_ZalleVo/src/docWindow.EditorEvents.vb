@@ -39,7 +39,7 @@ Partial Public Class docWindow
         MainWindow1.buffer.Text = Me.codeWindow2.Document.Text
         ' Only CRLF pairs split lines. A file with bare LF breaks is treated as one line.
         breaker = Split(MainWindow1.buffer.Text, vbCrLf)
-        For n = 1 To UBound(breaker)
+        For n = 0 To UBound(breaker)
             MainWindow1.stbStatusBar.Panels(2).Text = "Please wait, Indenting file... (" + n.ToString + "/" + Me.codeWindow2.Document.Lines.Count.ToString + ")"
             ' A closer at level zero takes the count to -1. That adds no padding and is reset here
             ' on the next line.
@@ -106,7 +106,7 @@ Partial Public Class docWindow
         Next
         MainWindow1.buffer.Text = ""
         For n = 0 To UBound(breaker)
-            MainWindow1.buffer.Text = MainWindow1.buffer.Text + breaker(n) & vbCrLf
+            MainWindow1.buffer.Text = MainWindow1.buffer.Text + breaker(n) & IIf(n < UBound(breaker), vbCrLf, "")
         Next
         Me.codeWindow2.Document.Text = MainWindow1.buffer.Text
         MainWindow1.stbStatusBar.Panels(2).Text = Me.Tag
@@ -296,6 +296,9 @@ skipped:
 
         Try
             For n = thisPos To 1 Step -1
+                If n < thisPos AndAlso n > 1 AndAlso Mid(Me.codeWindow2.Document.Text, n, 1) = ">" AndAlso Mid(Me.codeWindow2.Document.Text, n - 1, 1) <> "%" AndAlso Mid(Me.codeWindow2.Document.Text, n - 1, 1) <> "?" Then
+                    Exit For
+                End If
                 ' Skips "<%" and "<?" openers, so server and processing blocks are not taken as a
                 ' tag.
                 If Mid(Me.codeWindow2.Document.Text, n, 1) = "<" And Mid(Me.codeWindow2.Document.Text, n + 1, 1) <> "%" And Mid(Me.codeWindow2.Document.Text, n + 1, 1) <> "?" Then

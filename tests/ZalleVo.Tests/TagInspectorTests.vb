@@ -10,12 +10,16 @@ Public Class TagInspectorTests
         IO.File.WriteAllText(file, html)
         UI(Sub() Window.openDocument(file, "", ""))
         Dim doc = UI(Function() CType(staticMain.getCurrentDocumentWindow(), docWindow))
-        UI(Sub()
-               doc.codeWindow2.Caret.Offset = html.IndexOf(at)
-               GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(doc.codeWindow2, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
-           End Sub)
+        ClickAt(doc, at)
         Return doc
     End Function
+
+    Private Sub ClickAt(ByVal doc As docWindow, ByVal at As String)
+        UI(Sub()
+               doc.codeWindow2.Caret.Offset = doc.codeWindow2.Document.Text.IndexOf(at)
+               GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(doc.codeWindow2, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+           End Sub)
+    End Sub
 
     <Fact>
     Public Sub Clicking_in_a_tag_shows_its_attributes_from_the_tag_definition()
@@ -34,5 +38,13 @@ Public Class TagInspectorTests
                grid.CommitEdit(grid.editor.Text)
            End Sub)
         Assert.Equal("<p><a href='y.htm' title='t' >link</a></p>", UI(Function() doc.codeWindow2.Document.Text))
+        ' A click in the text between the tags picks no tag, so the next edit still rewrites the tag alone.
+        ClickAt(doc, "ink")
+        UI(Sub()
+               Dim grid = Window.wndPropertyGrid
+               grid.tree.SelectedNode = grid.tree.Nodes(1).Nodes(1)
+               grid.CommitEdit("u")
+           End Sub)
+        Assert.Equal("<p><a href='y.htm' title='u' >link</a></p>", UI(Function() doc.codeWindow2.Document.Text))
     End Sub
 End Class
