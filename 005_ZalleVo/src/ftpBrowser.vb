@@ -1,5 +1,7 @@
 Partial Public Class ftpBrowser
 
+    Private remotePath As String
+
     Public Sub New()
         MyBase.New()
 
@@ -39,6 +41,7 @@ Partial Public Class ftpBrowser
                 .Ftp1.BackgroundTransfer = True
                 .Ftp1.Connect()
                 .transfered.text = ftp1.CD
+                remotePath = .transfered.Text
             Catch ex As Exception
                 .transfered.Text = ex.Message
             End Try
@@ -68,6 +71,7 @@ Partial Public Class ftpBrowser
             If Mid(sText, Len(sText)) <> "/" Then sText &= "/"
             sText &= Me.filelist.SelectedItems(0).Text
             Me.transfered.Text = sText
+            remotePath = sText
         Catch
             'nothing was selected.
         End Try
@@ -79,7 +83,10 @@ Partial Public Class ftpBrowser
             ' SubItems(0) is the item's own text, so CD gets the bare folder name or "../".
             Me.ftp1.CD = Me.filelist.SelectedItems(0).SubItems.Item(0).Text
             Me.transfered.Text = Ftp1.CD
-        Catch
+            remotePath = Me.transfered.Text
+        Catch ex As Exception
+            Me.transfered.Text = ex.Message
+            Exit Sub
         End Try
         Me.refreshList()
     End Sub
@@ -97,8 +104,8 @@ Partial Public Class ftpBrowser
     End Function
 
     Private Sub PowerButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton1.Click
-        ' Whatever the label shows at this moment becomes the project's remote path.
-        projectEditor1.ftpRemotePath.Text = transfered.Text
+        ' The last folder path shown in the label becomes the project's remote path.
+        If remotePath IsNot Nothing Then projectEditor1.ftpRemotePath.Text = remotePath
         Me.Close()
     End Sub
 End Class

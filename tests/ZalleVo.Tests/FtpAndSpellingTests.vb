@@ -141,7 +141,9 @@ Public Class FtpTests
             Dim shown = UI(Function() browser.transfered.Text)
             Assert.NotEqual("", shown)
             Assert.Empty(Folders(browser))
-            UI(Sub() browser.Close())
+            ' Select then leaves the project's remote path as it was.
+            UI(Sub() Click(browser.PowerButton1))
+            Assert.Equal("/", UI(Function() projectEditor1.ftpRemotePath.Text))
             WaitFor(Function() UI(Function() Not Application.OpenForms.OfType(Of ftpBrowser)().Any()))
         Next
     End Sub
