@@ -32,14 +32,14 @@ Public Class incrementalPaste
                     If InStr("0123456789", Mid(txtCopy, x, 1)) <> 0 Then
                         digits &= Mid(txtCopy, x, 1)
                     Else
-                        c = x + 1
+                        c = x - 1
                         Exit For
                     End If
                 Next
                 ' Each run of digits starts a new element, so text before the first number stays
                 ' in element 0.
                 i = i + 1
-                sElements(i) &= sChar
+                sElements(i) &= digits
             End If
 
         Next
