@@ -47,8 +47,11 @@ Public Class snippetsEditor
         Try
             Dim sr As IO.StreamWriter
             sr = New IO.StreamWriter(SnippetFile, False)
-            sr.Write(snippetCode.Document.Text)
-            sr.Close()
+            Try
+                sr.Write(snippetCode.Document.Text)
+            Finally
+                sr.Close()
+            End Try
             sr = Nothing
             MainWindow1.snippetsTree.UpdateFolderTree()
             ' Rebuilds the category list from the folder nodes under the tree's first node, so a
@@ -61,6 +64,7 @@ Public Class snippetsEditor
             Next
             Me.Hide()
         Catch
+            MsgBox("Error: Cannot save the snippet, check the snippet name and folder permissions", MsgBoxStyle.Critical, "ZenvaRo Pro")
         End Try
         ' Runs whether or not the write succeeded.
         MainWindow1.snippetsTree.UpdateFolderTree()
