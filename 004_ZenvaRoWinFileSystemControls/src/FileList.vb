@@ -35,7 +35,7 @@ Public Class FileList
     Private WithEvents ColumnHeader4 As FileListColumnHeader
 
     Private _ShowFolders As Boolean = False
-    Private _ShowFileS As Boolean = True
+    Private _ShowFiles As Boolean = True
     Private _AutoSize As Boolean = True
     Private _UserChangedFolder As Boolean
 
@@ -193,11 +193,11 @@ Public Class FileList
     <DefaultValue(GetType(System.Boolean), "True"), Category("FileList"), Description("Gets or sets whether to display files.")> _
     Public Property ShowFiles() As Boolean
         Get
-            Return _ShowFileS
+            Return _ShowFiles
         End Get
         Set(ByVal Value As Boolean)
-            If Value = _ShowFileS Then Return
-            _ShowFileS = Value
+            If Value = _ShowFiles Then Return
+            _ShowFiles = Value
             UpdateFileList()
         End Set
     End Property
@@ -700,7 +700,7 @@ Public ReadOnly Property SelectedItem() As FileListItem
                     ' Attribute 16 is directory. Everything without it goes through the file
                     ' branch.
                     If ((FindData.dwFileAttributes And FileAttributes.Directory) <> FileAttributes.Directory) Then
-                        If _ShowFileS Then
+                        If _ShowFiles Then
                             sTemp = sTemp.Trim
                             DisplayName = sTemp
                             If _FilterOn Then included = IsFileIncluded(sTemp)

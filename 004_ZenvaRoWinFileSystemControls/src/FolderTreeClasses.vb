@@ -110,7 +110,7 @@ End Class
 Public Class FolderTreeNodeCollection
     Inherits System.Collections.ReadOnlyCollectionBase
 
-#Region " Public Consturctors "
+#Region " Public Constructors "
 
     Public Sub New()
     End Sub
