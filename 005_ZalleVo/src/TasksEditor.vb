@@ -67,7 +67,6 @@ Public Class TasksEditor
                     objItem.ImageIndex = 0
                 End If
             Next
-            objReader.Close()
             objReader = Nothing
         Catch
         End Try
