@@ -257,10 +257,10 @@ Partial Public Class MainWindow
 
         Me.OpenFileDialog1.Filter = fileTypePrompt & allPatterns & perTypeFilters & "All Files (*.*)|*.*"
 
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Function
         filename = OpenFileDialog1.FileName
 
-        ' The file name is empty when the dialog is cancelled.
+        ' The file name is empty when no file was chosen.
         If filename = "" Then
             Exit Function
         End If

@@ -54,7 +54,7 @@ Partial Public Class MainWindow
     Private Sub mnuOpenColorPalette_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenColorPalette.Click
         ' The dialog starts in the colors folder under the program directory.
         ColorPalette1.OpenFileDialog1.InitialDirectory = Application.StartupPath & "\colors"
-        ColorPalette1.OpenFileDialog1.ShowDialog()
+        If ColorPalette1.OpenFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         Dim filename As Object = ColorPalette1.OpenFileDialog1.FileName
         ColorPalette1.loadColorPalette(filename)
     End Sub

@@ -99,7 +99,7 @@ Public Class ColorPalette
         End If
         SaveFileDialog1.Title = "Create New Palette..."
         SaveFileDialog1.Filter = "ZenvaRo Palette (*.clr)|*.clr"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Function
         Try
             ' When no name is chosen, this reloads CurrentPaletteFile, which is "default.clr" if
             ' nothing was set before.
@@ -141,7 +141,7 @@ Public Class ColorPalette
         End If
         SaveFileDialog1.Title = "Save Palette As..."
         SaveFileDialog1.Filter = "ZenvaRo Palette (*.clr)|*.clr"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Function
         Try
             If SaveFileDialog1.FileName <> "" Then
                 CurrentPaletteFile = SaveFileDialog1.FileName
@@ -198,7 +198,7 @@ Public Class ColorPalette
     Private Sub PowerButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton2.Click
 
         OpenFileDialog1.InitialDirectory = Application.StartupPath & "\colors"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         Dim filename = OpenFileDialog1.FileName
         ' An empty name loads the default palette from the colors folder.
         loadColorPalette(filename)

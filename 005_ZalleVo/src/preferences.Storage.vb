@@ -465,13 +465,13 @@ Partial Public Class preferences
 
     Private Sub PowerButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton1.Click
 
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         docBackColour.Text = ColorDialog1.Color.R & ", " & ColorDialog1.Color.G & ", " & ColorDialog1.Color.B
 
     End Sub
 
     Private Sub PowerButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton2.Click
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         docDefaultTextColour.Text = ColorDialog1.Color.R & ", " & ColorDialog1.Color.G & ", " & ColorDialog1.Color.B
 
     End Sub

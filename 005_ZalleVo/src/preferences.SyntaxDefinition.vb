@@ -4,36 +4,34 @@ Partial Public Class preferences
     Inherits System.Windows.Forms.Form
 
     Private Sub PowerButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton3.Click
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         ' The size is SizeInPoints, so it can be fractional.
         docFont.Text = FontDialog1.Font.FontFamily.Name & ", " & FontDialog1.Font.SizeInPoints
 
     End Sub
 
     Private Sub docLineHighlight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles docLineHighlight.Click
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         ' Only R, G and B are kept, as decimals; alpha is dropped.
         highlightLineColour.Text = ColorDialog1.Color.R & ", " & ColorDialog1.Color.G & ", " & ColorDialog1.Color.B
     End Sub
 
 
     Private Sub PowerButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton7.Click
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         lineNumberBorderColour.Text = ColorDialog1.Color.R & ", " & ColorDialog1.Color.G & ", " & ColorDialog1.Color.B
     End Sub
 
     Private Sub PowerButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton4.Click
         OpenFileDialog1.Filter = "Executable (.exe)|*.exe"
-        OpenFileDialog1.ShowDialog()
-        executeApp.Text = OpenFileDialog1.FileName
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then executeApp.Text = OpenFileDialog1.FileName
         ' The shared dialog goes back to all files so later users of it are not limited to .exe.
         OpenFileDialog1.Filter = "All Files (*.*)|*.*"
     End Sub
 
     Private Sub PowerButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton6.Click
         OpenFileDialog1.Filter = "Executable (.exe)|*.exe"
-        OpenFileDialog1.ShowDialog()
-        debugApp.Text = OpenFileDialog1.FileName
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then debugApp.Text = OpenFileDialog1.FileName
         OpenFileDialog1.Filter = "All Files (*.*)|*.*"
     End Sub
 
@@ -147,8 +145,7 @@ Partial Public Class preferences
 
     Private Sub PowerButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PowerButton8.Click
         OpenFileDialog1.Filter = "Executable (.exe)|*.exe"
-        OpenFileDialog1.ShowDialog()
-        sendToPath.Text = OpenFileDialog1.FileName
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then sendToPath.Text = OpenFileDialog1.FileName
         OpenFileDialog1.Filter = "All Files (*.*)|*.*"
         ' This path is stored as a preference at once, not in the type's definition file.
         staticMain.preferences1.setPref("sendTo", sendToPath.Text)

@@ -120,7 +120,7 @@ Public Class projectEditor
     End Sub
 
     Private Sub btnBrowseFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowseFolder.Click
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         Try
             ProjectPath.Text = FolderBrowserDialog1.SelectedPath
         Catch

@@ -353,9 +353,18 @@ Public Class PaneJobTests
             AnswerFile(inColors, "Open")
             Modal(Sub() palette.PowerButton2.PerformClick(), Function() Html(5) = "#123456")
             Assert.Equal("#123456", Html(5))
+            ' A cancelled Save As or New writes and loads nothing, though the dialog keeps its last name.
+            For Each item In {Window.mnuSaveColorPalettes, Window.mnuCreateNewPalette}
+                AnswerFile("", "Cancel")
+                UI(Sub() item.PerformClick())
+            Next
+            Assert.Equal("#123456", Html(5))
             ' The save at exit writes the palette that was opened.
             Raise(Swatch(5), "OnClick")
             UI(Sub() palette.PowerButton1.PerformClick())
+            ' A cancelled Open does not reload the last palette over the change.
+            AnswerFile("", "Cancel")
+            UI(Sub() Window.mnuOpenColorPalette.PerformClick())
             UI(Sub() palette.saveColorPalette())
             Assert.Equal("#FFFFFF", File.ReadAllLines(inColors)(5))
             Assert.Equal(257, File.ReadAllLines(fresh).Count(Function(l) l = "#FFFFFF"))

@@ -281,6 +281,11 @@ Public Class ProjectAndPreferencesTests
             lines(1) = "1" : lines(2) = "2" : lines(3) = "3"
             Assert.Equal(lines, File.ReadAllLines(def))
         Next
+        ' A cancelled program picker leaves the path as it was.
+        UI(Sub() p.executeApp.Text = "/usr/bin/env")
+        PaneJobTests.AnswerFile("", "Cancel")
+        UI(Sub() p.PowerButton4.PerformClick())
+        Assert.Equal("/usr/bin/env", UI(Function() p.executeApp.Text))
         UI(Sub() p.PrefsOk.PerformClick())
     End Sub
 
