@@ -47,9 +47,9 @@ Public Class TasksEditor
             ' line, which the "- 1" skips. For example, "a|b|0|x" plus a newline splits into 2
             ' elements, and only index 0 is read. An empty file adds nothing.
             For I = 0 To UBound(taskData) - 1
-                ' A line with fewer than four fields throws here. The empty Catch then keeps the
-                ' items added so far.
+                ' A line with fewer than four fields is skipped, so the tasks after it still load.
                 Dim taskInfo = Split(taskData(I), "|")
+                If UBound(taskInfo) < 3 Then Continue For
                 Dim objItem As ListViewItem = MainWindow1.TasksList.Items.Add(taskInfo(0))
                 ' Image indices must match getImage: 1 to 4 are priorities, 0 is the completed
                 ' icon, -1 is no image.

@@ -179,6 +179,10 @@ Public Class PaneJobTests
                End Sub)
             Assert.Equal({"Two lines", "After"}, UI(Function() Window.TasksList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray()))
             Assert.Equal("first  second", UI(Function() Window.TasksList.Items(1).SubItems(3).Text))
+            ' A short line, as an older save split a task's details, is passed over and the tasks after it still load.
+            File.WriteAllText(taskFile, "Low|Two lines|0|first" & vbCrLf & "second" & vbCrLf & "Low|After|0|x" & vbCrLf)
+            UI(Sub() tasksEditor1.loadTasks())
+            Assert.Equal({"Two lines", "After"}, UI(Function() Window.TasksList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray()))
             UI(Sub() Window.TasksList.Items.Clear())
         End Using
         File.Delete(taskFile)
