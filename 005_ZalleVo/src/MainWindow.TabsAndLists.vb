@@ -160,7 +160,7 @@ Partial Public Class MainWindow
         If nodeText = "StyleSheets" Then Exit Sub
         If nodeText = "<style>" Then
             css = ""
-            lines = Split(Replace(nodeTag, ".", ""), vbCrLf)
+            lines = Split(nodeTag, vbCrLf)
 
             For i = 1 To UBound(lines) - 1
                 line = Replace(Trim(lines(i)), vbTab, "")
@@ -174,7 +174,7 @@ Partial Public Class MainWindow
                         ' A leading dot is restored only for a non-empty selector that does not
                         ' start with "<".
                         If line <> "" And Not Mid(line, 1, 1) = "<" Then
-                            css = css & "." & Replace(Trim(lines(i)), vbTab, "") & vbCrLf
+                            css = css & "." & Replace(line, ".", "") & " " & Mid(lines(i), InStr(lines(i), "{")) & vbCrLf
                         Else
                             css = css & Trim(lines(i)) & vbCrLf
                         End If

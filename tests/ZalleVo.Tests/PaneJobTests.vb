@@ -207,7 +207,7 @@ Public Class PaneJobTests
 
     <Fact>
     Public Sub Rescan_fills_functions_labels_and_styles_and_they_jump_and_preview()
-        Dim doc = OpenDoc("scan.htm", String.Join(vbCrLf, "<html><head>", "<style>", ".box { color: red; }", "</style>", "<script>", "function go()", "{ }", "done:", "</script>", "<link rel=""stylesheet"" href=""site.css"">", "</head></html>"))
+        Dim doc = OpenDoc("scan.htm", String.Join(vbCrLf, "<html><head>", "<style>", ".box { color: red; margin: 0.5em; }", "</style>", "<script>", "function go()", "{ }", "done:", "</script>", "<link rel=""stylesheet"" href=""site.css"">", "</head></html>"))
         File.WriteAllText(Path.Combine(folder, "site.css"), "h1 { color: blue; }" & vbCrLf)
         Using p1 = Pane("Functions", Window.FunctionRescan), p2 = Pane("Labels", Window.LabelsRescan), p3 = Pane("Styles", Window.refreshCSS)
             UI(Sub()
@@ -220,7 +220,7 @@ Public Class PaneJobTests
             Front("Styles") : UI(Sub() Window.refreshCSS.PerformClick())
             Assert.Equal("go()", UI(Function() Window.FunctionsList.Items(0).Text))
             Assert.Equal("5", UI(Function() Window.FunctionsList.Items(0).SubItems(1).Text))
-            Assert.Equal({".box { color: red; }|2", "done:|7"}, UI(Function() Window.LabelsList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(1).Text).ToArray()))
+            Assert.Equal({".box { color: red; margin: 0.5em; }|2", "done:|7"}, UI(Function() Window.LabelsList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & "|" & i.SubItems(1).Text).ToArray()))
             UI(Sub() Window.FunctionsList.Items(0).Selected = True)
             Raise(Window.FunctionsList, "OnDoubleClick")
             Assert.Equal(5, UI(Function() doc.codeWindow2.Caret.Position.Line))
@@ -230,7 +230,7 @@ Public Class PaneJobTests
             ' Choosing the page's style block previews its rules through temp\cssbuffer.htm.
             UI(Sub() Window.CSSTree.SelectedNode = FindNode(Window.CSSTree.Nodes, "<style>"))
             Dim buffer = Path.Combine(StartupPath, "temp", "cssbuffer.htm")
-            Assert.Contains(".box { color: red; }", File.ReadAllText(buffer))
+            Assert.Contains(".box { color: red; margin: 0.5em; }", File.ReadAllText(buffer))
             Assert.Contains("<span id='box' class='box'>box</span>", File.ReadAllText(buffer))
             Assert.Equal(Application.StartupPath & "\temp\cssbuffer.htm", UI(Function() Window.CSSBrowser.Text))
             ' A linked stylesheet is read from the document's folder.
