@@ -30,8 +30,12 @@ Module TagInspector
     End Function
     Function getDefaultValue(ByVal parse, ByVal detail)
         Dim startPos, tmp, delimi, quoteChar
-        ' The name must follow a space. The match ignores case.
+        ' The name must follow a space and come before "=", so "href" skips "hreflang". The match
+        ' ignores case.
         startPos = InStr(parse, " " & detail, CompareMethod.Text)
+        Do While startPos <> 0 AndAlso Mid(LTrim(Mid(parse, startPos + Len(detail) + 1)), 1, 1) <> "="
+            startPos = InStr(startPos + 1, parse, " " & detail, CompareMethod.Text)
+        Loop
         If startPos <> 0 Then
             tmp = Mid(parse, startPos + Len(detail) + 1)
             tmp = Trim(tmp)

@@ -23,9 +23,9 @@ Public Class TagInspectorTests
 
     <Fact>
     Public Sub Clicking_in_a_tag_shows_its_attributes_from_the_tag_definition()
-        ClickIn("tagshown", "<html><body><a href=""x.htm"" title=""t"" rel=""r"">link</a></body></html>", "title")
+        ClickIn("tagshown", "<html><body><a hreflang=""en"" href=""x.htm"" title=""t"" rel=""r"">link</a></body></html>", "title")
         Dim shown = UI(Function() Window.wndPropertyGrid.tree.Nodes.Cast(Of TreeNode).Select(Function(c) c.Text & ":" & String.Join(";", c.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))).ToArray())
-        Assert.Equal({"Keyword Properties:", "Link:href = x.htm;title = t;target;name", "Unknown Properties:rel = r"}, shown)
+        Assert.Equal({"Keyword Properties:", "Link:href = x.htm;title = t;target;name", "Unknown Properties:hreflang = en;rel = r"}, shown)
     End Sub
 
     <Fact>
