@@ -196,6 +196,7 @@ Partial Public Class docWindow
                         Kill(tmpFilename)
                         Dim finfo = New System.IO.FileInfo(tmpFilename)
                         Do
+                            finfo.Refresh()
                         Loop While finfo.Exists
                     Catch
                     End Try
@@ -212,6 +213,7 @@ Partial Public Class docWindow
                         Kill(tmpFilename)
                         Dim finfo = New System.IO.FileInfo(tmpFilename)
                         Do
+                            finfo.Refresh()
                         Loop While finfo.Exists
                     Catch
                     End Try
