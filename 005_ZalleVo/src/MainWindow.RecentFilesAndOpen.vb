@@ -273,9 +273,10 @@ Partial Public Class MainWindow
             'be attempted to be open. If the file unrecognized, a prompt window pops up
             'asking wheter or not to open the file in an external app, open it as plain text, or
             'just cancel the entire operation
-            If Mid(format, Len(format)) = "|" Then
-                ' A trailing "|" is stripped, so "C:\site\index.html|" gives the format "html".
-                format = Mid(format, 1, Len(format) - 1)
+            If InStr(format, "|") Then
+                ' A "|project" suffix is stripped, so "C:\site\index.html|MySite" gives the format
+                ' "html".
+                format = Mid(format, 1, InStr(format, "|") - 1)
             End If
             ' A type counts as known only when syntax\<format>.def exists beside the executable.
             ' For example, "css" needs syntax\css.def.
@@ -294,7 +295,7 @@ Partial Public Class MainWindow
                     Try
                         ' Process.Start with a file path launches the program associated with it.
                         ' A failure shows a message and the file is not opened here.
-                        System.Diagnostics.Process.Start(filename)
+                        System.Diagnostics.Process.Start(Split(filename, "|")(0))
                     Catch
                         MsgBox("Cannot find application associated with selected file", MsgBoxStyle.Critical, "ZenvaRo Pro")
                     End Try
