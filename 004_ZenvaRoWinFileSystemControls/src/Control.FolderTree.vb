@@ -475,7 +475,7 @@ Imports System.Runtime.CompilerServices
           If Not ParentPath.EndsWith("\") Then ParentPath &= "\"
           
           ' Rename
-          System.IO.Directory.Move(ParentPath & n.Text, ParentPath & NewLabel)
+          System.IO.Directory.Move(n.FilePath, ParentPath & NewLabel)
 
           ' Below a subfolder, the parent is reloaded and the renamed node is found again by its
           ' new path. Directly under the root node, only this node's text and path are updated
@@ -500,7 +500,7 @@ Imports System.Runtime.CompilerServices
           If Not ParentPath.EndsWith("\") Then ParentPath &= "\"
 
           ' Rename
-          System.IO.File.Move(ParentPath & n.Text, ParentPath & NewLabel)
+          System.IO.File.Move(n.FilePath, ParentPath & NewLabel)
 
           ' Update local infrastructure
           n.Text = NewLabel
@@ -744,6 +744,8 @@ Imports System.Runtime.CompilerServices
       ' directories, as one could expect
       For cnt As Integer = 0 To FileCount
         ftn_Tmp = CreateNode(Files(cnt))
+        ' CreateNode always returns Folder, so file nodes are typed here.
+        ftn_Tmp.m_NodeType = NodeTypes.File
         ftn_Tmp.ForeColor = n.ForeColor
         n.Nodes.Add(ftn_Tmp)
       Next
@@ -944,6 +946,11 @@ Imports System.Runtime.CompilerServices
           d.Refresh()
           If d.DriveIsReady Then
             EnumFolders(n)
+          Else
+            ' Not ready: the placeholder goes back and the expansion is cancelled, so the next
+            ' expand scans the drive again.
+            n.Nodes.Add(New FolderTreeNode("?"))
+            e.Cancel = True
           End If
         Else
           EnumFolders(n)
@@ -963,7 +970,7 @@ Imports System.Runtime.CompilerServices
           MarkSubFolders(Child)
         End If
       Next
-      n.Scanned = True
+      n.Scanned = Not e.Cancel
     End If
 
     Cursor = Cursors.Default
@@ -1274,7 +1281,8 @@ Imports System.Runtime.CompilerServices
     ' The desktop and My Computer nodes hold drives and shell items that EnumFolders cannot
     ' rebuild, so the whole tree is reloaded instead.
     If thisNode.Type = NodeTypes.Desktop _
-    Or thisNode.Type = NodeTypes.MyComputer Then
+    Or thisNode.Type = NodeTypes.MyComputer _
+    Or (m_RootFolder.ToLower = "desktop" AndAlso thisNode Is MyBase.Nodes(0)) Then
       ' Rebuild the whole tree
       UpdateFolderTree()
     ElseIf Not Directory.Exists(thisNode.FilePath) AndAlso thisNode.Type < NodeTypes.DriveRemovable Then
@@ -1511,7 +1519,7 @@ Imports System.Runtime.CompilerServices
           If MyDrive.DriveType <> DriveInfo.DriveTypes.DRIVE_FIXED Then
             ' Only non-fixed drives get a placeholder and stay unscanned. Their readiness is then
             ' checked when the user expands them.
-            DriveNode.Nodes.Add("?")
+            DriveNode.Nodes.Add(New FolderTreeNode("?"))
             DriveNode.Scanned = False
           End If
           MyComputer.Nodes.Add(DriveNode)

@@ -98,6 +98,16 @@ Public Class FileSystemControlsTests
     End Sub
 
     <Fact>
+    Public Sub FolderTreeRefreshOfTheDesktopRootKeepsItsShellNodes()
+        Using tree As New FolderTree()
+            tree.RootFolder = "desktop"
+            Dim shown As String = Texts(tree.Nodes(0).Nodes)
+            tree.Refresh(tree.Nodes(0))
+            Assert.Equal(shown, Texts(tree.Nodes(0).Nodes))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FileListShowsDetailsAndFilters()
         Using list As New FileList()
             list.View = ZenvaRo.Win.FileSystemControls.View.Details
@@ -110,6 +120,7 @@ Public Class FileSystemControlsTests
             Assert.Equal("Parent Folder,TXT File,File Folder,SYM File,File Folder,SYM File", Column(lv, 2))
             Dim d As Date = File.GetLastWriteTime(Path.Combine(root, "b.sym"))
             Assert.Equal(d.ToShortDateString() & " " & d.ToShortTimeString(), lv.Items(3).SubItems(3).Text)
+            Assert.Equal(lv.Items(3).SubItems(3).Text, list.CreateItem(Path.Combine(root, "b.sym")).SubItems(3).Text)
             Assert.Equal(root & "\a.txt", list.Items(1).FullName)
             Assert.Equal("a.txt", list.Items(1).Name)
 
