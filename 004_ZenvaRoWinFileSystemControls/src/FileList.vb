@@ -429,22 +429,24 @@ Public ReadOnly Property SelectedItem() As FileListItem
     End Function
 
     Public Function CreateItem(ByVal FullFileName As String) As FileListItem
-        Dim FileSize As String, iType As FileListItem.ItemTypes, ModifiedDate As String
+        Dim FileSize As String, iType As FileListItem.ItemTypes, ModifiedDate As String, Modified As Date
         If Directory.Exists(FullFileName) Then
             Dim di As New DirectoryInfo(FullFileName)
             FileSize = ""
-            ' The date is stored as FILETIME ticks, 100-ns units since 1601, written as a
-            ' number string. This lets the DoubleBased Modified column sort it numerically.
-            ModifiedDate = di.LastWriteTime.ToFileTime().ToString
+            Modified = di.LastWriteTime
             iType = FileListItem.ItemTypes.Folder
         Else
             Dim fi As New FileInfo(FullFileName)
             ' Rounded up to whole KB. For example, 1536 bytes shows "2 KB".
             FileSize = Math.Ceiling(fi.Length / 1024.0#).ToString("###,###,###,###") & " KB"
-            ModifiedDate = fi.LastWriteTime.ToFileTime().ToString
+            Modified = fi.LastWriteTime
             iType = FileListItem.ItemTypes.File
         End If
-        Return CreateItem(FullFileName, FileSize, ModifiedDate, iType)
+        ' The date shows as in a listed folder; its FILETIME ticks, 100-ns units since 1601, are
+        ' the value the DoubleBased Modified column sorts by.
+        ModifiedDate = Modified.ToShortDateString() & " " & Modified.ToShortTimeString()
+        CreateItem = CreateItem(FullFileName, FileSize, ModifiedDate, iType)
+        CreateItem.ModifiedValue = Modified.ToFileTime()
     End Function
     Public Function CreateItem(ByVal FullFileName As String, ByVal FileSize As String, ByVal ModifiedDate As String, ByVal iType As FileListItem.ItemTypes) As FileListItem
         Dim iFlags As Win32API.SHGFI_FLAGS = Win32API.SHGFI_FLAGS.DISPLAYNAME Or Win32API.SHGFI_FLAGS.SYSICONINDEX Or _IconSize Or Win32API.SHGFI_FLAGS.TYPENAME
