@@ -2715,7 +2715,7 @@ namespace Pelvatra.PowerTouch
 				if((m_nTranslucentStyle >= PowerButtonEnum.asdTranslucentStyle.All)
 						&&(m_nTranslucentStyle <= PowerButtonEnum.asdTranslucentStyle.UseMaskPixel))
 				{							
-					createParams.Style |= 0x20;
+					createParams.ExStyle |= 0x20;
 				}
 				return createParams;
 			}
