@@ -913,6 +913,11 @@ Imports System.Runtime.CompilerServices
     Dim n As FolderTreeNode = DirectCast(e.Node, FolderTreeNode)
     Dim BasePath As String = n.FilePath
 
+    ' The inherited BeforeExpand is raised first, so that a handler can cancel the expansion
+    ' before anything is scanned.
+    MyBase.OnBeforeExpand(e)
+    If e.Cancel Then Exit Sub
+
     If n.Type = NodeTypes.NetWork Then Exit Sub
 
     ' Nodes whose FilePath is empty or a single character are not expanded, except the node whose

@@ -71,6 +71,13 @@ Public Class FileSystemControlsTests
             Assert.Equal("alpha,beta", Texts(top.Nodes))
             Dim alpha As TreeNode = top.Nodes(0)
             Assert.Equal("?", Texts(alpha.Nodes))
+            ' A handler of the inherited BeforeExpand cancels the first expansion.
+            Dim cancel As Boolean = True
+            AddHandler CType(tree, TreeView).BeforeExpand, Sub(s, e) e.Cancel = cancel
+            alpha.Expand()
+            Assert.False(alpha.IsExpanded)
+            Assert.Equal("?", Texts(alpha.Nodes))
+            cancel = False
             alpha.Expand()
             Assert.Equal("inner", Texts(alpha.Nodes))
 
